@@ -1,0 +1,54 @@
+Imports SAPbobsCOM
+Imports SAPbouiCOM
+Imports Norritec.CTe.Entities.Crud.Interface
+
+Namespace Entities.CRUD
+
+    ''' <summary>
+    ''' Checks only that each row carries DocEntry and ObjType. The messages name the record as
+    ''' 'Informações OS'.
+    ''' </summary>
+    Public Class CrudInfNFF
+        Inherits CrudUserTable
+
+        Public Sub New(ByRef DBUSer As DBDataSource, ByRef FieldsMap As List(Of FieldType), ByRef SBOcompany As SAPbobsCOM.Company)
+            MyBase.New(DBUSer, FieldsMap, SBOcompany)
+        End Sub
+
+        ''' <summary>
+        ''' Throws when there are no rows. Otherwise it throws on the first row missing DocEntry, or
+        ''' ObjType if DocEntry is present.
+        ''' </summary>
+        Public Sub Validate()
+            Dim Row As Integer
+            Dim Value As String
+            If DBUSer.Size = 0 Then
+                Throw New Exception("Nenhum registro informado para 'Informações OS'.")
+            Else
+                For Row = 0 To DBUSer.Size - 1
+                    ' DocEntry
+                    Value = DBUSer.GetValue("U_DocEntry", Row).Trim
+                    If String.IsNullOrEmpty(Value) Then
+                        ' Row + 1 gives a one-based row number, so index 0 is "linha 1".
+                        If DBUSer.Size > 1 Then
+                            Throw New Exception(String.Format("Campo do cadastro de 'Informações OS', 'Numerador NF' na linha {0} deve ser preenchido.", Row + 1))
+                        Else
+                            Throw New Exception("Campo do cadastro de 'Informações OS', 'Numerador NF' deve ser preenchido.")
+                        End If
+                    End If
+                    ' ObjType
+                    Value = DBUSer.GetValue("U_ObjType", Row).Trim
+                    If String.IsNullOrEmpty(Value) Then
+                        If DBUSer.Size > 1 Then
+                            Throw New Exception(String.Format("Campo do cadastro de 'Informações OS', 'Tipo NF' na linha {0} deve ser preenchido.", Row + 1))
+                        Else
+                            Throw New Exception("Campo do cadastro de 'Informações OS', 'Tipo NF' deve ser preenchido.")
+                        End If
+                    End If
+                Next
+            End If
+        End Sub
+
+    End Class
+
+End Namespace

@@ -1,0 +1,84 @@
+Namespace Forms
+Partial Public Class AGLCTeFrPNs
+    Inherits B1.Forms.Adapters.FormAdapter
+
+    Friend WithEvents lbl91 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt91 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl92 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt92 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl93 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt93 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl94 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt94 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl95 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt95 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl96 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt96 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents tabPNEx As System.Windows.Forms.TabPage
+    Friend WithEvents btnEndExp As B1.Forms.Adapters.ButtonAdapter
+    Friend WithEvents lblPNE As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txtPNE As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents btnMEXP As B1.Forms.Adapters.ButtonAdapter
+
+    Friend WithEvents lbl126 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt126 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl127 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt127 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl128 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt128 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl129 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt129 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl130 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt130 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl140 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt140 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl141 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt141 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl142 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt142 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl143 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt143 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl144 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt144 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl120 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt120 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl121 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt121 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl122 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt122 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl123 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt123 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl124 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt124 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl125 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt125 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lblExp As Global.B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txtExp As Global.B1.Forms.Adapters.ComboBoxAdapter
+    Friend WithEvents tabRR As System.Windows.Forms.TabPage
+    Friend WithEvents btnEndRec As B1.Forms.Adapters.ButtonAdapter
+    Friend WithEvents lbl150 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt150 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl151 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt151 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl152 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt152 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl153 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt153 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl154 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt154 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl155 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt155 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl156 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt156 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl157 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt157 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl158 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt158 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl159 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt159 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl160 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt160 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl161 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt161 As B1.Forms.Adapters.EditTextAdapter
+End Class
+End Namespace

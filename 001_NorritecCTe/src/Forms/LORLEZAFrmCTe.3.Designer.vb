@@ -1,0 +1,83 @@
+Namespace Forms
+Partial Public Class LORLEZAFrmCTe
+    Inherits B1.Forms.Adapters.FormAdapter
+
+    Friend WithEvents lbl251 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt251 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lblOPS As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents lblOImp As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents lbl270 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt270 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl271 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt271 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl290 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt290 As B1.Forms.Adapters.ComboBoxAdapter
+    Friend WithEvents lbl291 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt291 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl292 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt292 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl293 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt293 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl294 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt294 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl295 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt295 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents btnZIMP As B1.Forms.Adapters.ButtonAdapter
+    Friend WithEvents tabFin As System.Windows.Forms.TabPage
+    Friend WithEvents lbl11 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt11 As B1.Forms.Adapters.ComboBoxAdapter
+    Friend WithEvents fldFin As B1.Forms.Adapters.FolderAdapter
+    Friend WithEvents tabF2 As System.Windows.Forms.TabPage
+    Friend WithEvents tabF3 As System.Windows.Forms.TabPage
+    Friend WithEvents tabF4 As System.Windows.Forms.TabPage
+    Friend WithEvents tabF5 As System.Windows.Forms.TabPage
+    Friend WithEvents tabF6 As System.Windows.Forms.TabPage
+    Friend WithEvents tabF7 As System.Windows.Forms.TabPage
+    Friend WithEvents tabF8 As System.Windows.Forms.TabPage
+    Friend WithEvents tabF9 As System.Windows.Forms.TabPage
+    Friend WithEvents lbl14 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt14 As B1.Forms.Adapters.ComboBoxAdapter
+    Friend WithEvents tabF1 As System.Windows.Forms.TabPage
+    Friend WithEvents lblONF As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents lblONFe As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents lblTpDoc As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txtTpDocNf As B1.Forms.Adapters.ComboBoxAdapter
+    Friend WithEvents lblODoc As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents lblOEDA As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents lblOVec As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents lbl350 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt350 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl351 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt351 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl352 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt352 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lblOInfQ As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents btnICarga As B1.Forms.Adapters.ButtonAdapter
+    Friend WithEvents lbl400 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt400 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl401 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt401 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl402 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt402 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl403 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt403 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl404 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt404 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl405 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt405 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl406 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt406 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl407 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt407 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl408 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt408 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl409 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt409 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl410 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt410 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl411 As B1.Forms.Adapters.StaticTextAdapter
+    Friend WithEvents txt411 As B1.Forms.Adapters.EditTextAdapter
+    Friend WithEvents lbl414 As B1.Forms.Adapters.StaticTextAdapter
+
+End Class
+End Namespace

@@ -1,0 +1,14 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Web.Services.Protocols
+
+Imports Norritec.CTe.Layouts.v400
+
+Namespace WS.RecepcaoOSV4
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.4084.0")> _
+    Public Delegate Sub cteRecepcaoOSCompletedEventHandler(ByVal sender As Object, ByVal e As cteRecepcaoOSCompletedEventArgs)
+
+End Namespace
