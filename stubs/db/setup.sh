@@ -28,5 +28,6 @@ fi
 if [ -z "$("${PSQL[@]}" -d postgres -tAc "SELECT 1 FROM pg_database WHERE datname = '$NAME'")" ]; then
   "${PSQL[@]}" -d postgres -c "CREATE DATABASE \"$NAME\""
   "${PSQL[@]}" -d "$NAME" -f "$HERE/sap_schema.sql"
+  if [ -f "$HERE/sap_schema.queries.sql" ]; then "${PSQL[@]}" -d "$NAME" -f "$HERE/sap_schema.queries.sql"; fi
 fi
 echo "company database $NAME on 127.0.0.1:$PORT"
