@@ -229,12 +229,6 @@ Public NotInheritable Class HanaCommand
         End Set
     End Property
 
-    Public Shadows ReadOnly Property Parameters As HanaParameterCollection
-        Get
-            Return _params
-        End Get
-    End Property
-
     Protected Overrides ReadOnly Property DbParameterCollection As DbParameterCollection
         Get
             Return _params
@@ -362,6 +356,16 @@ Public NotInheritable Class HanaParameterCollection
     Inherits DbParameterCollection
 
     Private ReadOnly _list As New List(Of HanaParameter)
+
+    ''' <summary>The default member, so that late-bound callers can write Parameters(i).</summary>
+    Default Public Shadows Property Item(index As Integer) As HanaParameter
+        Get
+            Return _list(index)
+        End Get
+        Set(value As HanaParameter)
+            _list(index) = value
+        End Set
+    End Property
 
     Public Overrides ReadOnly Property Count As Integer
         Get
