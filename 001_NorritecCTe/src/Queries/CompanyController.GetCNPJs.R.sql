@@ -1,0 +1,1 @@
+SELECT "BPLId", "TaxIdNum" FROM "OBPL" WHERE COALESCE("Disabled", 'N') <> 'Y' ORDER BY "BPLId"

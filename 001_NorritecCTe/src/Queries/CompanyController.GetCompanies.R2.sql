@@ -1,0 +1,1 @@
+SELECT 1 AS "Id", "CompnyName" AS "Nome" FROM "OADM"

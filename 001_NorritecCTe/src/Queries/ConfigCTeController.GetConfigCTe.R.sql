@@ -1,0 +1,1 @@
+SELECT * FROM "@LORLEZA_CTE_CONFIG" WHERE "Code" = '{0}'

@@ -1,0 +1,1 @@
+SELECT 1 AS "Id", "CompnyName" AS "Nome", "TaxIdNum" AS "CNPJ" FROM "OADM"

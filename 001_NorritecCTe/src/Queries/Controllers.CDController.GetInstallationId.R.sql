@@ -1,0 +1,1 @@
+SELECT "InstNum" FROM "CINF"

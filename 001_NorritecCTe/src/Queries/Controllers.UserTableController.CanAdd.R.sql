@@ -1,0 +1,1 @@
+SELECT COUNT(*) AS "Qtd" FROM "@{0}"

@@ -1,0 +1,1 @@
+SELECT C."Code", C."U_CodeRetEveCte" FROM "@LORLEZA_CTE_EVCCECTE" C INNER JOIN "@LORLEZA_CTE_RETEVECTE" R ON R."Code" = C."U_CodeRetEveCte" WHERE C."Code" = '{0}' AND R."U_cStat" = 135

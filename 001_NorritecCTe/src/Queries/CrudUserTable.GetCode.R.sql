@@ -1,0 +1,1 @@
+SELECT "Code" FROM "{0}" WHERE {1}

@@ -1,0 +1,1 @@
+SELECT "Code" FROM "@LORLEZA_CTE_INFNFE" WHERE "U_chave" = '{0}'

@@ -1,0 +1,1 @@
+SELECT "DocEntry" FROM "{0}" WHERE "Series" = {1} AND "DocNum" = {2}

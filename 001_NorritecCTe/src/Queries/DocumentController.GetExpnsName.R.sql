@@ -1,0 +1,1 @@
+SELECT "ExpnsName" FROM "OEXD" WHERE "ExpnsCode" = {0}

@@ -1,0 +1,1 @@
+SELECT COALESCE("InstNum", 0) AS "InstNum" FROM {1}"OCTG" WHERE "GroupNum" = {0}

@@ -1,0 +1,1 @@
+SELECT "Descrip" FROM "OCFP" WHERE "Code" = '{0}'

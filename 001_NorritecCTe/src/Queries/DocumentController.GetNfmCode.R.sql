@@ -1,0 +1,1 @@
+SELECT "NfmCode" FROM "ONFM" WHERE "AbsEntry" = {0}

@@ -1,0 +1,1 @@
+COUNT(*) AS "Qtd"

@@ -1,0 +1,1 @@
+AND T0."ObjType" = '13' AND T0."QtdNaoEnvPN" > 0

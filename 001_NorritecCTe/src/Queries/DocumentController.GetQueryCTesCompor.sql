@@ -1,0 +1,1 @@
+{0} AND NOT EXISTS (SELECT 1 FROM "OINV" C WHERE C."DocEntry" = T0."DocEntry" AND T0."ObjType" = '13' AND C."U_LORLEZA_COMPOR" = 'Y')

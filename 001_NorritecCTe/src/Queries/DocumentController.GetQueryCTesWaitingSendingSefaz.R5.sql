@@ -1,0 +1,1 @@
+ORDER BY T0."DocDate", T0."DocNum"

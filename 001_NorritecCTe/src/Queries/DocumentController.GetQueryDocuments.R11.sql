@@ -1,0 +1,1 @@
+ AND M."NfmCode" IN ('{0}')

@@ -1,0 +1,1 @@
+, T0."BPLId" AS "Filial"

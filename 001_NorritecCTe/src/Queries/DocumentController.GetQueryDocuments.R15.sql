@@ -1,0 +1,1 @@
+WHERE T0."CANCELED" = 'N' AND COALESCE(NF."ChaveAcesso", '') <> ''

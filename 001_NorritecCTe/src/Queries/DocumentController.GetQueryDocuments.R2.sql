@@ -1,0 +1,1 @@
+ AND T0."SeqCode" = '{0}'

@@ -1,0 +1,1 @@
+ AND T0."TaxDate" BETWEEN '{0}' AND '{1}'

@@ -1,0 +1,1 @@
+ AND T0."Model" IN (SELECT "AbsEntry" FROM "ONFM" WHERE "NfmCode" = '{0}')

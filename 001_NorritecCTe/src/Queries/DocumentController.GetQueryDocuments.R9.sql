@@ -1,0 +1,1 @@
+ AND T0."CardCode" = '{0}'

@@ -1,0 +1,1 @@
+SELECT "WTName" FROM "OWHT" WHERE "WTCode" = '{0}'

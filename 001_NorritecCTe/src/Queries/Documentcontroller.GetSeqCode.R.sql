@@ -1,0 +1,1 @@
+SELECT "SeqCode" FROM "O{0}" WHERE "DocEntry" = {1}

@@ -1,0 +1,1 @@
+SELECT "IbgeCode", "Name", "State" FROM "OCNT" WHERE "AbsId" = {0}

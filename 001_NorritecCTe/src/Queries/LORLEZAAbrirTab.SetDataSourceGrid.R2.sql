@@ -1,0 +1,1 @@
+SELECT "TableName" AS "NmTbl", "Descr" AS "Descrição" FROM "OUTB" ORDER BY "TableName"

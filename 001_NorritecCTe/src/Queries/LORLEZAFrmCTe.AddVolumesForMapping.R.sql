@@ -1,0 +1,1 @@
+SELECT COUNT(*) AS "Qtd" FROM "@LORLEZA_CTE_UN_DE_PARA" WHERE "U_cUnidDe" = '{0}'

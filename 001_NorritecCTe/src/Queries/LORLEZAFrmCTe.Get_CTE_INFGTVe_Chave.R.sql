@@ -1,0 +1,1 @@
+SELECT "Code" FROM "@LORLEZA_CTE_INFGTVE" WHERE "U_chave" = '{0}'

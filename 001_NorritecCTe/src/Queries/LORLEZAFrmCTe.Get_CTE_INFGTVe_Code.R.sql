@@ -1,0 +1,1 @@
+SELECT "Code" FROM "@LORLEZA_CTE_INFGTVE" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' AND "U_chave" = '{2}'

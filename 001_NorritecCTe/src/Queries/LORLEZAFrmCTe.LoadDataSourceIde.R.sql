@@ -1,0 +1,1 @@
+SELECT "U_verCte" FROM "@LORLEZA_CTE_IDE" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}'

@@ -1,0 +1,1 @@
+SELECT "U_tpEvento", "U_tpAmb", "U_nSeqEvento", "U_nProt", "U_DtTentativaEntrega", "U_tpMotivo", "Code" FROM "@LORLEZA_CTE_INFINSUC" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "U_nSeqEvento", "Code"

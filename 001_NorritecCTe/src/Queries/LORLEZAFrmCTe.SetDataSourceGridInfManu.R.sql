@@ -1,0 +1,1 @@
+SELECT "U_cInfManu", "Code" FROM "@LORLEZA_CTE_INFMANU" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

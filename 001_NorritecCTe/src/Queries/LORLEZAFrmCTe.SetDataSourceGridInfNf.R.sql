@@ -1,0 +1,1 @@
+SELECT "U_nRoma", "U_nPed", "U_mod", "U_serie", "U_nDoc", "U_dEmi", "U_vBC", "U_vICMS", "U_vBCST", "U_vST", "U_vProd", "U_vNF", "U_nCFOP", "U_nPeso", "U_PIN", "U_dPrev", "U_tpUT", "U_chBpe", "Code" FROM "@LORLEZA_CTE_INFNF" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+AND D."CardCode" = '{0}'

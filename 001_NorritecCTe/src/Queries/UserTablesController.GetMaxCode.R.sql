@@ -1,0 +1,1 @@
+SELECT COALESCE(MAX(CAST("Code" AS INTEGER)), 0) AS "MaxCode" FROM "@{0}"

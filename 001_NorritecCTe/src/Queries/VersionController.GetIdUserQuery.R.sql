@@ -1,0 +1,1 @@
+SELECT "IntrnalKey" FROM "OUQR" WHERE "QName" = '{0}' AND "QCategory" = {1}

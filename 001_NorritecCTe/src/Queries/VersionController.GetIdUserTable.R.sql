@@ -1,0 +1,1 @@
+SELECT "TblNum" FROM "OUTB" WHERE "TableName" = '{0}'

@@ -1,0 +1,1 @@
+SELECT "CategoryId" FROM "OQCN" WHERE "CatName" = 'LORLEZA CT-e'

@@ -1,0 +1,1 @@
+SELECT "Code", "U_xLgr", "U_nro", "U_xCpl", "U_xBairro", "U_cMun", "U_xMun", "U_CEP", "U_UF", "U_cPais", "U_xPais", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_ENDERTOMA" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

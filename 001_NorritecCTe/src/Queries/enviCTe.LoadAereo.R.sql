@@ -1,0 +1,1 @@
+SELECT "Code", "U_nMinu", "U_nOCA", "U_dPrevAereo", "U_xLAgEmi", "U_IdT", "U_CL", "U_cTar", "U_vTar", "U_xDime", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_AEREO" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

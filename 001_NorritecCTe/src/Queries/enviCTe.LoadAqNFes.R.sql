@@ -1,0 +1,1 @@
+SELECT "Code", "U_chCte", "U_unidRat" FROM "@LORLEZA_CTE_AQ_INFNFE" WHERE "U_CodeDetCont" = '{0}' ORDER BY "Code"

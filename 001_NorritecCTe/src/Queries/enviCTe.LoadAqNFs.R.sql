@@ -1,0 +1,1 @@
+SELECT "Code", "U_serie", "U_nDoc", "U_unidRat" FROM "@LORLEZA_CTE_AQ_INFNF" WHERE "U_CodeDetCont" = '{0}' ORDER BY "Code"

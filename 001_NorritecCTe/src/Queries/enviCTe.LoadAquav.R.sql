@@ -1,0 +1,1 @@
+SELECT "Code", "U_vPrest", "U_vAFRMM", "U_nBooking", "U_nCtrl", "U_xNavio", "U_nViag", "U_direc", "U_prtEmb", "U_prtTrans", "U_prtDest", "U_tpNav", "U_irin", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_AQUAV" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+SELECT "Code", "U_xCaracAd", "U_xCaracSer", "U_xEmi", "U_origCalc", "U_destCalc", "U_xObs", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_COMPL" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+SELECT "Code", "U_CNPJ", "U_cInt", "U_IE", "U_xNome", "U_xLgr", "U_nro", "U_xCpl", "U_xBairro", "U_cMun", "U_xMun", "U_CEP", "U_UF", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_FERROENV" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

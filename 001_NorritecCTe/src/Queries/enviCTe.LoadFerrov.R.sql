@@ -1,0 +1,1 @@
+SELECT "Code", "U_tpTraf", "U_fluxo", "U_idTrem", "U_vFrete", "U_respFat", "U_ferrEmi", "U_DocEntry", "U_ObjType", "U_chCTeFerroOrigem" FROM "@LORLEZA_CTE_FERROV" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+SELECT "Code", "U_chCte", "U_tomaICMS", "U_refNFe", "U_refCte", "U_CNPJ", "U_CPF", "U_mod", "U_serie", "U_subserie", "U_nro", "U_valor", "U_dEmi", "U_refCteAnu", "U_DocEntry", "U_ObjType", "U_alterToma" FROM "@LORLEZA_CTE_INFCTESUB" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+SELECT "Code", "U_CNPJPAA", "U_xSolic", "U_SignatureValue", "U_Modulus", "U_Exponent", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_INFNFF" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

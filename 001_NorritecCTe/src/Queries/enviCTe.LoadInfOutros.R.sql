@@ -1,0 +1,1 @@
+SELECT "Code", "U_tpDoc", "U_descOutros", "U_nDoc", "U_dEmi", "U_vDocFisc", "U_dPrev", "U_tpUT", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_INFOUTROS" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

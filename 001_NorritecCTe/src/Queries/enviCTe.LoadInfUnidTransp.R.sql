@@ -1,0 +1,1 @@
+SELECT "Code", "U_tpUnidTransp", "U_idUnidTransp", "U_qtdRat" FROM "@LORLEZA_CTE_INFUNIDTRAN" WHERE "U_CodeDoc" = '{0}' AND "U_ModDoc" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+SELECT "Code", "U_COTM", "U_indNegociavel", "U_DocEntry", "U_ObjType", "U_xSeg", "U_CNPJ", "U_nApol", "U_nAver" FROM "@LORLEZA_CTE_MULTIMODAL" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

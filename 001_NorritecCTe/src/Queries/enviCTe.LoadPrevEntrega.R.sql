@@ -1,0 +1,1 @@
+SELECT "Code", "U_tpPer", "U_d1", "U_d2", "U_tpHor", "U_h1", "U_h2", "U_xOrig", "U_xDest", "U_xRota", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_PREVENT" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+SELECT "Code", "U_CNPJ", "U_CPF", "U_IE", "U_xNome", "U_fone", "U_email", "U_xLgr", "U_nro", "U_xCpl", "U_xBairro", "U_cMun", "U_xMun", "U_CEP", "U_UF", "U_cPais", "U_xPais", "U_CardCode", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_RECEB" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+SELECT "Code", "U_toma", "U_CNPJ", "U_CPF", "U_IE", "U_xNome", "U_xFant", "U_fone", "U_email", "U_CardCode", "U_DocEntry", "U_ObjType" FROM "@LORLEZA_CTE_TOMA4" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' ORDER BY "Code"

@@ -1,0 +1,1 @@
+SELECT "U_grupoAlterado", "U_campoAlterado", "U_valorAlterado", "U_nroItemAlterado" FROM "@LORLEZA_CTE_INFCORRECAO" WHERE "U_CodeCCeCTe" = '{0}' ORDER BY "Code"
