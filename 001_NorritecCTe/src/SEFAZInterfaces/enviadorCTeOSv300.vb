@@ -7,7 +7,7 @@ Imports B1Tax.Utils.Abstractions
 Imports Norritec.CTe.Controllers
 Imports Norritec.CTe.Helpers
 Imports Norritec.CTe.Layouts
-Imports Norritec.CTe.Layouts.enviCTeOS.v300
+Imports Norritec.CTe.Layouts.enviCTeOS
 Imports Norritec.CTe.Models
 Imports Norritec.CTe.Utils
 Imports Norritec.CTe.WS
@@ -114,13 +114,13 @@ Namespace SEFAZInterfaces
                         ' GetStringValue turns an empty IE into Nothing, and VB compares Nothing
                         ' equal to "", so both reach this case.
                         Case Nothing
-                            _TCTeOS.infCte.ide.indIEToma = enviCTeOS.v300.TCTeOSInfCteIdeIndIEToma.Item9
+                            _TCTeOS.infCte.ide.indIEToma = enviCTeOS.TCTeOSInfCteIdeIndIEToma.Item9
                         ' Only these two spellings count as exempt; any other non-empty IE gives
                         ' Item1.
                         Case "ISENTO", "ISENTA"
-                            _TCTeOS.infCte.ide.indIEToma = enviCTeOS.v300.TCTeOSInfCteIdeIndIEToma.Item2
+                            _TCTeOS.infCte.ide.indIEToma = enviCTeOS.TCTeOSInfCteIdeIndIEToma.Item2
                         Case Else
-                            _TCTeOS.infCte.ide.indIEToma = enviCTeOS.v300.TCTeOSInfCteIdeIndIEToma.Item1
+                            _TCTeOS.infCte.ide.indIEToma = enviCTeOS.TCTeOSInfCteIdeIndIEToma.Item1
                     End Select
 
                 End With
@@ -130,11 +130,11 @@ Namespace SEFAZInterfaces
                 'Valor do campo LORLEZA_CTE_IDE.U_indIEToma
                 Select Case _IndIeToma
                     Case "1"
-                        _TCTeOS.infCte.ide.indIEToma = enviCTeOS.v300.TCTeOSInfCteIdeIndIEToma.Item1
+                        _TCTeOS.infCte.ide.indIEToma = enviCTeOS.TCTeOSInfCteIdeIndIEToma.Item1
                     Case "2"
-                        _TCTeOS.infCte.ide.indIEToma = enviCTeOS.v300.TCTeOSInfCteIdeIndIEToma.Item2
+                        _TCTeOS.infCte.ide.indIEToma = enviCTeOS.TCTeOSInfCteIdeIndIEToma.Item2
                     Case "9"
-                        _TCTeOS.infCte.ide.indIEToma = enviCTeOS.v300.TCTeOSInfCteIdeIndIEToma.Item9
+                        _TCTeOS.infCte.ide.indIEToma = enviCTeOS.TCTeOSInfCteIdeIndIEToma.Item9
                 End Select
 
             End If
@@ -380,9 +380,9 @@ Namespace SEFAZInterfaces
 
             If Not RS1.EoF Then
                 ' One UF per row, in query order.
-                Dim percursos As New List(Of enviCTeOS.v300.TCTeOSInfCteIdeInfPercurso)
+                Dim percursos As New List(Of enviCTeOS.TCTeOSInfCteIdeInfPercurso)
                 Do While (True)
-                    Dim percurso As New enviCTeOS.v300.TCTeOSInfCteIdeInfPercurso
+                    Dim percurso As New enviCTeOS.TCTeOSInfCteIdeInfPercurso
 
                     With percurso
                         ConvertEnum(.UFPer, RS1.Fields.Item("U_xUFPer").Value, Nothing, 2)
@@ -904,7 +904,7 @@ Namespace SEFAZInterfaces
 
             If Not RS1.EoF Then
 
-                Dim infServico As New enviCTeOS.v300.TCTeOSInfCteInfCTeNormInfServico
+                Dim infServico As New enviCTeOS.TCTeOSInfCteInfCTeNormInfServico
 
                 infServico.xDescServ = GetStringValue(RS1.Fields.Item("U_DescServ").Value)
 
@@ -914,7 +914,7 @@ Namespace SEFAZInterfaces
                 ' infQ is written only for a positive quantity, formatted with 4 decimals.
                 If qCarga > 0 Then
 
-                    Dim infQ As New enviCTeOS.v300.TCTeOSInfCteInfCTeNormInfServicoInfQ
+                    Dim infQ As New enviCTeOS.TCTeOSInfCteInfCTeNormInfServicoInfQ
                     infQ.qCarga = qCarga
 
                     infCTeNorm.infServico.infQ = infQ
@@ -1097,9 +1097,9 @@ Namespace SEFAZInterfaces
 
                 Dim chave As String = _TCTeOS.infCte.Id.Replace("CTe", "")
                 ' tpAmb Item1 gives 1; any other value gives 2.
-                Dim ambiente As Integer = If(_TCTeOS.infCte.ide.tpAmb = enviCTeOS.v300.TAmb.Item1, 1, 2)
+                Dim ambiente As Integer = If(_TCTeOS.infCte.ide.tpAmb = enviCTeOS.TAmb.Item1, 1, 2)
                 ' Gives "<url>?chCTe=<key>&tpAmb=1" for tpAmb Item1.
-                Dim infCTeSupl As New enviCTeOS.v300.TCTeOSInfCTeSupl With {
+                Dim infCTeSupl As New enviCTeOS.TCTeOSInfCTeSupl With {
                     .qrCodCTe = $"{UrlWS}?chCTe={chave}&tpAmb={ambiente}"
                 }
 
@@ -1410,7 +1410,7 @@ Namespace SEFAZInterfaces
         Public Sub enviCTeSefaz(Optional ByVal CheckSefazReturn As Boolean = True)
 
             'Validar licença
-            If _TCTeOS.infCte.ide.tpAmb = enviCTeOS.v300.TAmb.Item1 Then
+            If _TCTeOS.infCte.ide.tpAmb = enviCTeOS.TAmb.Item1 Then
                 If Not _Config.ChaveAddOnValida Then Throw New Exception($"Licença chave do {My.Resources.Resources.AddonName} inválida.")
             End If
 
@@ -1808,7 +1808,7 @@ Namespace SEFAZInterfaces
         Private Sub Validate(ByRef Xml As String)
 
             'Contingência Offline FS-DE
-            If _TCTeOS.infCte.ide.tpEmis = enviCTeOS.v300.TCTeOSInfCteIdeTpEmis.Item7 Then
+            If _TCTeOS.infCte.ide.tpEmis = enviCTeOS.TCTeOSInfCteIdeTpEmis.Item7 Then
                 ' With tpEmis Item7, the issuer's StateSAP must appear in this list. Otherwise the
                 ' send stops before schema validation.
                 Dim st = "MT,MS,SP,AP,PE,RR"
@@ -1818,7 +1818,7 @@ Namespace SEFAZInterfaces
             End If
 
             'Contingência SVC-AN
-            If _TCTeOS.infCte.ide.tpEmis = enviCTeOS.v300.TCTeOSInfCteIdeTpEmis.Item8 Then
+            If _TCTeOS.infCte.ide.tpEmis = enviCTeOS.TCTeOSInfCteIdeTpEmis.Item8 Then
                 ' With tpEmis Item8, the issuer's StateSAP must appear in this list. Otherwise the
                 ' send stops before schema validation.
                 Dim st = "RS,MG,PR,AC,AL,AM,BA,CE,DF,ES,GO,MA,PA,PB,PI,RJ,RN,RO,SC,SE,TO"

@@ -8,7 +8,7 @@ Imports B1.Forms
 Imports System.Xml.Serialization
 Imports Norritec.CTe.Controllers.QueryController
 Imports Norritec.CTe.Utils.NumbersToWords
-Imports Norritec.CTe.Layouts.enviCTe.v300
+Imports Norritec.CTe.Layouts.ProcCTe.v300
 Imports Norritec.CTe.Tables
 Imports Norritec.CTe.Forms.FormsCTe
 
@@ -43,17 +43,17 @@ Namespace SEFAZInterfaces
 
             ' With no row, ide.Item is left as it was and no payer address is read.
             If Not oRec.EoF Then
-                Dim Toma4 As New Layouts.enviCTe.v300.TCTeInfCteIdeToma4
+                Dim Toma4 As New Layouts.ProcCTe.v300.TCTeInfCteIdeToma4
                 With Toma4
                     ' The payer type is fixed to 4, matching the toma4 group being filled here.
-                    .toma = Layouts.enviCTe.v300.TCTeInfCteIdeToma4Toma.Item4
+                    .toma = Layouts.ProcCTe.v300.TCTeInfCteIdeToma4Toma.Item4
                     ' An empty CNPJ makes the payer a person identified by CPF. Otherwise the CNPJ
                     ' is used and U_CPF is ignored.
                     If String.IsNullOrEmpty(oRec.Fields.Item("U_CNPJ").Value) Then
-                        .ItemElementName = Layouts.enviCTe.v300.ItemChoiceType.CPF
+                        .ItemElementName = Layouts.ProcCTe.v300.ItemChoiceType.CPF
                         .Item = GetStringValue(oRec.Fields.Item("U_CPF").Value, True)
                     Else
-                        .ItemElementName = Layouts.enviCTe.v300.ItemChoiceType.CNPJ
+                        .ItemElementName = Layouts.ProcCTe.v300.ItemChoiceType.CNPJ
                         .Item = GetStringValue(oRec.Fields.Item("U_CNPJ").Value, True)
                     End If
                     .IE = GetStringValue(oRec.Fields.Item("U_IE").Value, True)
@@ -70,7 +70,7 @@ Namespace SEFAZInterfaces
             End If
         End Sub
 
-        Private Sub LoadAddressToma(ByRef toma4 As Layouts.enviCTe.v300.TCTeInfCteIdeToma4)
+        Private Sub LoadAddressToma(ByRef toma4 As Layouts.ProcCTe.v300.TCTeInfCteIdeToma4)
             Dim SQL As String
             SQL = String.Format(GetQuery("enviCTe.LoadAddressToma.R"),
                                 _doc.DocEntry,
@@ -82,7 +82,7 @@ Namespace SEFAZInterfaces
 
             ' With no address row, enderToma stays Nothing.
             If Not oRec.EoF Then
-                toma4.enderToma = New Layouts.enviCTe.v300.TEndereco
+                toma4.enderToma = New Layouts.ProcCTe.v300.TEndereco
                 With toma4.enderToma
                     .xLgr = GetStringValue(oRec.Fields.Item("U_xLgr").Value, False)
                     .nro = GetStringValue(oRec.Fields.Item("U_nro").Value, False)
@@ -102,7 +102,7 @@ Namespace SEFAZInterfaces
         End Sub
 
         Private Sub LoadCompl()
-            Dim compl As New Layouts.enviCTe.v300.TCTeInfCteCompl
+            Dim compl As New Layouts.ProcCTe.v300.TCTeInfCteCompl
 
             Dim SQL As String
             SQL = String.Format(GetQuery("enviCTe.LoadCompl.R"),
@@ -140,10 +140,10 @@ Namespace SEFAZInterfaces
             _TCTe.infCte.compl = compl
         End Sub
 
-        Private Sub LoadPrevEntrega(ByRef compl As Layouts.enviCTe.v300.TCTeInfCteCompl)
+        Private Sub LoadPrevEntrega(ByRef compl As Layouts.ProcCTe.v300.TCTeInfCteCompl)
             ' Entrega is created before the query so the fallbacks at the end always have an
             ' object to fill, even when no row is found.
-            compl.Entrega = New Layouts.enviCTe.v300.TCTeInfCteComplEntrega
+            compl.Entrega = New Layouts.ProcCTe.v300.TCTeInfCteComplEntrega
 
             Dim SQL As String
             SQL = String.Format(GetQuery("enviCTe.LoadPrevEntrega.R"),
@@ -157,7 +157,7 @@ Namespace SEFAZInterfaces
             If Not oRec.EoF Then
 
                 'Fluxo
-                compl.fluxo = New Layouts.enviCTe.v300.TCTeInfCteComplFluxo
+                compl.fluxo = New Layouts.ProcCTe.v300.TCTeInfCteComplFluxo
                 With compl.fluxo
                     .xOrig = GetStringValue(oRec.Fields.Item("U_xOrig").Value, False)
                     .xDest = GetStringValue(oRec.Fields.Item("U_xDest").Value, False)
@@ -175,15 +175,15 @@ Namespace SEFAZInterfaces
 
                 'Prev
                 If oRec.Fields.Item("U_tpPer").Value = "1" Or oRec.Fields.Item("U_tpPer").Value = "2" Or oRec.Fields.Item("U_tpPer").Value = "3" Then
-                    Dim itemComData As New Layouts.enviCTe.v300.TCTeInfCteComplEntregaComData
+                    Dim itemComData As New Layouts.ProcCTe.v300.TCTeInfCteComplEntregaComData
 
                     ConvertEnum(itemComData.tpPer, oRec.Fields.Item("U_tpPer").Value, Nothing, 1)
 
                     itemComData.dProg = GetDateValue(oRec.Fields.Item("U_d1").Value)
                     compl.Entrega.Item = itemComData
                 ElseIf oRec.Fields.Item("U_tpPer").Value = "4" Then
-                    Dim itemNoPeriodo As New Layouts.enviCTe.v300.TCTeInfCteComplEntregaNoPeriodo
-                    itemNoPeriodo.tpPer = Layouts.enviCTe.v300.TCTeInfCteComplEntregaNoPeriodoTpPer.Item4
+                    Dim itemNoPeriodo As New Layouts.ProcCTe.v300.TCTeInfCteComplEntregaNoPeriodo
+                    itemNoPeriodo.tpPer = Layouts.ProcCTe.v300.TCTeInfCteComplEntregaNoPeriodoTpPer.Item4
                     itemNoPeriodo.dIni = GetDateValue(oRec.Fields.Item("U_d1").Value)
                     itemNoPeriodo.dFim = GetDateValue(oRec.Fields.Item("U_d2").Value)
                     compl.Entrega.Item = itemNoPeriodo
@@ -191,7 +191,7 @@ Namespace SEFAZInterfaces
 
                 'horário
                 If oRec.Fields.Item("U_tpHor").Value = "1" Or oRec.Fields.Item("U_tpHor").Value = "2" Or oRec.Fields.Item("U_tpHor").Value = "3" Then
-                    Dim itemComHora As New Layouts.enviCTe.v300.TCTeInfCteComplEntregaComHora
+                    Dim itemComHora As New Layouts.ProcCTe.v300.TCTeInfCteComplEntregaComHora
                     ConvertEnum(itemComHora.tpHor, oRec.Fields.Item("U_tpHor").Value, Nothing, 1)
                     Dim hora As String
                     ' U_h1 holds the time as a number of up to four digits. It is left-padded to
@@ -201,8 +201,8 @@ Namespace SEFAZInterfaces
                     itemComHora.hProg = hora
                     compl.Entrega.Item1 = itemComHora
                 ElseIf oRec.Fields.Item("U_tpHor").Value = "4" Then
-                    Dim itemNoInter As New Layouts.enviCTe.v300.TCTeInfCteComplEntregaNoInter
-                    itemNoInter.tpHor = Layouts.enviCTe.v300.TCTeInfCteComplEntregaNoInterTpHor.Item4
+                    Dim itemNoInter As New Layouts.ProcCTe.v300.TCTeInfCteComplEntregaNoInter
+                    itemNoInter.tpHor = Layouts.ProcCTe.v300.TCTeInfCteComplEntregaNoInterTpHor.Item4
                     Dim horario As String
                     ' Start of the interval, in the same HHMM format as hProg. Example: 800
                     ' becomes "08:00:00".
@@ -222,21 +222,21 @@ Namespace SEFAZInterfaces
             ' Runs when no forecast row was found or U_tpPer is outside 1 to 4. It falls back to a
             ' "no date" period of type 0, so Entrega always carries a period entry.
             If Not compl.Entrega.Item IsNot Nothing Then
-                Dim itemSemData As New Layouts.enviCTe.v300.TCTeInfCteComplEntregaSemData
-                itemSemData.tpPer = Layouts.enviCTe.v300.TCTeInfCteComplEntregaSemDataTpPer.Item0
+                Dim itemSemData As New Layouts.ProcCTe.v300.TCTeInfCteComplEntregaSemData
+                itemSemData.tpPer = Layouts.ProcCTe.v300.TCTeInfCteComplEntregaSemDataTpPer.Item0
                 compl.Entrega.Item = itemSemData
             End If
 
             ' Same fallback for the time part. If no row was found or U_tpHor is outside 1 to 4, a
             ' "no time" entry of type 0 is used, so Item1 is never left empty.
             If Not compl.Entrega.Item1 IsNot Nothing Then
-                Dim itemSemHora As New Layouts.enviCTe.v300.TCTeInfCteComplEntregaSemHora
-                itemSemHora.tpHor = Layouts.enviCTe.v300.TCTeInfCteComplEntregaSemHoraTpHor.Item0
+                Dim itemSemHora As New Layouts.ProcCTe.v300.TCTeInfCteComplEntregaSemHora
+                itemSemHora.tpHor = Layouts.ProcCTe.v300.TCTeInfCteComplEntregaSemHoraTpHor.Item0
                 compl.Entrega.Item1 = itemSemHora
             End If
         End Sub
 
-        Private Sub LoadPass(ByRef compl As Layouts.enviCTe.v300.TCTeInfCteCompl)
+        Private Sub LoadPass(ByRef compl As Layouts.ProcCTe.v300.TCTeInfCteCompl)
             Dim SQL As String
             SQL = String.Format(GetQuery("enviCTe.LoadPass.R"),
                                 _doc.DocEntry,
@@ -249,13 +249,13 @@ Namespace SEFAZInterfaces
             If Not oRec.EoF Then
                 ' Reuses the fluxo left by LoadPrevEntrega, or creates a new one if it was dropped
                 ' for being empty.
-                If compl.fluxo Is Nothing Then compl.fluxo = New Layouts.enviCTe.v300.TCTeInfCteComplFluxo
+                If compl.fluxo Is Nothing Then compl.fluxo = New Layouts.ProcCTe.v300.TCTeInfCteComplFluxo
 
                 'pass
-                Dim passList As New List(Of Layouts.enviCTe.v300.TCTeInfCteComplFluxoPass)
+                Dim passList As New List(Of Layouts.ProcCTe.v300.TCTeInfCteComplFluxoPass)
                 ' One pass entry per row, in the order the query returns them.
                 Do While Not oRec.EoF
-                    Dim pass As New Layouts.enviCTe.v300.TCTeInfCteComplFluxoPass
+                    Dim pass As New Layouts.ProcCTe.v300.TCTeInfCteComplFluxoPass
                     With pass
                         .xPass = GetStringValue(oRec.Fields.Item("U_xPass").Value, False)
                     End With
@@ -269,7 +269,7 @@ Namespace SEFAZInterfaces
 
         End Sub
 
-        Private Sub LoadObsCont(ByRef compl As Layouts.enviCTe.v300.TCTeInfCteCompl)
+        Private Sub LoadObsCont(ByRef compl As Layouts.ProcCTe.v300.TCTeInfCteCompl)
             Dim SQL As String
             SQL = String.Format(GetQuery("enviCTe.LoadObsCont.R"),
                                 _doc.DocEntry,
@@ -280,10 +280,10 @@ Namespace SEFAZInterfaces
             oRec.DoQuery(SQL)
 
             If Not oRec.EoF Then
-                Dim ObsContList As New List(Of Layouts.enviCTe.v300.TCTeInfCteComplObsCont)
+                Dim ObsContList As New List(Of Layouts.ProcCTe.v300.TCTeInfCteComplObsCont)
                 ' One ObsCont per row. Each row carries a field name and its text.
                 Do While Not oRec.EoF
-                    Dim ObsCont As New Layouts.enviCTe.v300.TCTeInfCteComplObsCont
+                    Dim ObsCont As New Layouts.ProcCTe.v300.TCTeInfCteComplObsCont
                     With ObsCont
                         .xCampo = GetStringValue(oRec.Fields.Item("U_xCampo").Value, False)
                         .xTexto = GetStringValue(oRec.Fields.Item("U_xTexto").Value, False)
@@ -295,7 +295,7 @@ Namespace SEFAZInterfaces
             End If
         End Sub
 
-        Private Sub LoadObsFisco(ByRef compl As Layouts.enviCTe.v300.TCTeInfCteCompl)
+        Private Sub LoadObsFisco(ByRef compl As Layouts.ProcCTe.v300.TCTeInfCteCompl)
             Dim SQL As String
             SQL = String.Format(GetQuery("enviCTe.LoadObsFisco.R"),
                                 _doc.DocEntry,
@@ -306,10 +306,10 @@ Namespace SEFAZInterfaces
             oRec.DoQuery(SQL)
 
             If Not oRec.EoF Then
-                Dim ObsfiscoList As New List(Of Layouts.enviCTe.v300.TCTeInfCteComplObsFisco)
+                Dim ObsfiscoList As New List(Of Layouts.ProcCTe.v300.TCTeInfCteComplObsFisco)
                 ' One ObsFisco per row, with the same columns as ObsCont.
                 Do While Not oRec.EoF
-                    Dim Obsfisco As New Layouts.enviCTe.v300.TCTeInfCteComplObsFisco
+                    Dim Obsfisco As New Layouts.ProcCTe.v300.TCTeInfCteComplObsFisco
                     With Obsfisco
                         .xCampo = GetStringValue(oRec.Fields.Item("U_xCampo").Value, False)
                         .xTexto = GetStringValue(oRec.Fields.Item("U_xTexto").Value, False)
@@ -326,7 +326,7 @@ Namespace SEFAZInterfaces
         ''' run.
         ''' </summary>
         Private Sub LoadEmi()
-            _TCTe.infCte.emit = New Layouts.enviCTe.v300.TCTeInfCteEmit
+            _TCTe.infCte.emit = New Layouts.ProcCTe.v300.TCTeInfCteEmit
             With _TCTe.infCte.emit
                 .CNPJ = GetStringValue(_Config.Issuer.CNPJ, True)
                 .IE = GetStringValue(_Config.Issuer.IE, True)
@@ -334,7 +334,7 @@ Namespace SEFAZInterfaces
                 .xNome = GetStringValue(_Config.Issuer.RS, False)
             End With
 
-            _TCTe.infCte.emit.enderEmit = New Layouts.enviCTe.v300.TEndeEmi
+            _TCTe.infCte.emit.enderEmit = New Layouts.ProcCTe.v300.TEndeEmi
             With _TCTe.infCte.emit.enderEmit
                 .xLgr = GetStringValue(_Config.Issuer.Street, False)
                 .nro = GetStringValue(_Config.Issuer.Number, False)

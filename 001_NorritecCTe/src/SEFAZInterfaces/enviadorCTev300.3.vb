@@ -1,7 +1,7 @@
 Imports SAPbobsCOM
-Imports sefazv300 = Norritec.CTe.Layouts.enviCTe.v300
+Imports sefazv300 = Norritec.CTe.Layouts.ProcCTe.v300
 Imports Norritec.CTe.Controllers
-Imports Norritec.CTe.Layouts.enviCTe.v300
+Imports Norritec.CTe.Layouts.ProcCTe.v300
 
 Namespace SEFAZInterfaces
 Partial Public Class enviadorCTev300

@@ -24,9 +24,9 @@ Partial Public Class enviadorCTev300
             ' Only the first row of the query is used. Each CST gets its own layout type, and a
             ' CST not listed below leaves imp.ICMS unchanged.
             If vCST = "00" Then
-                Dim ImpICMS00 As New Norritec.CTe.Layouts.enviCTe.v300.TImpICMS00
+                Dim ImpICMS00 As New Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS00
                 With ImpICMS00
-                    .CST = Norritec.CTe.Layouts.enviCTe.v300.TImpICMS00CST.Item00
+                    .CST = Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS00CST.Item00
                     .vBC = GetNumericValue(rs.Fields.Item("U_vBC").Value, 2, False)
                     .pICMS = GetNumericValue(rs.Fields.Item("U_pICMS").Value, 2, False)
                     .vICMS = GetNumericValue(rs.Fields.Item("U_vICMS").Value, 2, False)
@@ -34,9 +34,9 @@ Partial Public Class enviadorCTev300
                 ImpICMS = ImpICMS00
 
             ElseIf vCST = "20" Then
-                Dim ImpICMS20 As New Norritec.CTe.Layouts.enviCTe.v300.TImpICMS20
+                Dim ImpICMS20 As New Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS20
                 With ImpICMS20
-                    .CST = Norritec.CTe.Layouts.enviCTe.v300.TImpICMS20CST.Item20
+                    .CST = Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS20CST.Item20
                     .pRedBC = GetNumericValue(rs.Fields.Item("U_pRedBC").Value, 2, False)
                     .vBC = GetNumericValue(rs.Fields.Item("U_vBC").Value, 2, False)
                     .pICMS = GetNumericValue(rs.Fields.Item("U_pICMS").Value, 2, False)
@@ -45,16 +45,16 @@ Partial Public Class enviadorCTev300
                 ImpICMS = ImpICMS20
 
             ElseIf vCST = "40" Or vCST = "41" Or vCST = "51" Then
-                Dim ImpICMS45 As New Norritec.CTe.Layouts.enviCTe.v300.TImpICMS45
+                Dim ImpICMS45 As New Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS45
                 With ImpICMS45
                     ConvertEnum(.CST, vCST, Nothing, 2)
                 End With
                 ImpICMS = ImpICMS45
 
             ElseIf vCST = "60" Then
-                Dim ImpICMS60 As New Norritec.CTe.Layouts.enviCTe.v300.TImpICMS60
+                Dim ImpICMS60 As New Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS60
                 With ImpICMS60
-                    .CST = Norritec.CTe.Layouts.enviCTe.v300.TImpICMS60CST.Item60
+                    .CST = Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS60CST.Item60
                     ' With CST 60 the common vBC, vICMS and pICMS columns fill the retained ST
                     ' fields.
                     .vBCSTRet = GetNumericValue(rs.Fields.Item("U_vBC").Value, 2, False)
@@ -65,9 +65,9 @@ Partial Public Class enviadorCTev300
                 ImpICMS = ImpICMS60
 
             ElseIf vCST = "81" Then
-                Dim ImpICMSOutraUF As New Norritec.CTe.Layouts.enviCTe.v300.TImpICMSOutraUF
+                Dim ImpICMSOutraUF As New Norritec.CTe.Layouts.ProcCTe.v300.TImpICMSOutraUF
                 With ImpICMSOutraUF
-                    .CST = Norritec.CTe.Layouts.enviCTe.v300.TImpICMSOutraUFCST.Item90
+                    .CST = Norritec.CTe.Layouts.ProcCTe.v300.TImpICMSOutraUFCST.Item90
                     .pRedBCOutraUF = GetNumericValue(rs.Fields.Item("U_pRedBC").Value, 2, True)
                     .vBCOutraUF = GetNumericValue(rs.Fields.Item("U_vBC").Value, 2, False)
                     .pICMSOutraUF = GetNumericValue(rs.Fields.Item("U_pICMS").Value, 2, False)
@@ -76,9 +76,9 @@ Partial Public Class enviadorCTev300
                 ImpICMS = ImpICMSOutraUF
 
             ElseIf vCST = "80" Or vCST = "90" Then
-                Dim ImpICMS90 As New Norritec.CTe.Layouts.enviCTe.v300.TImpICMS90
+                Dim ImpICMS90 As New Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS90
                 With ImpICMS90
-                    .CST = Norritec.CTe.Layouts.enviCTe.v300.TImpICMS90CST.Item90
+                    .CST = Norritec.CTe.Layouts.ProcCTe.v300.TImpICMS90CST.Item90
                     .pRedBC = GetNumericValue(rs.Fields.Item("U_pRedBC").Value, 2, True)
                     .vBC = GetNumericValue(rs.Fields.Item("U_vBC").Value, 2, False)
                     .pICMS = GetNumericValue(rs.Fields.Item("U_pICMS").Value, 2, False)
@@ -89,10 +89,10 @@ Partial Public Class enviadorCTev300
                 ImpICMS = ImpICMS90
 
             ElseIf vCST = "SN" Then
-                Dim ImpICMSSN As New Norritec.CTe.Layouts.enviCTe.v300.TImpICMSSN
+                Dim ImpICMSSN As New Norritec.CTe.Layouts.ProcCTe.v300.TImpICMSSN
                 With ImpICMSSN
-                    .CST = Norritec.CTe.Layouts.enviCTe.v300.TImpICMSSNCST.Item90
-                    .indSN = Norritec.CTe.Layouts.enviCTe.v300.TImpICMSSNIndSN.Item1
+                    .CST = Norritec.CTe.Layouts.ProcCTe.v300.TImpICMSSNCST.Item90
+                    .indSN = Norritec.CTe.Layouts.ProcCTe.v300.TImpICMSSNIndSN.Item1
                 End With
                 ImpICMS = ImpICMSSN
 
@@ -100,7 +100,7 @@ Partial Public Class enviadorCTev300
 
             ' Nothing here means the CST matched none of the cases above.
             If Not ImpICMS Is Nothing Then
-                _TCTe.infCte.imp.ICMS = New Norritec.CTe.Layouts.enviCTe.v300.TImp()
+                _TCTe.infCte.imp.ICMS = New Norritec.CTe.Layouts.ProcCTe.v300.TImp()
                 _TCTe.infCte.imp.ICMS.Item = ImpICMS
             End If
 
@@ -120,7 +120,7 @@ Partial Public Class enviadorCTev300
         ' Destination-state sharing is added only when a row exists, and only the first row is
         ' read.
         If Not rs.EoF Then
-            Dim ImpICMSUFFim As New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteImpICMSUFFim
+            Dim ImpICMSUFFim As New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteImpICMSUFFim
             With ImpICMSUFFim
                 .vBCUFFim = GetNumericValue(rs.Fields.Item("U_vBCUFFim").Value, 2, False)
                 .pICMSUFFim = GetNumericValue(rs.Fields.Item("U_pICMSUFFim").Value, 2, False)
@@ -131,7 +131,7 @@ Partial Public Class enviadorCTev300
                 .vFCPUFFim = GetNumericValue(rs.Fields.Item("U_vFCPUFFim").Value, 2, False)
 
             End With
-            _TCTe.infCte.imp.ICMSUFFim = New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteImpICMSUFFim()
+            _TCTe.infCte.imp.ICMSUFFim = New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteImpICMSUFFim()
             _TCTe.infCte.imp.ICMSUFFim = ImpICMSUFFim
         End If
 
@@ -145,12 +145,12 @@ Partial Public Class enviadorCTev300
     Private Sub LoadTipoCte(ByRef rsIde As SAPbobsCOM.Recordset)
         If rsIde.Fields.Item("U_tpCTe").Value = "0" _
         Or rsIde.Fields.Item("U_tpCTe").Value = "3" Then
-            Dim infCTeNorm As New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm()
+            Dim infCTeNorm As New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm()
             ' Service types 3 and 4 carry no infDoc, so the document check below is skipped for
             ' them.
-            If _TCTe.infCte.ide.tpServ <> Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteIdeTpServ.Item3 _
-            And _TCTe.infCte.ide.tpServ <> Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteIdeTpServ.Item4 Then
-                infCTeNorm.infDoc = New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfDoc()
+            If _TCTe.infCte.ide.tpServ <> Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteIdeTpServ.Item3 _
+            And _TCTe.infCte.ide.tpServ <> Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteIdeTpServ.Item4 Then
+                infCTeNorm.infDoc = New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfDoc()
                 Select Case rsIde.Fields.Item("U_tpDocNf").Value
                     Case "0"
                         LoadInfNFe(infCTeNorm.infDoc)
@@ -206,14 +206,14 @@ Partial Public Class enviadorCTev300
             _TCTe.infCte.Item = infCTeNorm
 
         ElseIf rsIde.Fields.Item("U_tpCTe").Value = "1" Then
-            Dim infCteComp As New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCteComp
+            Dim infCteComp As New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCteComp
             With infCteComp
                 .chCTe = GetStringValue(CStr(rsIde.Fields.Item("U_chCteComp").Value), False)
             End With
             _TCTe.infCte.Item = infCteComp
 
         ElseIf rsIde.Fields.Item("U_tpCTe").Value = "2" Then
-            Dim infCteAnu As New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCteAnu
+            Dim infCteAnu As New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCteAnu
             With infCteAnu
                 .chCte = GetStringValue(CStr(rsIde.Fields.Item("U_chCteAnu").Value), False)
                 .dEmi = GetDateValue(rsIde.Fields.Item("U_dEmiDecAnu").Value)
@@ -228,33 +228,33 @@ Partial Public Class enviadorCTev300
     ''' <summary>
     ''' xObs is sent only for a globalized document with a non-empty observation.
     ''' </summary>
-    Private Sub LoadInfGlobalizado(ByRef infCTeNorm As Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm, ObsGlob As String)
+    Private Sub LoadInfGlobalizado(ByRef infCTeNorm As Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm, ObsGlob As String)
         'Verifica CTe Globalizado -3
-        If _TCTe.infCte.ide.indGlobalizado = Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteIdeIndGlobalizado.Item1 Then
+        If _TCTe.infCte.ide.indGlobalizado = Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteIdeIndGlobalizado.Item1 Then
             'Verifica se Observação é diferente de vazio ou diferente de Nothing 
             If Not String.IsNullOrEmpty(ObsGlob) Then
-                infCTeNorm.infGlobalizado = New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfGlobalizado()
+                infCTeNorm.infGlobalizado = New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfGlobalizado()
                 infCTeNorm.infGlobalizado.xObs = ObsGlob
             End If
         End If
     End Sub
 
-    Private Sub LoadchCTeMultimodal(ByRef infCTeNorm As Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm, chCTeMM As String)
+    Private Sub LoadchCTeMultimodal(ByRef infCTeNorm As Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm, chCTeMM As String)
         'Verifica se o Tipo de Serviço é CTe Multimodal -4
-        If _TCTe.infCte.ide.tpServ = Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteIdeTpServ.Item4 Then
+        If _TCTe.infCte.ide.tpServ = Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteIdeTpServ.Item4 Then
             'Verifica se a chave de acesso do CTe atrelado ao Multimodal é diferente de vazio ou diferente de Nothing 
             If Not String.IsNullOrEmpty(chCTeMM) Then
                 ' Multimodal service always links exactly one key here, at index 0.
                 ReDim infCTeNorm.infServVinc(0)
 
-                infCTeNorm.infServVinc(0) = New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfCTeMultimodal()
+                infCTeNorm.infServVinc(0) = New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfCTeMultimodal()
 
                 infCTeNorm.infServVinc(0).chCTeMultimodal = chCTeMM
             End If
         End If
     End Sub
 
-    Private Sub LoadInfNFe(ByRef infDoc As Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfDoc)
+    Private Sub LoadInfNFe(ByRef infDoc As Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfDoc)
         Dim key As String = Controllers.QueryController.GetQuery("enviCTe.LoadInfNFe.R")
         Dim Query As String = String.Format(key, _doc.DocEntry, _doc.DocObjectCodeEx)
 
@@ -264,10 +264,10 @@ Partial Public Class enviadorCTev300
 
         ' With no rows, infDoc.Items stays Nothing, and LoadTipoCte then rejects the document.
         If Not rs.EoF Then
-            Dim mListInfNFe As New List(Of Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfDocInfNFe)
+            Dim mListInfNFe As New List(Of Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfDocInfNFe)
 
             Do While Not rs.EoF
-                Dim InfNfe As New Norritec.CTe.Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfDocInfNFe()
+                Dim InfNfe As New Norritec.CTe.Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfDocInfNFe()
                 With InfNfe
                     .chave = GetStringValue(CStr(rs.Fields.Item("U_chave").Value), False)
                     .PIN = GetStringValue(CStr(rs.Fields.Item("U_PIN").Value), False)

@@ -1,4 +1,4 @@
-Imports Norritec.CTe.Layouts.enviCTe.v300
+Imports Norritec.CTe.Layouts.ProcCTe.v300
 Imports Norritec.CTe.Controllers
 
 Namespace SEFAZInterfaces

@@ -1,6 +1,6 @@
 Imports System.Text
 Imports SAPbobsCOM
-Imports Norritec.CTe.Layouts.enviCTe.v300
+Imports Norritec.CTe.Layouts.ProcCTe.v300
 Imports Norritec.CTe.Models
 Imports Norritec.CTe.Helpers
 Imports System.Security.Cryptography.X509Certificates

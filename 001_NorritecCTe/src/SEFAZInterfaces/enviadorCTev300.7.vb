@@ -1,6 +1,6 @@
 Imports Norritec.CTe.Controllers
 Imports Norritec.CTe.Helpers
-Imports Norritec.CTe.Layouts.enviCTe.v300
+Imports Norritec.CTe.Layouts.ProcCTe.v300
 Imports Norritec.CTe.Layouts.ModalAquaviario
 Imports Norritec.CTe.Layouts.ModalRodoviario
 Imports Norritec.CTe.Layouts.ModalAereo
@@ -67,7 +67,7 @@ Namespace SEFAZInterfaces
         ''' Builds the air section; when the query returns no row, infModal is left unset and none
         ''' of the sub-loaders run.
         ''' </summary>
-        Private Sub LoadAereo(ByRef infCTeNorm As Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm)
+        Private Sub LoadAereo(ByRef infCTeNorm As Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm)
             Dim sql As String = String.Format(QueryController.GetQuery("enviCTe.LoadAereo.R"), _doc.DocEntry, _doc.DocObjectCodeEx)
 
             Dim rs As SAPbobsCOM.Recordset = _SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
@@ -106,7 +106,7 @@ Namespace SEFAZInterfaces
 
                 Dim xmlAereo As String = XmlHelper.Serialize(aereo, Encoding.UTF8)
 
-                infCTeNorm.infModal = New Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfModal
+                infCTeNorm.infModal = New Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfModal
                 With infCTeNorm.infModal
                     .versaoModal = "3.00"
                     .Any = GetXmlElement(xmlAereo)
@@ -240,7 +240,7 @@ Namespace SEFAZInterfaces
         ''' Builds the waterway section; when the query returns no row, infModal is left unset for
         ''' this mode.
         ''' </summary>
-        Private Sub LoadAquav(ByRef infCTeNorm As Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm)
+        Private Sub LoadAquav(ByRef infCTeNorm As Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm)
 
             Dim sql As String = String.Format(QueryController.GetQuery("enviCTe.LoadAquav.R"), _doc.DocEntry, _doc.DocObjectCodeEx)
 
@@ -267,7 +267,7 @@ Namespace SEFAZInterfaces
 
                 Dim xmlaquav As String = XmlHelper.Serialize(aquav, Encoding.UTF8)
 
-                infCTeNorm.infModal = New Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfModal
+                infCTeNorm.infModal = New Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfModal
                 With infCTeNorm.infModal
                     .versaoModal = "3.00"
                     .Any = GetXmlElement(xmlaquav)
@@ -315,8 +315,8 @@ Namespace SEFAZInterfaces
         ''' </summary>
         Private Sub LoadDetCont(ByRef aquav As Layouts.ModalAquaviario.aquav)
             ' SE O TIPO DO SERVIÇO FOR DIFERENTE DE 3 OU 4 SAIR DO PROC.
-            If Not (_TCTe.infCte.ide.tpServ = Layouts.enviCTe.v300.TCTeInfCteIdeTpServ.Item3 OrElse
-                _TCTe.infCte.ide.tpServ = Layouts.enviCTe.v300.TCTeInfCteIdeTpServ.Item4) Then Exit Sub
+            If Not (_TCTe.infCte.ide.tpServ = Layouts.ProcCTe.v300.TCTeInfCteIdeTpServ.Item3 OrElse
+                _TCTe.infCte.ide.tpServ = Layouts.ProcCTe.v300.TCTeInfCteIdeTpServ.Item4) Then Exit Sub
 
             Dim sql As String = String.Format(QueryController.GetQuery("enviCTe.LoadDetCont.R"), _doc.DocEntry, _doc.DocObjectCodeEx)
 

@@ -8,7 +8,7 @@ Imports SAPbobsCOM
 Namespace SEFAZInterfaces
     Partial Public Class enviadorCTev300
 
-        Private Sub LoadFerrov(ByRef infCTeNorm As Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm)
+        Private Sub LoadFerrov(ByRef infCTeNorm As Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm)
             Dim query As String
 
             query = String.Format(QueryController.GetQuery("enviCTe.LoadFerrov.R"), _doc.DocEntry, _doc.DocObjectCodeEx)
@@ -35,7 +35,7 @@ Namespace SEFAZInterfaces
                 ' rows are found.
                 LoadFerroEnv(Entidade.trafMut)
                 str = XmlHelper.Serialize(Entidade, System.Text.Encoding.UTF8)
-                infCTeNorm.infModal = New Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfModal
+                infCTeNorm.infModal = New Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfModal
                 With infCTeNorm.infModal
                     ' Matches the v300 layout used for the whole document.
                     .versaoModal = "3.00"
@@ -92,7 +92,7 @@ Namespace SEFAZInterfaces
         End Sub
 
 
-        Private Sub LoadDuto(ByRef infCTeNorm As Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm)
+        Private Sub LoadDuto(ByRef infCTeNorm As Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm)
             Dim query As String
 
             query = String.Format(QueryController.GetQuery("enviCTe.LoadDuto.R"), _doc.DocEntry, _doc.DocObjectCodeEx)
@@ -111,7 +111,7 @@ Namespace SEFAZInterfaces
 
                 str = XmlHelper.Serialize(Entidade, System.Text.Encoding.UTF8)
 
-                infCTeNorm.infModal = New Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfModal
+                infCTeNorm.infModal = New Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfModal
                 With infCTeNorm.infModal
                     .versaoModal = "3.00"
                     .Any = GetXmlElement(str)
@@ -120,7 +120,7 @@ Namespace SEFAZInterfaces
 
         End Sub
 
-        Private Sub LoadMultimodal(ByRef infCTeNorm As Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm)
+        Private Sub LoadMultimodal(ByRef infCTeNorm As Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm)
             Dim query As String
 
             query = String.Format(QueryController.GetQuery("enviCTe.LoadMultimodal.R"), _doc.DocEntry, _doc.DocObjectCodeEx)
@@ -150,7 +150,7 @@ Namespace SEFAZInterfaces
 
                 str = XmlHelper.Serialize(Entidade, System.Text.Encoding.UTF8)
 
-                infCTeNorm.infModal = New Layouts.enviCTe.v300.TCTeInfCteInfCTeNormInfModal
+                infCTeNorm.infModal = New Layouts.ProcCTe.v300.TCTeInfCteInfCTeNormInfModal
                 With infCTeNorm.infModal
                     .versaoModal = "3.00"
                     .Any = GetXmlElement(str)
@@ -259,7 +259,7 @@ Namespace SEFAZInterfaces
         Public Sub enviCTeSefaz(Optional CheckSefazReturn As Boolean = True)
             ' The licence is enforced only when tpAmb is Item1. Other environments send without
             ' it.
-            If _TCTe.infCte.ide.tpAmb = Layouts.enviCTe.v300.TAmb.Item1 Then
+            If _TCTe.infCte.ide.tpAmb = Layouts.ProcCTe.v300.TAmb.Item1 Then
                 If _Config.ChaveAddOnValida = False Then
                     Throw New Exception($"Licença chave do {My.Resources.Resources.AddonName} inválida.")
                 End If

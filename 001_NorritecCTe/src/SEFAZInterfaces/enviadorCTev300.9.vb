@@ -7,7 +7,7 @@ Imports System.Security.Cryptography.X509Certificates
 Imports System.Xml
 Imports SAPbouiCOM
 Imports System.Web.Services
-Imports Norritec.CTe.Layouts.enviCTe.v300
+Imports Norritec.CTe.Layouts.ProcCTe.v300
 Imports Norritec.CTe.Helpers
 Imports Norritec.CTe.SEFAZInterfaces
 Imports Norritec.CTe.Layouts
@@ -305,7 +305,7 @@ Partial Public Class enviadorCTev300
 
                 Dim PathSchemaModal As String = _InfoSchemaEnviCTe.Path.Replace("enviCTe_v3.00.xsd", "") & SchemaModal
 
-                Dim infCTeNorm = CType(enviCTe.CTe(0).infCte.Item, Layouts.enviCTe.v300.TCTeInfCteInfCTeNorm)
+                Dim infCTeNorm = CType(enviCTe.CTe(0).infCte.Item, Layouts.ProcCTe.v300.TCTeInfCteInfCTeNorm)
                 Dim XmlInfModal As String = infCTeNorm.infModal.Any.OuterXml
 
                 Dim schemaHelper As New SchemaHelper(XmlInfModal, "http://www.portalfiscal.inf.br/cte", PathSchemaModal)

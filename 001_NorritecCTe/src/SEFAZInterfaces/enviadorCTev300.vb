@@ -1,6 +1,6 @@
 Imports System.Net
 Imports Norritec.CTe.Controllers
-Imports Norritec.CTe.Layouts.enviCTe.v300
+Imports Norritec.CTe.Layouts.ProcCTe.v300
 Imports Norritec.CTe.Models
 
 

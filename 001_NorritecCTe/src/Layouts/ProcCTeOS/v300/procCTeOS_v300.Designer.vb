@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 Imports System.Xml.Serialization
+Imports Norritec.CTe.Layouts.enviCTeOS
 
 Namespace Layouts.ProcCTeOS.v300
 
