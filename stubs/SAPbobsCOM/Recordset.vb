@@ -1,5 +1,5 @@
 ' Stand-in for the SAP Business One DI API: Recordset runs SQL on the company database and walks
-' its rows; Fields/Field read the current row.
+' its rows; Fields/Field read (and for business objects write) the current row.
 
 Public Enum BoFieldTypes
     db_Alpha = 0
@@ -24,6 +24,12 @@ Public Enum BoFldSubTypes
     st_Link = 66
 End Enum
 
+''' <summary>Rows with a current position, as Fields reads them.</summary>
+Friend Interface IRowSource
+    ReadOnly Property Table As System.Data.DataTable
+    ReadOnly Property RowIndex As Integer
+End Interface
+
 Public Interface IRecordset
     Sub DoQuery(QueryStr As String)
     ReadOnly Property EoF As Boolean
@@ -35,7 +41,7 @@ Public Interface IRecordset
 End Interface
 
 Public Class Recordset
-    Implements IRecordset
+    Implements IRecordset, IRowSource
 
     Private _table As New System.Data.DataTable()
     Private _row As Integer
@@ -78,13 +84,13 @@ Public Class Recordset
         _row = 0
     End Sub
 
-    Friend ReadOnly Property Table As System.Data.DataTable
+    Friend ReadOnly Property Table As System.Data.DataTable Implements IRowSource.Table
         Get
             Return _table
         End Get
     End Property
 
-    Friend ReadOnly Property RowIndex As Integer
+    Friend ReadOnly Property RowIndex As Integer Implements IRowSource.RowIndex
         Get
             Return _row
         End Get
@@ -93,15 +99,23 @@ Public Class Recordset
 End Class
 
 Public Class Fields
-    Private ReadOnly _rs As Recordset
+    Private ReadOnly _rs As IRowSource
+    Private ReadOnly _prefix As String
 
-    Friend Sub New(rs As Recordset)
+    ''' <summary>With a prefix ("U_" for UserFields) only the columns whose names start with it are seen.</summary>
+    Friend Sub New(rs As IRowSource, Optional prefix As String = Nothing)
         _rs = rs
+        _prefix = prefix
     End Sub
+
+    Private Function Columns() As List(Of System.Data.DataColumn)
+        Return _rs.Table.Columns.Cast(Of System.Data.DataColumn)().
+            Where(Function(c) _prefix Is Nothing OrElse c.ColumnName.StartsWith(_prefix, StringComparison.Ordinal)).ToList()
+    End Function
 
     Public ReadOnly Property Count As Integer
         Get
-            Return _rs.Table.Columns.Count
+            Return Columns().Count
         End Get
     End Property
 
@@ -110,19 +124,21 @@ Public Class Fields
         Dim col As System.Data.DataColumn
         If TypeOf Index Is String Then
             col = _rs.Table.Columns(CStr(Index))
-            If col Is Nothing Then Throw New ArgumentException("Field not found: " & CStr(Index))
+            If col Is Nothing OrElse (_prefix IsNot Nothing AndAlso Not col.ColumnName.StartsWith(_prefix, StringComparison.OrdinalIgnoreCase)) Then
+                Throw New ArgumentException("Field not found: " & CStr(Index))
+            End If
         Else
-            col = _rs.Table.Columns(CInt(Index))
+            col = Columns()(CInt(Index))
         End If
         Return New Field(_rs, col)
     End Function
 End Class
 
 Public Class Field
-    Private ReadOnly _rs As Recordset
+    Private ReadOnly _rs As IRowSource
     Private ReadOnly _col As System.Data.DataColumn
 
-    Friend Sub New(rs As Recordset, col As System.Data.DataColumn)
+    Friend Sub New(rs As IRowSource, col As System.Data.DataColumn)
         _rs = rs
         _col = col
     End Sub
@@ -135,16 +151,31 @@ Public Class Field
 
     ''' <summary>
     ''' The current row's value. As the DI API does, a NULL comes back as the type's empty value
-    ''' (an empty string, 0, or 1899-12-30 for a date), never as DBNull.
+    ''' (an empty string, 0, or 1899-12-30 for a date), never as DBNull. Setting it changes the
+    ''' business object's row, written by its Add or Update.
     ''' </summary>
-    Public ReadOnly Property Value As Object
+    Public Property Value As Object
         Get
             Dim v As Object = Nothing
             If _rs.RowIndex < _rs.Table.Rows.Count Then v = _rs.Table.Rows(_rs.RowIndex)(_col)
             If v Is Nothing OrElse v Is DBNull.Value Then Return EmptyValue(_col.DataType)
             Return Normalize(v)
         End Get
+        Set(value As Object)
+            ' A business object that holds no row yet gets its new one.
+            If _rs.Table.Rows.Count = 0 AndAlso TypeOf _rs Is RowSet Then DirectCast(_rs, RowSet).AddRow()
+            If _rs.RowIndex >= _rs.Table.Rows.Count Then Throw New InvalidOperationException("No current row.")
+            _rs.Table.Rows(_rs.RowIndex)(_col) = ToColumn(value, _col.DataType)
+        End Set
     End Property
+
+    Friend Shared Function ToColumn(value As Object, t As Type) As Object
+        If value Is Nothing OrElse value Is DBNull.Value Then Return DBNull.Value
+        If TypeOf value Is String AndAlso t IsNot GetType(String) AndAlso CStr(value).Trim() = "" Then Return DBNull.Value
+        If t Is GetType(String) Then Return CStr(value)
+        If t Is GetType(DateTime) Then Return CDate(value)
+        Return Convert.ChangeType(value, t, Globalization.CultureInfo.InvariantCulture)
+    End Function
 
     Friend Shared Function EmptyValue(t As Type) As Object
         If t Is GetType(String) Then Return ""

@@ -220,7 +220,7 @@ Public Class CCeCreatorBySa
         Dim wIDE As CCe.__LORLEZA_CTE_IDERow
         wIDE = _CCe.__LORLEZA_CTE_IDE.Rows(0)
 
-        Dim wWSConfig As Models.WSConfigModel
+        Dim wWSConfig As Models.WSSefazModel
         wWSConfig = WSSEFAZController.GetWSSefaz("CteQRCode", wIDE.U_tpAmb, _Config.Issuer.StateSAP, wIDE.U_tpEmis)
 
         Dim wURL As String

@@ -157,7 +157,7 @@ Namespace Controllers
             Next
         End Sub
 
-        Shared Function GetFieldValue(Name As String, ByRef l) As Object
+        Shared Function GetFieldValue(Name As String, ByRef l As Object) As Object
             For i As Integer = 0 To l.UserFields.Fields.Count - 1
                 Dim field As SAPbobsCOM.Field = l.UserFields.Fields.Item(i)
                 If field.Name = "U_" & Name Then Return field.Value
@@ -846,7 +846,7 @@ Namespace Controllers
                 IdFilial = 0
             End If
 
-            Dim q As String = QueryController.GetQuery("DocumentController.GetEntidade.R", {taxOne, IdFilial, oComp.CompanyDB})
+            Dim q As String = QueryController.GetQuery("DocumentController.GetEntidade.R", taxOne, IdFilial, oComp.CompanyDB)
             rs.DoQuery(q)
 
             If Not rs.EoF Then

@@ -57,7 +57,7 @@ Public Module StringEtension
 	''' Encodes as UTF-8 with no length prefix, so this output has a different layout from Zip and
 	''' cannot be read by UnZip.
 	''' </summary>
-	Public Function GZip(ByVal xmlInput As String) As String
+	<System.Runtime.CompilerServices.Extension()> Public Function GZip(ByVal xmlInput As String) As String
 		Dim inputBytes() As Byte = System.Text.Encoding.UTF8.GetBytes(xmlInput)
 		Using Mso As MemoryStream = New MemoryStream()
 			Using Gs As GZipStream = New GZipStream(Mso, CompressionMode.Compress, True)

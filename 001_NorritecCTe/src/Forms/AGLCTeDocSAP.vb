@@ -61,7 +61,7 @@ Public Class AGLCTeDocSAP
     ''' BPLId must be set before this call, because the configuration is loaded for it. The freeze
     ''' is always released in Finally, even when loading fails.
     ''' </summary>
-    Public Sub Show(ByRef Doc As SAPbobsCOM.Documents, ByVal DocFormType As Integer, ByVal FormPai As Object, ByVal tpDcImp As String)
+    Public Overloads Sub Show(ByRef Doc As SAPbobsCOM.Documents, ByVal DocFormType As Integer, ByVal FormPai As Object, ByVal tpDcImp As String)
         Try
             Show()
             _Application = SBOApplication

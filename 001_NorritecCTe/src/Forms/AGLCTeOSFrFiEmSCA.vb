@@ -771,7 +771,7 @@ Public Class AGLCTeOSFrFiEmSCA
         If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
             Try
                 Dim lst As List(Of String) = ofd.SelectedFiles
-                For Each xml In lst
+                For Each xml As String In lst
 
 
                     Dim PathXML As String = $"{My.Computer.FileSystem.SpecialDirectories.Temp}\{Helpers.StringHelper.RemoveSpecialChars(MyBase.SBOCompany.UserName, Nothing)}-{Now.ToString("yyyy-MM-ddTHHmmss")}-GTVe.xml"

@@ -212,7 +212,7 @@ Namespace Forms
                 If Not String.IsNullOrEmpty(CST) Then
                     ' The tax table is read only when a CST was found. With an empty CST the
                     ' fields are saved as empty strings.
-                    Using t As DataTable = DocumentController.GetTaxes(_Doc.DocEntry, _Doc.DocObjectCode, _Config.NomeCampoRepresentaCreditoPresumidoINV4)
+                    Using t As System.Data.DataTable = DocumentController.GetTaxes(_Doc.DocEntry, _Doc.DocObjectCode, _Config.NomeCampoRepresentaCreditoPresumidoINV4)
                         If t.Rows.Count > 0 Then
                             ' Tax values are copied only for these CSTs. For 40, 41, 51 and SN the
                             ' five fields stay as empty strings.

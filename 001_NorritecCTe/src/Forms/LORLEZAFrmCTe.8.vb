@@ -85,7 +85,7 @@ Namespace Forms
                 Dim sVL_REM_ICMSUFDEST As String = ""
                 Dim bTemImp As Boolean = False
 
-                Using Dt As DataTable = DocumentController.GetTax_ICMS_UFDEST(_Doc.DocEntry, _Doc.DocObjectCode)
+                Using Dt As System.Data.DataTable = DocumentController.GetTax_ICMS_UFDEST(_Doc.DocEntry, _Doc.DocObjectCode)
 
                     If Dt IsNot Nothing AndAlso Dt.Rows.Count > 0 Then
 

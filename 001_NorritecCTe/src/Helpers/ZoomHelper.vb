@@ -29,7 +29,7 @@ Public Class ZoomHelper
     ''' row is picked in this showing. The caller's table is kept by reference and is never filtered
     ''' in place.
     ''' </summary>
-    Public Sub Show(ByRef dt As System.Data.DataTable, ByVal ColIndexSelectedItem As Integer)
+    Public Sub Show(ByRef dt As System.Data.DataTable, Optional ByVal ColIndexSelectedItem As Integer = 0)
         MyBase.Show()
         _Application = SBOApplication
         _Dt = dt

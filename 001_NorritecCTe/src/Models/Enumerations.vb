@@ -55,6 +55,13 @@ Namespace Models
         ''' </summary>
         ''' <remarks>9</remarks>
         ExternalWithoutAccessKey = 9
+        ' The last SEFAZ status codes (cStat) that lock a CT-e against edits, as the forms compare them.
+        Autorizado = 100
+        Cancelado = 101
+        Inutilizado = 102
+        Autorizando = 134
+        Cancelando = 135
+        Protocolado = 136
     End Enum
 
     ''' <summary>
@@ -79,6 +86,7 @@ Namespace Models
         Vs200 = 0
         Vs300 = 1
         Vs400 = 2
+        v200 = Vs200
     End Enum
 
     ''' <summary>

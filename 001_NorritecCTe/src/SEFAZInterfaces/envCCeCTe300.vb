@@ -164,7 +164,7 @@ Public Class envCCeCTe300
         Dim _WsSefaz As CTe.WS.RecepcaoEvento.CteRecepcaoEvento
         ' tpAmb.ToString gives "Item1", and dropping "Item" leaves "1". The 35th character of the
         ' access key is also passed to select the endpoint.
-        Dim _ws As CTeWsModel = CTe.Controllers.WSSEFAZController.GetWSSefaz("CteRecepcaoEvento", _TEvento.infEvento.tpAmb.ToString.Replace("Item", ""), _Config.Issuer.StateSAP, Mid(_TEvento.infEvento.chCTe, 35, 1))
+        Dim _ws As Models.WSSefazModel = CTe.Controllers.WSSEFAZController.GetWSSefaz("CteRecepcaoEvento", _TEvento.infEvento.tpAmb.ToString.Replace("Item", ""), _Config.Issuer.StateSAP, Mid(_TEvento.infEvento.chCTe, 35, 1))
 
         'Define a URL do Serviço
         Dim _urlSefaz As String = _ws.URL

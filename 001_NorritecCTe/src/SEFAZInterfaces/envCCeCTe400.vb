@@ -171,7 +171,7 @@ Public Class envCCeCTe400
         Dim _WsSefaz As CTe.WS.CTeRecepcaoEventoV4.CTeRecepcaoEventoV4
         ' tpAmb.ToString gives "Item1", and dropping "Item" leaves "1". The 35th character of the
         ' access key is also passed to select the endpoint.
-        Dim _ws As CTeWsModel = CTe.Controllers.WSSEFAZController.GetWSSefaz("CTeRecepcaoEventoV4", _TEvento.infEvento.tpAmb.ToString.Replace("Item", ""), _Config.Issuer.StateSAP, Mid(_TEvento.infEvento.chCTe, 35, 1))
+        Dim _ws As Models.WSSefazModel = CTe.Controllers.WSSEFAZController.GetWSSefaz("CTeRecepcaoEventoV4", _TEvento.infEvento.tpAmb.ToString.Replace("Item", ""), _Config.Issuer.StateSAP, Mid(_TEvento.infEvento.chCTe, 35, 1))
 
         'Define a URL do Serviço
         Dim _urlSefaz As String = _ws.URL

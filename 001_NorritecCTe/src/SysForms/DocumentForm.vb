@@ -5,9 +5,9 @@ Namespace SysForms
     Public Class DocumentForm
 
         Private WithEvents _SBOApplication As SAPbouiCOM.Application
-        Private _SBOCompany As Company
+        Private _SBOCompany As SAPbobsCOM.Company
 
-        Public Sub New(ByVal app As SAPbouiCOM.Application, ByVal conn As Company)
+        Public Sub New(ByVal app As SAPbouiCOM.Application, ByVal conn As SAPbobsCOM.Company)
             _SBOApplication = app
             _SBOCompany = conn
         End Sub

@@ -427,7 +427,7 @@ Namespace Entities.Crud.Interface
             Public Key As Boolean
 
 
-            Public Sub New(f As String, t As Type, k As Boolean)
+            Public Sub New(f As String, t As Type, Optional k As Boolean = False)
 
                 Me.Field = f
                 Me.ObjType = t

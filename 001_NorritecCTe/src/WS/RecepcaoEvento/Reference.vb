@@ -1,0 +1,56 @@
+' SOAP 1.2 client of SEFAZ's CteRecepcaoEvento web service (its generated Reference.vb part was missing).
+Imports System.ComponentModel
+Imports System.Web.Services
+Imports System.Web.Services.Protocols
+Imports System.Xml.Serialization
+
+Namespace WS.RecepcaoEvento
+
+    ''' <summary>
+    ''' Sends the signed XML element as cteDadosMsg and returns the SEFAZ return element.
+    ''' </summary>
+    <WebServiceBinding(Name:="CteRecepcaoEventoSoap12", [Namespace]:="http://www.portalfiscal.inf.br/cte/wsdl/CteRecepcaoEvento")>
+    Partial Public Class CteRecepcaoEvento
+        Inherits SoapHttpClientProtocol
+
+        Public cteCabecMsgValue As cteCabecMsg
+
+        Public Sub New()
+            Me.SoapVersion = SoapProtocolVersion.Soap12
+        End Sub
+
+        <SoapHeader("cteCabecMsgValue")>
+        <SoapDocumentMethod("http://www.portalfiscal.inf.br/cte/wsdl/CteRecepcaoEvento/cteRecepcaoEvento", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Bare)>
+        Public Function cteRecepcaoEvento(<XmlElement([Namespace]:="http://www.portalfiscal.inf.br/cte/wsdl/CteRecepcaoEvento")> ByVal cteDadosMsg As System.Xml.XmlNode) As <XmlElement([Namespace]:="http://www.portalfiscal.inf.br/cte/wsdl/CteRecepcaoEvento")> System.Xml.XmlNode
+            Dim results() As Object = Me.Invoke("cteRecepcaoEvento", New Object() {cteDadosMsg})
+            Return CType(results(0), System.Xml.XmlNode)
+        End Function
+    End Class
+
+    ''' <summary>The SOAP header of the 3.00 services: the state code and the layout version.</summary>
+    <XmlType([Namespace]:="http://www.portalfiscal.inf.br/cte/wsdl/CteRecepcaoEvento"), XmlRoot([Namespace]:="http://www.portalfiscal.inf.br/cte/wsdl/CteRecepcaoEvento", IsNullable:=False)>
+    Public Class cteCabecMsg
+        Inherits SoapHeader
+        Public cUF As String
+        Public versaoDados As String
+    End Class
+
+    Public Class cteRecepcaoEventoCompletedEventArgs
+        Inherits AsyncCompletedEventArgs
+
+        Private ReadOnly _results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            _results = results
+        End Sub
+
+        Public ReadOnly Property Result() As System.Xml.XmlNode
+            Get
+                Me.RaiseExceptionIfNecessary()
+                Return CType(_results(0), System.Xml.XmlNode)
+            End Get
+        End Property
+    End Class
+
+End Namespace
