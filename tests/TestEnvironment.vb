@@ -1,3 +1,5 @@
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' What the client's machine has before the add-on starts: the HANA client folder (HDBADONET) points
 ''' at the provider stand-in that the build copies beside the tests.

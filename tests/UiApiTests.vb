@@ -5,6 +5,7 @@ Imports Xunit
 Public Class UiApiTests
 
     Private Shared _documentForm As Norritec.CTe.SysForms.DocumentForm
+    Private Shared _client As SAPbouiCOM.Application
 
     ''' <summary>The client with the add-on's handler of marketing documents, as CompleteInitialize sets it up after activation;
     ''' the company has three A/R invoices of this test's own: a CT-e (model 57), a CT-e OS (67) and an NF-e (55).</summary>
@@ -15,7 +16,10 @@ Public Class UiApiTests
         SAPbobsCOM.CompanyDatabase.Execute("INSERT INTO ""OINV"" (""DocEntry"", ""DocNum"", ""ObjType"", ""Model"", ""SeqCode"", ""CANCELED"") VALUES " &
                                            "(9101, 9101, '13', 9157, 1, 'N'), (9102, 9102, '13', 9155, 1, 'N'), (9103, 9103, '13', 9167, 1, 'N')")
         Dim app = ApplicationAdapter.GetApplication()
-        If _documentForm Is Nothing Then _documentForm = New Norritec.CTe.SysForms.DocumentForm(app, ApplicationAdapter.GetCompany())
+        If app IsNot _client Then
+            _documentForm = New Norritec.CTe.SysForms.DocumentForm(app, ApplicationAdapter.GetCompany())
+            _client = app
+        End If
         Return app
     End Function
 

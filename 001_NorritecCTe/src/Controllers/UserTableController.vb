@@ -89,7 +89,7 @@ Public Class UserTableController
         Catch e As Exception
             Throw e
         Finally
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(UserTables)
+            If System.Runtime.InteropServices.Marshal.IsComObject(UserTables) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(UserTables)
             UserTables = Nothing
             GC.Collect()
             GC.WaitForPendingFinalizers()
