@@ -1,5 +1,7 @@
 Imports ToSleepFramework
+Imports Norritec.CTe.Controllers
 Imports Norritec.CTe.Helpers
+Imports B1.Forms.Adapters
 Imports Xunit
 
 ''' <summary>
@@ -73,6 +75,67 @@ Public Class DiApiTests
         Assert.Equal(3550308, dt.Rows(1)("Code"))
         Assert.Equal("RJ", dt.Rows(1)("UF"))
         Assert.True(rs.EoF)
+    End Sub
+
+    ' Job 2: a version step adds a field only when it is missing, so a step run again never fails.
+    ' The definition is the add-on's own (Create_Fields_OCRY).
+    <Fact>
+    Public Sub UserFieldsMDHelper_AddsAFieldOnlyWhenMissing()
+        Dim c = ApplicationAdapter.GetCompany()
+        For i = 1 To 2
+            Dim f As SAPbobsCOM.UserFieldsMD = c.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
+            f.TableName = "OCRY"
+            f.Name = "LORLEZA_BACEN"
+            f.Description = "Código BACEN"
+            f.Type = SAPbobsCOM.BoFieldTypes.db_Alpha
+            f.EditSize = 4
+            f.Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
+            Assert.Equal(0, UserFieldsMDHelper.AddIfNotExists(f))
+        Next
+        Assert.NotEqual(-1, UserTableController.GetFieldID(c, "OCRY", "LORLEZA_BACEN"))
+        Dim rs As SAPbobsCOM.Recordset = c.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
+        rs.DoQuery("SELECT character_maximum_length FROM information_schema.columns WHERE table_name = 'OCRY' AND column_name = 'U_LORLEZA_BACEN'")
+        Assert.Equal(1, rs.RecordCount)
+        Assert.Equal(4, CInt(rs.Fields.Item(0).Value))
+    End Sub
+
+    ' The add-on's rows of "@" tables: UserTableController finds the table with or without "@",
+    ' writes a field with or without "U_", and a second Add of the same Code fails with the
+    ' company's error text, as the callers that check Add's result expect.
+    <Fact>
+    Public Sub UserTableController_WritesAndReadsUserTableRows()
+        Dim c = ApplicationAdapter.GetCompany()
+        Dim md As SAPbobsCOM.UserTablesMD = c.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserTables)
+        If Not md.GetByKey("LORLEZA_DITEST") Then
+            md.TableName = "LORLEZA_DITEST"
+            md.TableDescription = "DI API test"
+            Assert.Equal(0, md.Add())
+        End If
+        Dim f As SAPbobsCOM.UserFieldsMD = c.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
+        f.TableName = "LORLEZA_DITEST"
+        f.Name = "Status"
+        f.Description = "Status"
+        f.Type = SAPbobsCOM.BoFieldTypes.db_Alpha
+        f.EditSize = 10
+        UserFieldsMDHelper.AddIfNotExists(f)
+
+        Dim code = CStr(UserTableController.GetMaxCode("@LORLEZA_DITEST") + 1)
+        Dim tb = UserTableController.GetUserTable("@LORLEZA_DITEST")
+        UserTableController.SetValueField("Status", "OK", tb)
+        tb.Code = code
+        tb.Name = code
+        Assert.Equal(0, tb.Add())
+
+        Dim read = UserTableController.GetUserTable("LORLEZA_DITEST")
+        Assert.True(read.GetByKey(code))
+        Assert.Equal("OK", UserTableController.GetValueField("U_Status", read))
+        Assert.Equal(CInt(code), UserTableController.GetMaxCode("@LORLEZA_DITEST"))
+
+        Dim again = UserTableController.GetUserTable("LORLEZA_DITEST")
+        again.Code = code
+        again.Name = code
+        Assert.NotEqual(0, again.Add())
+        Assert.NotEmpty(c.GetLastErrorDescription())
     End Sub
 
 End Class

@@ -8,13 +8,14 @@ CREATE TABLE IF NOT EXISTS "OADM" ("CompnyName" varchar(100), "TaxIdNum" varchar
 CREATE TABLE IF NOT EXISTS "OBPL" ("BPLId" integer PRIMARY KEY, "BPLName" varchar(100));
 CREATE TABLE IF NOT EXISTS "OCRY" ("Code" varchar(3) PRIMARY KEY, "Name" varchar(100));
 CREATE TABLE IF NOT EXISTS "OITM" ("ItemCode" varchar(50) PRIMARY KEY, "ItemName" varchar(200));
+CREATE TABLE IF NOT EXISTS "NNM1" ("ObjectCode" varchar(20), "Series" integer, "SeriesName" varchar(8), PRIMARY KEY ("ObjectCode", "Series"));
 
 -- User tables, user fields and their valid values (UserTablesMD, UserFieldsMD).
-CREATE TABLE IF NOT EXISTS "OUTB" ("TableName" varchar(20) PRIMARY KEY, "Descr" varchar(30), "TblNum" integer, "ObjectType" varchar(1));
-CREATE TABLE IF NOT EXISTS "CUFD" ("TableID" varchar(20), "FieldID" integer, "AliasID" varchar(50), "Descr" varchar(80),
+CREATE TABLE IF NOT EXISTS "OUTB" ("TableName" varchar(50) PRIMARY KEY, "Descr" varchar(100), "TblNum" integer, "ObjectType" varchar(1));
+CREATE TABLE IF NOT EXISTS "CUFD" ("TableID" varchar(50), "FieldID" integer, "AliasID" varchar(50), "Descr" varchar(254),
     "TypeID" varchar(1), "EditType" varchar(1), "SizeID" integer, "EditSize" integer, "Dflt" varchar(254), "NotNull" varchar(1),
     PRIMARY KEY ("TableID", "FieldID"));
-CREATE TABLE IF NOT EXISTS "UFD1" ("TableID" varchar(20), "FieldID" integer, "IndexID" integer, "FldValue" varchar(254), "Descr" varchar(254),
+CREATE TABLE IF NOT EXISTS "UFD1" ("TableID" varchar(50), "FieldID" integer, "IndexID" integer, "FldValue" varchar(254), "Descr" varchar(254),
     PRIMARY KEY ("TableID", "FieldID", "IndexID"));
 
 -- Users, formatted searches, user queries and their categories.
