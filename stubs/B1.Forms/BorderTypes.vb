@@ -1,14 +1,12 @@
-' Replacement for the B1.Forms form library: the border names the form designers use, numbered as SAP's form border styles.
+' Replacement for the B1.Forms form library: the border names the form designers use, numbered as SAP's form border styles (0 sizable, 4 fixed).
 Namespace B1.Forms
 
     Public Enum BorderTypeEnum
-        Sizable = 0
         Fixed = 4
     End Enum
 
     Public Enum FormBorderStyle
         MaxSize = 0
-        Fixed = 4
     End Enum
 
     Public NotInheritable Class Constants
@@ -16,7 +14,6 @@ Namespace B1.Forms
         End Sub
 
         Public Enum BorderType
-            Sizable = 0
             Fixed = 4
         End Enum
     End Class
@@ -26,7 +23,6 @@ Namespace B1.Forms
         End Sub
 
         Public Enum BorderType
-            bt_Sizable = 0
             bt_Single = 4
         End Enum
     End Class

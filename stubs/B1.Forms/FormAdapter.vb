@@ -8,7 +8,6 @@ Namespace B1.Forms.Adapters
 
         ''' <summary>Border names the designers use; the numbers are SAP's form border styles.</summary>
         Public Enum Border
-            Sizable = 0
             DialogBox = 4
         End Enum
 

@@ -12,7 +12,6 @@ Namespace B1.Forms.Adapters
         Private ReadOnly _link As New ItemLink(Me, SAPbouiCOM.BoFormItemTypes.it_BUTTON)
 
         Public Event et_CLICK As ItemEventHandler
-        Public Event et_ITEM_PRESSED As ItemEventHandler
 
         Public Property AffectsFormMode As Boolean = True
         Public Property ButtonType As SAPbouiCOM.BoButtonTypes
@@ -98,11 +97,7 @@ Namespace B1.Forms.Adapters
         End Sub
 
         Private Sub RaiseItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Implements IItemAdapter.RaiseItemEvent
-            If Not [WithEvents] Then Return
-            Select Case pVal.EventType
-                Case SAPbouiCOM.BoEventTypes.et_CLICK : RaiseEvent et_CLICK(FormUID, pVal, BubbleEvent)
-                Case SAPbouiCOM.BoEventTypes.et_ITEM_PRESSED : RaiseEvent et_ITEM_PRESSED(FormUID, pVal, BubbleEvent)
-            End Select
+            If [WithEvents] AndAlso pVal.EventType = SAPbouiCOM.BoEventTypes.et_CLICK Then RaiseEvent et_CLICK(FormUID, pVal, BubbleEvent)
         End Sub
 
         ''' <summary>A click on the window is a click on the SAP item.</summary>
@@ -210,7 +205,6 @@ Namespace B1.Forms.Adapters
 
         Private ReadOnly _link As New ItemLink(Me, SAPbouiCOM.BoFormItemTypes.it_EDIT)
 
-        Public Event et_CLICK As ItemEventHandler
         Public Event et_KEY_DOWN As ItemEventHandler
 
         Private _active As Boolean
@@ -329,11 +323,7 @@ Namespace B1.Forms.Adapters
         End Sub
 
         Private Sub RaiseItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Implements IItemAdapter.RaiseItemEvent
-            If Not [WithEvents] Then Return
-            Select Case pVal.EventType
-                Case SAPbouiCOM.BoEventTypes.et_CLICK : RaiseEvent et_CLICK(FormUID, pVal, BubbleEvent)
-                Case SAPbouiCOM.BoEventTypes.et_KEY_DOWN : RaiseEvent et_KEY_DOWN(FormUID, pVal, BubbleEvent)
-            End Select
+            If [WithEvents] AndAlso pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Then RaiseEvent et_KEY_DOWN(FormUID, pVal, BubbleEvent)
         End Sub
     End Class
 
@@ -344,7 +334,6 @@ Namespace B1.Forms.Adapters
 
         Private ReadOnly _link As New ItemLink(Me, SAPbouiCOM.BoFormItemTypes.it_COMBO_BOX)
 
-        Public Event et_CLICK As ItemEventHandler
         Public Event et_COMBO_SELECT As ItemEventHandler
 
         Private _active As Boolean
@@ -447,11 +436,7 @@ Namespace B1.Forms.Adapters
         End Sub
 
         Private Sub RaiseItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Implements IItemAdapter.RaiseItemEvent
-            If Not [WithEvents] Then Return
-            Select Case pVal.EventType
-                Case SAPbouiCOM.BoEventTypes.et_CLICK : RaiseEvent et_CLICK(FormUID, pVal, BubbleEvent)
-                Case SAPbouiCOM.BoEventTypes.et_COMBO_SELECT : RaiseEvent et_COMBO_SELECT(FormUID, pVal, BubbleEvent)
-            End Select
+            If [WithEvents] AndAlso pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then RaiseEvent et_COMBO_SELECT(FormUID, pVal, BubbleEvent)
         End Sub
     End Class
 
@@ -461,7 +446,6 @@ Namespace B1.Forms.Adapters
 
         Private ReadOnly _link As New ItemLink(Me, SAPbouiCOM.BoFormItemTypes.it_CHECK_BOX)
 
-        Public Event et_CLICK As ItemEventHandler
         Public Event et_ITEM_PRESSED As ItemEventHandler
 
         Public Property AffectsFormMode As Boolean = True
@@ -563,11 +547,7 @@ Namespace B1.Forms.Adapters
         End Sub
 
         Private Sub RaiseItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Implements IItemAdapter.RaiseItemEvent
-            If Not [WithEvents] Then Return
-            Select Case pVal.EventType
-                Case SAPbouiCOM.BoEventTypes.et_CLICK : RaiseEvent et_CLICK(FormUID, pVal, BubbleEvent)
-                Case SAPbouiCOM.BoEventTypes.et_ITEM_PRESSED : RaiseEvent et_ITEM_PRESSED(FormUID, pVal, BubbleEvent)
-            End Select
+            If [WithEvents] AndAlso pVal.EventType = SAPbouiCOM.BoEventTypes.et_ITEM_PRESSED Then RaiseEvent et_ITEM_PRESSED(FormUID, pVal, BubbleEvent)
         End Sub
     End Class
 

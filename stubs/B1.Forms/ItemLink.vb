@@ -95,12 +95,6 @@ Namespace B1.Forms.Adapters
             If Not exists Then sources.Add(uid, type, length)
             dataBind.SetBound(True, "", uid)
         End Sub
-
-        ''' <summary>Raises an item event on the adapter only when the designer asked for its events.</summary>
-        Friend Function WantsEvents() As Boolean
-            Dim a As Object = _control
-            Return a.WithEvents
-        End Function
     End Class
 
     ''' <summary>The layout of a form adapter as XML: the form and one item element per control adapter (a folder tab per tab page).</summary>

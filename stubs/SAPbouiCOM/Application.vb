@@ -120,8 +120,12 @@ Partial Public Class Application
         Return IO.File.Exists(FileName)
     End Function
 
+    ''' <summary>Files the browser user uploads next, in order (a test's own call fills it); when empty the user uploads nothing.</summary>
+    Friend ReadOnly BrowserFiles As New Queue(Of String)
+
     Public Function GetFileFromBrowser() As String
         If ClientType <> BoClientType.ct_Browser Then Throw New InvalidOperationException("GetFileFromBrowser is only available in the browser client.")
+        If BrowserFiles.Count > 0 Then Return BrowserFiles.Dequeue()
         Return ""
     End Function
 

@@ -152,6 +152,8 @@ Partial Public Class ValidValue
 
     Public ReadOnly Property Value As String Implements IValidValue.Value
     Public ReadOnly Property Description As String Implements IValidValue.Description
+    ''' <summary>Listed from the user field the combo is bound to.</summary>
+    Friend Property FromField As Boolean
 
     Friend Sub New(v As String, d As String)
         Value = v
@@ -166,6 +168,8 @@ Partial Public Class ValidValues
 
     Public Function Add(Value As String, Description As String) As ValidValue
         Value = If(Value, "")
+        ' A value listed from the bound user field gives way to the add-on's own entry.
+        List.RemoveAll(Function(x) x.Value = Value AndAlso x.FromField)
         If List.Any(Function(x) x.Value = Value) Then Throw New ArgumentException("Valid value already exists: " & Value)
         Dim vv As New ValidValue(Value, If(Description, ""))
         List.Add(vv)

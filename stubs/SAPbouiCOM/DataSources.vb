@@ -261,8 +261,10 @@ Partial Public Class DataTable
         Columns = New DataColumns(Me)
     End Sub
 
+    ''' <summary>As in the client, a query without rows leaves one empty row.</summary>
     Public Sub ExecuteQuery(QueryStr As String)
         Table = SAPbobsCOM.CompanyDatabase.Query(QueryStr)
+        If Table.Rows.Count = 0 Then Table.Rows.Add(Table.NewRow())
     End Sub
 
     Public Sub Clear()

@@ -320,6 +320,14 @@ Partial Public Class DataBind
                 _item.Form.DataSources.UserDataSources.Item([Alias])
             Else
                 _item.Form.DataSources.DBDataSources.Item(TableName).Fields.Item([Alias])
+                ' A combo bound to a user field lists the field's valid values, as in the client.
+                Dim combo = TryCast(_item.Specific, ComboBox)
+                If combo IsNot Nothing AndAlso combo.ValidValues.Count = 0 AndAlso [Alias].StartsWith("U_") Then
+                    For Each r As System.Data.DataRow In SAPbobsCOM.CompanyDatabase.Query("SELECT v.""FldValue"", v.""Descr"" FROM ""UFD1"" v JOIN ""CUFD"" f ON f.""TableID"" = v.""TableID"" AND f.""FieldID"" = v.""FieldID"" " &
+                                                                                           "WHERE f.""TableID"" = @p0 AND f.""AliasID"" = @p1 ORDER BY v.""IndexID""", TableName, [Alias].Substring(2)).Rows
+                        combo.ValidValues.Add(CStr(r(0)), Convert.ToString(r(1))).FromField = True
+                    Next
+                End If
             End If
         End If
         _Bound = Bound
