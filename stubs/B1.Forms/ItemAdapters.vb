@@ -198,23 +198,24 @@ Namespace B1.Forms.Adapters
         End Sub
     End Class
 
-    ''' <summary>An edit field; Value and String are the SAP item's once the form is shown, the text box's before.</summary>
-    Public Class EditTextAdapter
+    ''' <summary>What the edit and combo adapters share: both are text boxes in the designers, with the same SAP designer properties.</summary>
+    Public MustInherit Class TextItemAdapter
         Inherits TextBox
-        Implements IItemAdapter
 
-        Private ReadOnly _link As New ItemLink(Me, SAPbouiCOM.BoFormItemTypes.it_EDIT)
+        Friend ReadOnly _link As ItemLink
 
-        Public Event et_KEY_DOWN As ItemEventHandler
+        Protected Sub New(itemType As SAPbouiCOM.BoFormItemTypes)
+            _link = New ItemLink(Me, itemType)
+        End Sub
 
-        Private _active As Boolean
+        Friend _active As Boolean
         Public Property Active As Boolean
             Get
-                Return If(SBOForm Is Nothing, _active, SBOEditText.Active)
+                Return If(SBOForm Is Nothing, _active, SBOItem.Specific.Active)
             End Get
             Set(value As Boolean)
                 _active = value
-                If SBOForm IsNot Nothing Then SBOEditText.Active = value
+                If SBOForm IsNot Nothing Then SBOItem.Specific.Active = value
             End Set
         End Property
         Public Property AffectsFormMode As Boolean = True
@@ -269,6 +270,19 @@ Namespace B1.Forms.Adapters
                 Return _link.Item
             End Get
         End Property
+    End Class
+
+    ''' <summary>An edit field; Value and String are the SAP item's once the form is shown, the text box's before.</summary>
+    Public Class EditTextAdapter
+        Inherits TextItemAdapter
+        Implements IItemAdapter
+
+        Public Sub New()
+            MyBase.New(SAPbouiCOM.BoFormItemTypes.it_EDIT)
+        End Sub
+
+        Public Event et_KEY_DOWN As ItemEventHandler
+
         Public ReadOnly Property SBOEditText As SAPbouiCOM.EditText
             Get
                 Return CType(SBOItem.Specific, SAPbouiCOM.EditText)
@@ -329,75 +343,15 @@ Namespace B1.Forms.Adapters
 
     ''' <summary>A combo box (a text box in the designers); its value and valid values are the SAP item's.</summary>
     Public Class ComboBoxAdapter
-        Inherits TextBox
+        Inherits TextItemAdapter
         Implements IItemAdapter
 
-        Private ReadOnly _link As New ItemLink(Me, SAPbouiCOM.BoFormItemTypes.it_COMBO_BOX)
+        Public Sub New()
+            MyBase.New(SAPbouiCOM.BoFormItemTypes.it_COMBO_BOX)
+        End Sub
 
         Public Event et_COMBO_SELECT As ItemEventHandler
 
-        Private _active As Boolean
-        Public Property Active As Boolean
-            Get
-                Return If(SBOForm Is Nothing, _active, SBOComboBox.Active)
-            End Get
-            Set(value As Boolean)
-                _active = value
-                If SBOForm IsNot Nothing Then SBOComboBox.Active = value
-            End Set
-        End Property
-        Public Property AffectsFormMode As Boolean = True
-        Public Shadows Property BackColor As Integer = -1
-        Public Property DataSourceTableName As String
-        Public Property DataSourceUID As String
-        Public Property Description As String = ""
-        Public Property DisplayDesc As Boolean
-        Public Property FontSize As Integer = -1
-        Public Property FromPane As Integer
-        Public Property ToPane As Integer
-        Public Property LenDataSource As Integer
-        Public Property LinkTo As String = ""
-        Public Property QuebraAutomaticaLinha As Boolean
-        Public Property RightJustified As Boolean
-        Public Shadows Property ScrollBars As SAPbouiCOM.BoScrollBars
-        Public Property ShowSearchIconOnGotFocus As Boolean
-        Public Property SuppressZeros As Boolean
-        Public Property TabOrder As UShort
-        Public Property TextStyle As SAPbouiCOM.BoTextStyle
-        Public Property TypeDataSource As SAPbouiCOM.BoDataType = SAPbouiCOM.BoDataType.dt_SHORT_TEXT
-        Public Property [WithEvents] As Boolean = True
-
-        Public ReadOnly Property UniqueID As String
-            Get
-                Return Name
-            End Get
-        End Property
-        Public Shadows Property Visible As Boolean
-            Get
-                Return _link.Visible
-            End Get
-            Set(value As Boolean)
-                _link.Visible = value
-            End Set
-        End Property
-        Public Shadows Property Enabled As Boolean
-            Get
-                Return _link.Enabled
-            End Get
-            Set(value As Boolean)
-                _link.Enabled = value
-            End Set
-        End Property
-        Public ReadOnly Property SBOForm As SAPbouiCOM.Form
-            Get
-                Return If(_link Is Nothing, Nothing, _link.Form)
-            End Get
-        End Property
-        Public ReadOnly Property SBOItem As SAPbouiCOM.Item
-            Get
-                Return _link.Item
-            End Get
-        End Property
         Public ReadOnly Property SBOComboBox As SAPbouiCOM.ComboBox
             Get
                 Return CType(SBOItem.Specific, SAPbouiCOM.ComboBox)
