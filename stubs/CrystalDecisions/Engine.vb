@@ -192,7 +192,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Dim page = builder.AddPage(UglyToad.PdfPig.Content.PageSize.A4)
             Dim y = 800.0R
             For Each line In Lines()
-                Dim text = New String(line.Select(Function(ch) If(AscW(ch) >= 32 AndAlso AscW(ch) < 256, ch, "?"c)).ToArray())
+                ' The standard font has no accented letters: they are written without their accents.
+                Dim plain = line.Normalize(System.Text.NormalizationForm.FormD).Where(Function(ch) Globalization.CharUnicodeInfo.GetUnicodeCategory(ch) <> Globalization.UnicodeCategory.NonSpacingMark)
+                Dim text = New String(plain.Select(Function(ch) If(AscW(ch) >= 32 AndAlso AscW(ch) < 127, ch, "?"c)).ToArray())
                 For start = 0 To Math.Max(text.Length - 1, 0) Step 110
                     If y < 40 Then
                         page = builder.AddPage(UglyToad.PdfPig.Content.PageSize.A4)

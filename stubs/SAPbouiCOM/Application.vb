@@ -117,8 +117,12 @@ Partial Public Class Application
     ''' <summary>The browser client only; this client is a desktop client, which has no browser to send to.</summary>
     Public Function SendFileToBrowser(FileName As String) As Boolean
         If ClientType <> BoClientType.ct_Browser Then Throw New InvalidOperationException("SendFileToBrowser is only available in the browser client.")
+        SentToBrowser.Add(FileName)
         Return IO.File.Exists(FileName)
     End Function
+
+    ''' <summary>Files sent to the browser user, in order.</summary>
+    Friend ReadOnly SentToBrowser As New List(Of String)
 
     ''' <summary>Files the browser user uploads next, in order (a test's own call fills it); when empty the user uploads nothing.</summary>
     Friend ReadOnly BrowserFiles As New Queue(Of String)

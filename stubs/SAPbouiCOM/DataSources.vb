@@ -76,8 +76,9 @@ Partial Public Class DBDataSource
         Return _rows(RecordNumber)(ColumnIndex(Index))
     End Function
 
+    ''' <summary>An empty value of a number field is stored as 0, as in the client.</summary>
     Public Sub SetValue(Index As Object, RecordNumber As Integer, NewVal As String)
-        _rows(RecordNumber)(ColumnIndex(Index)) = If(NewVal, "")
+        _rows(RecordNumber)(ColumnIndex(Index)) = If(String.IsNullOrEmpty(NewVal), BlankValue(Index), NewVal)
     End Sub
 
     ''' <summary>Inserts a blank record before the given position (at the end when it is the size): numbers 0, the rest empty.</summary>

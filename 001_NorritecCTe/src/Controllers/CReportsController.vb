@@ -102,7 +102,7 @@ Namespace Controllers
             Dim CrystalReportVersions As New List(Of String)
             For Each File In Files
                 Try
-                    Dim FileSplit() As String = File.Split("\")
+                    Dim FileSplit() As String = File.Split(IO.Path.DirectorySeparatorChar)
                     ' Takes the part of the parent folder name before the first underscore, e.g.
                     ' "13.0.3500.0__692fbea5521e1304" gives "13.0.3500.0". Entries that fail here
                     ' are skipped silently.
@@ -122,7 +122,7 @@ Namespace Controllers
             ' A version found in both scans is added twice, so the list can hold duplicates.
             For Each File In Files10
                 Try
-                    Dim FileSplit() As String = File.Split("\")
+                    Dim FileSplit() As String = File.Split(IO.Path.DirectorySeparatorChar)
                     Dim VersionStringReportVersion_Theorical = FileSplit(FileSplit.Length - 2).Split("_")(0)
 
                     If IsNumeric(VersionStringReportVersion_Theorical) Then

@@ -251,9 +251,9 @@ Namespace Forms
 #End Region
 
 
-        Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
+        Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
 
-            If FormUID = MyBase.SBOForm.UniqueID Then
+            If MyBase.SBOForm IsNot Nothing AndAlso FormUID = MyBase.SBOForm.UniqueID Then
                 If pVal.BeforeAction Then
                     If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                         If pVal.ItemUID = Me.txtKey.UniqueID Then

@@ -86,7 +86,7 @@ Partial Public Class LORLEZAProxy
         Return _Result
     End Function
 
-    Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
+    Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _SBOApp.ItemEvent
         Try
             If FormUID = MyBase.SBOForm.UniqueID Then
                 If pVal.BeforeAction Then
@@ -141,7 +141,6 @@ Partial Public Class LORLEZAProxy
 
         If Not String.IsNullOrEmpty(pass) Then
 
-            pass = New PasswordHelper(PasswordHelper.enKeyType.PassBD).Crypt(pass)
         Else
             ' An empty password is stored as the "#NULO#" marker, which is encrypted like any
             ' other value.

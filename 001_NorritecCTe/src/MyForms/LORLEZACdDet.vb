@@ -166,7 +166,7 @@ Public Class LORLEZACdDet
     Private Sub _Application_ItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
         ' The application raises ItemEvent for every open form, so only events for this form's UID
         ' are handled.
-        If FormUID = Me.SBOForm.UniqueID Then
+        If Me.SBOForm IsNot Nothing AndAlso FormUID = Me.SBOForm.UniqueID Then
             If pVal.BeforeAction = True Then
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN OrElse pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     'Esta validação evita atualização em caso de somente mudança de modo de exibição

@@ -11,7 +11,9 @@ FROM (
            (SELECT COUNT(*) FROM "@LORLEZA_CTE_RETEVECTE" E WHERE E."U_DocEntry" = D."DocEntry" AND E."U_ObjType" = D."ObjType"
               AND E."U_tpEvento" = 'CteRecepcaoEvento' AND E."U_cStat" IN (101, 135, 136) AND E."U_XmlEnv" LIKE '%110111%') AS "QtdCanc",
            (SELECT COUNT(*) FROM "@LORLEZA_CTE_RETEVECTE" E WHERE E."U_DocEntry" = D."DocEntry" AND E."U_ObjType" = D."ObjType"
-              AND E."U_cStat" IN (100, 101, 135, 136) AND COALESCE(E."U_EnvPN", 'N') <> 'Y') AS "QtdNaoEnvPN"
+              AND E."U_cStat" IN (100, 101, 135, 136) AND COALESCE(E."U_EnvPN", 'N') <> 'Y') AS "QtdNaoEnvPN",
+           (SELECT MIN(E."Code") FROM "@LORLEZA_CTE_RETEVECTE" E WHERE E."U_DocEntry" = D."DocEntry" AND E."U_ObjType" = D."ObjType"
+              AND E."U_cStat" IN (100, 101, 135, 136) AND COALESCE(E."U_EnvPN", 'N') <> 'Y') AS "EventCode"
     FROM (SELECT "DocEntry", "DocNum", "ObjType", "DocDate", "CardCode", "CardName", "BPLId", "isIns", "CANCELED", "DocTotal", "Serial", "Model", "U_LORLEZA_CHV_CTE", 'NF de saída' AS "TypeName" FROM "OINV"
           UNION ALL
           SELECT "DocEntry", "DocNum", "ObjType", "DocDate", "CardCode", "CardName", "BPLId", "isIns", "CANCELED", "DocTotal", "Serial", "Model", NULL, 'NF de entrada' FROM "OPCH") D

@@ -1,1 +1,1 @@
-T0."DocDate" >= '{0}' AND T0."NfmCode" = '{1}'
+T0."DocDate" >= '{0}' AND T0."NfmCode" IN ({1})

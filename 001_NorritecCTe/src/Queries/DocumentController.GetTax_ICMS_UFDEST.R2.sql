@@ -1,6 +1,6 @@
 SELECT T."Name" AS "Tipo de Imposto", ICMS_UFDEST."TaxRate" AS "Alíquota", ICMS_UFDEST."TaxSum" AS "Valor do Imposto",
-       {2} AS "vBCUFDest", {3} AS "pFCPUFDest", {4} AS "pICMSUFDest", {5} AS "pICMSInter", 100.0 AS "pICMSInterPart",
-       {6} AS "vFCPUFDest", {7} AS "vICMSUFDest", {8} AS "vICMSUFRemet"
+       {2} AS "VL_BC_ICMSUFDEST", {3} AS "PER_FCP_ICMSUFDEST", {4} AS "PER_IUFDEST_ICMSUFDEST", {5} AS "PER_UFENV_ICMSUFDEST", 100.0 AS "PER_PPART_ICMSUFDEST",
+       {6} AS "VL_FCP_ICMSUFDEST", {7} AS "VL_DEST_ICMSUFDEST", {8} AS "VL_REM_ICMSUFDEST"
 FROM "{1}4" ICMS_UFDEST
 INNER JOIN "OSTT" T ON T."AbsId" = ICMS_UFDEST."StaType"
 WHERE ICMS_UFDEST."DocEntry" = {0} AND T."Name" LIKE '%UF%Dest%'

@@ -1,1 +1,1 @@
-SELECT "Code", "U_verCte", "U_chCte" FROM "@LORLEZA_CTE_IDE" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}'
+SELECT I."Code", I."U_verCte", I."U_chCte", (SELECT MAX(R."U_nRec") FROM "@LORLEZA_CTE_RETEVECTE" R WHERE R."U_DocEntry" = I."U_DocEntry" AND R."U_ObjType" = I."U_ObjType" AND R."U_cStat" = 100) AS "U_nRec" FROM "@LORLEZA_CTE_IDE" I WHERE I."U_DocEntry" = {0} AND I."U_ObjType" = '{1}'

@@ -1,1 +1,1 @@
-SELECT COUNT(*) AS "Qtd" FROM sys.databases WHERE name = '{0}'
+SELECT COUNT(*) AS "Qty" FROM sys.databases WHERE name = '{0}'

@@ -1,1 +1,1 @@
-SELECT "Code", "U_nProt", "U_nProtIE" FROM "@LORLEZA_CTE_INFINSUC" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' AND "U_tpEvento" = '{2}' ORDER BY "U_nSeqEvento" DESC, "Code" DESC
+SELECT "Code", "U_nProt", "U_nProtIE", "U_DtTentativaEntrega", "U_HrTentativaEntrega", "U_nTentativa", "U_tpMotivo", "U_xJustMotivo", "U_latitude", "U_longitude" FROM "@LORLEZA_CTE_INFINSUC" WHERE "U_DocEntry" = {0} AND "U_ObjType" = '{1}' AND "U_tpEvento" = '{2}' ORDER BY "U_nSeqEvento" DESC, "Code" DESC
