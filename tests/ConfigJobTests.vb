@@ -464,6 +464,7 @@ Public Class ConfigJobTests
         Dim gac = String.Format("{0}\assembly\GAC_MSIL\CrystalDecisions.CrystalReports.Engine\{1}__692fbea5521e1304", Environment.GetFolderPath(Environment.SpecialFolder.Windows), version)
         IO.Directory.CreateDirectory(gac)
         IO.File.Copy(runtime.Location, IO.Path.Combine(gac, "CrystalDecisions.CrystalReports.Engine.dll"), True)
+        System.Configuration.ConfigurationManager.RefreshSection("appSettings")
         Dim configured = CStr(SubMainType.GetMethod("GetAppSettings", Flags).Invoke(Nothing, {"CrystalReportCurrentVersion"}))
         Dim configFile = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(UIController).Assembly.Location), "NorritecCTe.exe.config")
         Dim original = IO.File.ReadAllText(configFile)

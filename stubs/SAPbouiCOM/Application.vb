@@ -135,7 +135,11 @@ Partial Public Class Application
 
     Friend Function RaiseItem(pVal As ItemEvent) As Boolean
         Dim bubble = True
-        RaiseEvent ItemEvent(pVal.FormUID, pVal, bubble)
+        If ItemEventEvent Is Nothing Then Return bubble
+        ' A handler removed while the event is handed out (e.g. by a form that closed) gets no more of it.
+        For Each h As ItemEventEventHandler In ItemEventEvent.GetInvocationList()
+            If ItemEventEvent IsNot Nothing AndAlso Array.IndexOf(ItemEventEvent.GetInvocationList(), h) >= 0 Then h(pVal.FormUID, pVal, bubble)
+        Next
         Return bubble
     End Function
 

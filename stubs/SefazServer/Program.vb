@@ -25,9 +25,10 @@ Public Module Program
     ''' <summary>Starts listening in the background; tests call it in process.</summary>
     Public Sub Start(port As Integer)
         If _listener IsNot Nothing Then Return
-        _listener = New HttpListener()
-        _listener.Prefixes.Add(String.Format("http://localhost:{0}/", port))
-        _listener.Start()
+        Dim listener As New HttpListener()
+        listener.Prefixes.Add(String.Format("http://localhost:{0}/", port))
+        listener.Start()
+        _listener = listener
         Dim t As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
         t.Start()
     End Sub

@@ -59,7 +59,7 @@ BEGIN
         "Serial" integer, "SeriesStr" varchar(3), "GroupNum" integer, "CANCELED" varchar(1) DEFAULT ''N'')', 'O' || p);
     EXECUTE format('CREATE TABLE IF NOT EXISTS %I ("DocEntry" integer, "LineNum" integer, "ItemCode" varchar(50),
         "Dscription" varchar(200), "LineTotal" numeric(19,6), "VatSum" numeric(19,6), "TaxOnly" varchar(1) DEFAULT ''N'',
-        "CFOPCode" varchar(6), "CSTCode" varchar(6), PRIMARY KEY ("DocEntry", "LineNum"))', p || '1');
+        "CFOPCode" varchar(6), "CSTCode" varchar(6), "BaseEntry" integer, "BaseType" integer, PRIMARY KEY ("DocEntry", "LineNum"))', p || '1');
     EXECUTE format('CREATE TABLE IF NOT EXISTS %I ("DocEntry" integer, "LineNum" integer, "GroupNum" integer,
         "ExpnsCode" integer, "LineTotal" numeric(19,6), PRIMARY KEY ("DocEntry", "LineNum", "GroupNum"))', p || '2');
     EXECUTE format('CREATE TABLE IF NOT EXISTS %I ("DocEntry" integer, "LineNum" integer, "ExpnsCode" integer,

@@ -756,7 +756,7 @@ Namespace Controllers
                 SBOTaxOne = """SBO_TaxOne""."
             End If
 
-            If tpDocImp = Forms.AGLCTeDocSAP.TpDocImport.NFe And Not GetEntidadeId(SBOTaxOne, p.IdFilial) Then
+            If tpDocImp = Forms.AGLCTeDocSAP.TpDocImport.NFe AndAlso Not GetEntidadeId(SBOTaxOne, p.IdFilial) Then
                 Throw New Exception("Listagem NF-e somente com Entidade cadastrada no TaxPlus")
             End If
 

@@ -103,7 +103,7 @@ Public Class AGLCTeCompOS
     ''' Before any key other than Tab, or a combo selection, on this form, the caption changes to
     ''' "Atualizar", so the next click of btnUP saves instead of closing.
     ''' </summary>
-    Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
+    Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
         If FormUID = SBOForm.UniqueID Then
             If pVal.BeforeAction Then
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then

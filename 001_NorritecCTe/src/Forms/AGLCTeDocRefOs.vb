@@ -121,7 +121,7 @@ Public Class AGLCTeDocRefOs
 
     Private WithEvents _Application As SAPbouiCOM.Application
 
-    Private Sub _Application_ItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
+    Private Sub _Application_ItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
         Try
             ' The application raises item events for every open form, so only this form's UID is
             ' handled.

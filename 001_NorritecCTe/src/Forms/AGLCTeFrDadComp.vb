@@ -224,7 +224,7 @@ Partial Public Class AGLCTeFrDadComp
 
     'Eventos
     Private WithEvents _Application As SAPbouiCOM.Application
-    Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
+    Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
         ' Events from other forms are ignored, since the handler receives item events for every
         ' form.
         If FormUID = SBOForm.UniqueID Then

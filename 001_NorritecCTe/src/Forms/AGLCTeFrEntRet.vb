@@ -355,7 +355,7 @@ Partial Public Class AGLCTeFrEntRet
                     If Not pVal.CharPressed = "9" Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
-                ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_MATRIX_LINK_PRESSED Then
+                ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK Then
                     LoadFrmPass(pVal)
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then
                     DisposeFRM()
@@ -657,7 +657,7 @@ Partial Public Class AGLCTeFrEntRet
         _GridPass.Columns.Item("Code").Visible = False
 
         ' All columns are read-only. Rows are edited through the AGLCTePass form opened from a
-        ' link or the context menu.
+        ' double-click or the context menu.
         For i As Integer = 0 To _GridPass.Columns.Count - 1
             _GridPass.Columns.Item(i).Editable = False
         Next
@@ -690,7 +690,7 @@ Partial Public Class AGLCTeFrEntRet
     Private Sub LoadFrmPass(ByRef pVal As SAPbouiCOM.ItemEvent)
 
         If pVal.ItemUID = _ItemGridPass.UniqueID Then
-            ' The Code of the row whose link was pressed identifies which pass-through AGLCTePass
+            ' The Code of the row double-clicked identifies which pass-through AGLCTePass
             ' opens.
             Dim Code As String = _DtPass.GetValue("Code", pVal.Row).ToString.Trim
             Dim FrmPass As New AGLCTePass

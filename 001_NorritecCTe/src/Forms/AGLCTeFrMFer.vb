@@ -256,7 +256,7 @@ Namespace Forms
             End If
         End Sub
 
-        Private Sub SBO_Application_MenuEvent(ByRef pVal As SAPbouiCOM.MenuEvent, ByRef BubbleEvent As Boolean)
+        Private Sub SBO_Application_MenuEvent(ByRef pVal As SAPbouiCOM.MenuEvent, ByRef BubbleEvent As Boolean) Handles _Application.MenuEvent
             If Not pVal.BeforeAction Then
                 CreateFrmFerroEnv(pVal.MenuUID)
             End If

@@ -112,7 +112,7 @@ Public Class AGLCTeFrMRod
             Condition.Alias = "U_DocEntry"
             Condition.Operation = SAPbouiCOM.BoConditionOperation.co_EQUAL
             Condition.CondVal = _Doc.DocEntry
-            Condition.Relationship = SAPbouiCOM.BoConditionRelationship.cr_OR
+            Condition.Relationship = SAPbouiCOM.BoConditionRelationship.cr_AND
 
             Condition = _ConditionsDoc.Add()
             Condition.Alias = "U_ObjType"

@@ -117,7 +117,7 @@ Partial Public Class AGLCTeFrPNs
 
 #Region "ItemEvent"
 
-    Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
+    Private Sub _Application_ItemEvent(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
         ' The application-level handler receives events from every open form, so only this form's
         ' events go further.
         If FormUID <> SBOForm.UniqueID Then Exit Sub

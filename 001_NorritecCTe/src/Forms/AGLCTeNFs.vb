@@ -117,7 +117,7 @@ Partial Public Class AGLCTeNFs
 
     End Function
 
-    Private Sub _Application_ItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
+    Private Sub _Application_ItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
         ' Item events arrive for every open form, so ignore those not meant for this one.
         If FormUID <> MyBase.SBOForm.UniqueID Then Exit Sub
 

@@ -30,6 +30,7 @@ Public Class SBOOpenFileDialogHelper
     Private Function ShowDialogInBrowser() As DialogResult
         _SelectedFile = UIController.GetFileFromBrowser
         If Not String.IsNullOrEmpty(_SelectedFile) AndAlso My.Computer.FileSystem.FileExists(_SelectedFile) Then
+            _SelectedFiles = New List(Of String) From {_SelectedFile}
             Return DialogResult.OK
         End If
         ' The result is None, not Cancel, when no file came back or the path does not exist on

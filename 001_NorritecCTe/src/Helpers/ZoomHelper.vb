@@ -56,7 +56,7 @@ Public Class ZoomHelper
                 ddlCols.ValidValues.Add(i, _Dt.Columns(i - 1).ColumnName)
             Next
         End If
-        ddlCols.SBOComboBox.Select("Selecione", BoSearchKey.psk_ByValue)
+        ddlCols.SBOComboBox.Select("Selecione", BoSearchKey.psk_ByDescription)
 
     End Sub
 

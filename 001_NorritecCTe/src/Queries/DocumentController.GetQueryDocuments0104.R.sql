@@ -7,7 +7,7 @@ SELECT 'N' AS "Sel", M."NfmCode" AS "Modelo", T0."SeriesStr" AS "Série da Nota",
        COALESCE((SELECT SUM(L."LineTotal") FROM "{0}1" L WHERE L."DocEntry" = T0."DocEntry"), 0) AS "Vl Total Produto",
        T0."DocTotal" AS "Total", COALESCE(T0."Weight", 0) AS "Peso Total", COALESCE(C."Suframa", '') AS "SUFRAMA",
        '' AS "Nr. Romaneio", COALESCE(T0."NumAtCard", '') AS "Nr. Pedido",
-       T0."DocEntry" AS "Sequência Documento", T0."ObjType" AS "Tipo Documento", T0."CardCode" AS "Cód. PN", T0."CardName" AS "Nome PN" {1}
+       T0."DocEntry" AS "Sequência Documento", T0."ObjType" AS "Tipo Documento", T0."CardCode" AS "Cód. PN", T0."CardName" AS "Nome PN", T0."DocEntry", T0."ObjType" {1}
 FROM "O{0}" T0
 INNER JOIN "ONFM" M ON M."AbsEntry" = T0."Model"
 LEFT JOIN "OCRD" C ON C."CardCode" = T0."CardCode"
