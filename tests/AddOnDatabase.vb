@@ -39,6 +39,12 @@ Friend Module AddOnDatabase
                 run("UpdateVersion", {g})
             Next
         End If
+        ' DirectAccessController reads portaHANA once and keeps the server for the process. Under
+        ' Mono, after the first web-service call the appSettings read empty, so it is read here first.
+        Try
+            DirectAccessController.GetSessionAccess()
+        Catch
+        End Try
         _company = company
         Return _company
     End Function

@@ -318,6 +318,7 @@ Public Class CTeEntryTests
     <Fact>
     Public Sub RoadModal_RntrcFromIssuer()
         Dim doc = NewInvoice(505)
+        Sql("UPDATE ""OADM"" SET ""U_LORLEZA_RNTRC"" = '12345678'")
         Dim frm = SavedIde(doc)
         Try
             frm.SBOForm.Items.Item("btnModal").Click()
