@@ -74,12 +74,18 @@ Public Class StartTests
 
     ''' <summary>Starts the add-on's exe as the client does, on the given company database; returns its exit code, or
     ''' Nothing when it stays up (it is ended once the registration form's window shows, or after the time limit).</summary>
+    Private Shared Function Count(text As String, part As String) As Integer
+        Return (text.Length - text.Replace(part, "").Length) \ part.Length
+    End Function
+
     Private Shared Function StartAddOn(database As String, ByRef windows As String, Optional ByRef output As String = Nothing) As Integer?
         Dim exe = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NorritecCTe.exe")
         Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .RedirectStandardError = True}
         psi.EnvironmentVariables("COMPANY_DB_NAME") = database
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         For attempt = 1 To 3
+            ' Registration windows already open (this process's own tests show the form too).
+            Dim shown = Count(TopLevelWindows(), RegistrationTitle)
             Using p = Process.Start(psi)
                 Dim errors = p.StandardError.ReadToEndAsync()
                 Dim limit = Now.AddMinutes(2)
@@ -91,7 +97,7 @@ Public Class StartTests
                         Return p.ExitCode
                     End If
                     windows = TopLevelWindows()
-                Loop Until windows.Contains(RegistrationTitle) OrElse Now > limit
+                Loop Until Count(windows, RegistrationTitle) > shown OrElse Now > limit
                 If p.HasExited Then Continue For
                 p.Kill()
                 p.WaitForExit()
