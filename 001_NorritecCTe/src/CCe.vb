@@ -141,128 +141,11 @@ Partial Public Class CCe
     End Class
 
     Public Class __LORLEZA_CTE_EMITRow
-        Inherits TypedRow
+        Inherits EmitRowBase
 
         Friend Sub New(builder As DataRowBuilder)
             MyBase.New(builder)
         End Sub
-
-        Public Property U_CEP As String
-            Get
-                Return GetField(Of String)("U_CEP")
-            End Get
-            Set(value As String)
-                SetField("U_CEP", value)
-            End Set
-        End Property
-
-        Public Property U_CNPJ As String
-            Get
-                Return GetField(Of String)("U_CNPJ")
-            End Get
-            Set(value As String)
-                SetField("U_CNPJ", value)
-            End Set
-        End Property
-
-        Public Property U_fone As String
-            Get
-                Return GetField(Of String)("U_fone")
-            End Get
-            Set(value As String)
-                SetField("U_fone", value)
-            End Set
-        End Property
-
-        Public Property U_IE As String
-            Get
-                Return GetField(Of String)("U_IE")
-            End Get
-            Set(value As String)
-                SetField("U_IE", value)
-            End Set
-        End Property
-
-        Public Property U_nro As String
-            Get
-                Return GetField(Of String)("U_nro")
-            End Get
-            Set(value As String)
-                SetField("U_nro", value)
-            End Set
-        End Property
-
-        Public Property U_UF As String
-            Get
-                Return GetField(Of String)("U_UF")
-            End Get
-            Set(value As String)
-                SetField("U_UF", value)
-            End Set
-        End Property
-
-        Public Property U_xBairro As String
-            Get
-                Return GetField(Of String)("U_xBairro")
-            End Get
-            Set(value As String)
-                SetField("U_xBairro", value)
-            End Set
-        End Property
-
-        Public Property U_xCpl As String
-            Get
-                Return GetField(Of String)("U_xCpl")
-            End Get
-            Set(value As String)
-                SetField("U_xCpl", value)
-            End Set
-        End Property
-
-        Public Property U_xFant As String
-            Get
-                Return GetField(Of String)("U_xFant")
-            End Get
-            Set(value As String)
-                SetField("U_xFant", value)
-            End Set
-        End Property
-
-        Public Property U_xLgr As String
-            Get
-                Return GetField(Of String)("U_xLgr")
-            End Get
-            Set(value As String)
-                SetField("U_xLgr", value)
-            End Set
-        End Property
-
-        Public Property U_xMun As String
-            Get
-                Return GetField(Of String)("U_xMun")
-            End Get
-            Set(value As String)
-                SetField("U_xMun", value)
-            End Set
-        End Property
-
-        Public Property U_xNome As String
-            Get
-                Return GetField(Of String)("U_xNome")
-            End Get
-            Set(value As String)
-                SetField("U_xNome", value)
-            End Set
-        End Property
-
-        Public Property U_logo As Byte()
-            Get
-                Return GetField(Of Byte())("U_logo")
-            End Get
-            Set(value As Byte())
-                SetField("U_logo", value)
-            End Set
-        End Property
     End Class
 
     Public Class __LORLEZA_CTE_EVCCECTEDataTable
@@ -327,47 +210,11 @@ Partial Public Class CCe
     End Class
 
     Public Class __LORLEZA_CTE_RETEVECTERow
-        Inherits TypedRow
+        Inherits ReceiptRowBase
 
         Friend Sub New(builder As DataRowBuilder)
             MyBase.New(builder)
         End Sub
-
-        Public Property U_dhRecbto As String
-            Get
-                Return GetField(Of String)("U_dhRecbto")
-            End Get
-            Set(value As String)
-                SetField("U_dhRecbto", value)
-            End Set
-        End Property
-
-        Public Property U_DsRecSefaz As String
-            Get
-                Return GetField(Of String)("U_DsRecSefaz")
-            End Get
-            Set(value As String)
-                SetField("U_DsRecSefaz", value)
-            End Set
-        End Property
-
-        Public Property U_nRec As String
-            Get
-                Return GetField(Of String)("U_nRec")
-            End Get
-            Set(value As String)
-                SetField("U_nRec", value)
-            End Set
-        End Property
-
-        Public Property U_OndeConsultar As String
-            Get
-                Return GetField(Of String)("U_OndeConsultar")
-            End Get
-            Set(value As String)
-                SetField("U_OndeConsultar", value)
-            End Set
-        End Property
     End Class
 
 End Class
