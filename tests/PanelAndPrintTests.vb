@@ -67,7 +67,7 @@ Public Class PanelAndPrintTests
 
     ''' <summary>The client as CompleteInitialize leaves it after activation: SubMain holds the client and the
     ''' company, and the add-on's menus are loaded. Release undoes the connection.</summary>
-    Private Shared Function Client() As SAPbouiCOM.Application
+    Friend Shared Function Client() As SAPbouiCOM.Application
         Dim c = Company()
         Dim app = B1.Forms.Adapters.ApplicationAdapter.GetApplication()
         SubMainType.GetProperty("_SBOApplication", Flags).SetValue(Nothing, app)
@@ -79,7 +79,7 @@ Public Class PanelAndPrintTests
         Return app
     End Function
 
-    Private Shared Sub Release(app As SAPbouiCOM.Application)
+    Friend Shared Sub Release(app As SAPbouiCOM.Application)
         app.ClientKind = SAPbouiCOM.BoClientType.ct_Desktop
         app.MessageBoxAnswers.Clear()
         For Each f In app.Forms.Cast(Of SAPbouiCOM.Form)().ToList()

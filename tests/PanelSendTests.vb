@@ -1,0 +1,48 @@
+Imports Xunit
+
+''' <summary>
+''' Job 40 (batch send): from the control panel's list of CT-es waiting to be sent, the selected CT-e,
+''' entered through the identification form, goes through the add-on's sender to the SEFAZ stand-in.
+''' </summary>
+Public Class PanelSendTests
+
+    ' The panel's "send the waiting CT-es" sends the selected row on a pool thread; the CT-e ends
+    ' authorised (100 with its protocol) and leaves the refreshed list and the panel's count.
+    <Fact>
+    Public Sub ControlPanel_SendsWaitingCTe_Authorised()
+        SendJobTests.Company()
+        Dim app = PanelAndPrintTests.Client()
+        SendJobTests.WriteSettings()
+        Dim frm = SendJobTests.EnteredCTe(8801)
+        Dim docEntry = SendJobTests.DocEntryOf(frm)
+        frm.SBOForm.Close()
+        Try
+            app.ActivateMenuItem("MN_LORLEZA_CTE_CTRL")
+            Dim panel = app.Forms.ActiveForm
+            Dim waiting = Function() CInt("0" & panel.Items.Item("txtAE").Specific.Value)
+            CType(panel.Items.Item("ddlMod").Specific, SAPbouiCOM.ComboBox).Select("3", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            panel.Items.Item("btnUP").Click()
+            Dim before = waiting()
+            panel.Items.Item("btnAE").Click()
+            Dim list = app.Forms.ActiveForm
+            Dim grid As SAPbouiCOM.Grid = list.Items.Item("GridAvisos").Specific
+            Assert.Equal(before, grid.Rows.Count)
+            grid.Rows.SelectedRows.Add(Enumerable.Range(0, grid.Rows.Count).First(Function(r) CInt(grid.DataTable.GetValue("Numerador", r)) = docEntry))
+            list.Items.Item("btnExec").Click()
+            Dim log = Function() CStr(list.Items.Item("txtLog").Specific.Value)
+            Dim waited = Stopwatch.StartNew()
+            While Not (log().Contains("Processamento dos documentos finalizado.") AndAlso waiting() = before - 1) AndAlso waited.Elapsed.TotalSeconds < 60
+                Threading.Thread.Sleep(100)
+            End While
+            Dim ev = SendJobTests.EventsOf(docEntry, "13")
+            Assert.True(ev.Length = 1, log())
+            Assert.Equal(100, CInt(ev(0)("U_cStat")))
+            Assert.Equal(15, CStr(ev(0)("U_nRec")).Length)
+            Assert.DoesNotContain(docEntry, Enumerable.Range(0, grid.Rows.Count).Select(Function(r) CInt("0" & CStr(grid.DataTable.GetValue("Numerador", r)))))
+            Assert.Equal(before - 1, waiting())
+        Finally
+            PanelAndPrintTests.Release(app)
+        End Try
+    End Sub
+
+End Class
