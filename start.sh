@@ -16,10 +16,16 @@ if [ "${1:-}" = "--client" ]; then
     psql -h 127.0.0.1 -p "${COMPANY_DB_PORT:-5433}" -U postgres -d "${COMPANY_DB_NAME:-SBO_COMPANY}" -tAc \
       'SELECT COALESCE(MAX("U_NumUltimoPasso"), -1) FROM "@LORLEZA_CTE_VS"' 2>/dev/null || echo none
   }
+  tries=0
   while true; do
     before="$(last_step)"
-    mono "$exe" || echo "The add-on ended with code $?." >&2
+    code=0
+    mono "$exe" || code=$?
+    [ "$code" = 0 ] || echo "The add-on ended with code $code." >&2
     after="$(last_step)"
+    # Now and then the X server turns a new client away: that start is tried again (3 times at most).
+    if [ "$code" != 0 ] && [ "$after" = "$before" ] && [ "$tries" -lt 3 ]; then tries=$((tries + 1)); continue; fi
+    tries=0
     # Started again only while the version steps went on in this start and are not finished.
     if [ "$before" = "107" ] || [ "$after" = "$before" ]; then break; fi
     echo "The add-on asked for a restart of the client (version steps saved: $after); starting it again." >&2
