@@ -23,6 +23,8 @@ Friend Module AddOnDatabase
         Dim setup = Process.Start(New ProcessStartInfo("bash", """" & IO.Path.Combine(RepoRoot, "stubs", "db", "setup.sh") & """ --reset") With {.UseShellExecute = False})
         setup.WaitForExit()
         If setup.ExitCode <> 0 Then Throw New InvalidOperationException("stubs/db/setup.sh failed")
+        ' Connections pooled before the database was made anew were ended by the server.
+        Npgsql.NpgsqlConnection.ClearAllPools()
 
         Dim app = ApplicationAdapter.GetApplication()
         Dim company = ApplicationAdapter.GetCompany()

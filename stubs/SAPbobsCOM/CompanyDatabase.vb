@@ -32,17 +32,6 @@ Public NotInheritable Class CompanyDatabase
     Public Shared Function Open() As NpgsqlConnection
         Dim c As New NpgsqlConnection(ConnectionString())
         c.Open()
-        Try
-            Using cmd As New NpgsqlCommand("SELECT 1", c)
-                cmd.ExecuteNonQuery()
-            End Using
-        Catch ex As NpgsqlException
-            ' A pooled connection that the server ended (the database was made anew): open a fresh one.
-            c.Dispose()
-            NpgsqlConnection.ClearAllPools()
-            c = New NpgsqlConnection(ConnectionString())
-            c.Open()
-        End Try
         Return c
     End Function
 
