@@ -394,8 +394,8 @@ Partial Public Class AGLCTeCCe2
             _DsInfCorrecao.SetValue("U_valorAlterado", 0, selected)
         End If
 
-        ' The picked row index is stored as the item number.
-        _DsInfCorrecao.SetValue("U_nroItemAlterado", 0, _Zoom.GetRowIndex)
+        ' The picked row index plus one is stored as the item number, which counts from 1.
+        _DsInfCorrecao.SetValue("U_nroItemAlterado", 0, CInt(_Zoom.GetRowIndex) + 1)
 
         ' The picked values are unsaved, so OK changes to a save action.
         btnUP.SBOButton.Caption = "Atualizar"

@@ -281,8 +281,8 @@ Partial Public Class AGLCTeCCe2Os
                 _Zoom.Title = String.Format("Informações do grupo {0}", Me.txt1.SBOComboBox.Selected.Value)
                 _Zoom.Width = 790
                 _Zoom.DisableOk = True
-                ' Opens the group's table so a field can be picked. Its row index becomes the item
-                ' number.
+                ' Opens the group's table so a field can be picked. Its row index plus one becomes
+                ' the item number.
                 _Zoom.Show(dt, 0)
 
             Catch ex As Exception
@@ -300,7 +300,7 @@ Partial Public Class AGLCTeCCe2Os
             _DsInfCorrecao.SetValue("U_valorAlterado", 0, CStr(Valor))
         End If
 
-        _DsInfCorrecao.SetValue("U_nroItemAlterado", 0, _Zoom.GetRowIndex())
+        _DsInfCorrecao.SetValue("U_nroItemAlterado", 0, CInt(_Zoom.GetRowIndex()) + 1)
 
         Me.btnUP.SBOButton.Caption = "Atualizar"
 
