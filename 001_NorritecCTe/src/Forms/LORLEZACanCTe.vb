@@ -150,7 +150,7 @@ Partial Public Class LORLEZACanCTe
 
                 ' This reuses the recordset from the version lookup above. A new record defaults
                 ' to "2" (Inutilização). It becomes "1" (Cancelamento), with protocol and access
-                ' key filled in, only when that lookup returned a row.
+                ' key filled in, only when that lookup found the base's authorisation (cStat 100).
                 If (Not Rst.EoF) Then
                     _DsInfCanc.SetValue("U_tpEvento", 0, "1")
                     _DsInfCanc.SetValue("U_nProt", 0, Rst.Fields.Item("U_nRec").Value)
