@@ -452,13 +452,14 @@ Partial Public Class AGLCTeCCe
     Private Sub btnEvCCe_et_CLICK(FormUID As String, ByRef pVal As ItemEvent, ByRef BubbleEvent As Boolean) Handles btnEvCCe.et_CLICK
         If pVal.ActionSuccess Then
             Try
-                ' Status 135 blocks resending. After a send, ShowStatus rereads status, reason and
-                ' protocol from the saved event.
+                ' Status 135 blocks resending. After a send, the data source (with the return event)
+                ' and, through ShowStatus, status, reason and protocol are read again.
                 If txtStatus.Value = "135" Then
                     Throw New Exception("Status atual da CC-e não permite atualização.")
                 End If
                 If Me.SBOApplication.MessageBox("Confirma o envio?", , "Sim", "Não") = 1 Then
                     Me.EnviarCce()
+                    _DsEvCCeCTe.Query(GetConditionsEvCCeCTe)
                     _FrmCte.LoadGridEvCCeCTe()
                     ShowStatus()
                     Me.SBOApplication.StatusBar.SetText("Evento processo. Veja a resposta da SEFAZ no campo 'Motivo do Status'.", BoMessageTime.bmt_Short, BoStatusBarMessageType.smt_Success)
@@ -493,9 +494,9 @@ Partial Public Class AGLCTeCCe
                 If Me.SBOApplication.MessageBox("Confirma o envio?", 1, "Sim", "Não") = 1 Then
                     Me.SBOApplication.SetStatusBarMessage($"Gerando e-mail. Aguarde...", BoMessageTime.bmt_Medium, False)
                     If _VerCte = 2 Then
-                        SEFAZInterfaces.enviadorCTev400.envCTeEmail(_Code)
+                        SEFAZInterfaces.enviadorCTev400.envCTeEmail(_DsEvCCeCTe.GetValue("U_CodeRetEveCte", 0).Trim)
                     Else
-                        SEFAZInterfaces.enviadorCTev300.envCTeEmail(_Code)
+                        SEFAZInterfaces.enviadorCTev300.envCTeEmail(_DsEvCCeCTe.GetValue("U_CodeRetEveCte", 0).Trim)
                     End If
                     Me.SBOApplication.StatusBar.SetText($"Envio realizado com sucesso.", BoMessageTime.bmt_Medium, BoStatusBarMessageType.smt_Success)
                 End If
@@ -523,7 +524,7 @@ Partial Public Class AGLCTeCCe
                     Me.SBOApplication.SetStatusBarMessage("Gerando CCe. Aguarde...", BoMessageTime.bmt_Medium, False)
 
                     ' The return-event code is read from the bound data source, so it reflects the
-                    ' row last loaded or saved.
+                    ' row last loaded, saved or sent.
                     Using NewReport As New Controllers.CCeCreatorBySa(_DocEntry, _ObjType, _BPLID, "57", _Code, _DsEvCCeCTe.GetValue("U_CodeRetEveCte", 0).Trim, _VerCte, _Config)
                         NewReport.Generate(True)
                     End Using

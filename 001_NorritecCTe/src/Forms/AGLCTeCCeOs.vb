@@ -426,6 +426,7 @@ Public Class AGLCTeCCeOs
                 If SBOApplication.MessageBox("Confirma o envio?", 2, "Sim", "Não") = 1 Then
 
                     EnviarCce()
+                    _DsEvCCeCTe.Query(GetConditionsEvCCeCTe)
                     _FrmCte.LoadGridEvCCeCTe()
                     ShowStatus()
                     SBOApplication.StatusBar.SetText("Evento processo. Veja a resposta da SEFAZ no campo 'Motivo do Status'.", SAPbouiCOM.BoMessageTime.bmt_Short, SAPbouiCOM.BoStatusBarMessageType.smt_Success)
@@ -463,7 +464,7 @@ Public Class AGLCTeCCeOs
 
                     SBOApplication.SetStatusBarMessage("Gerando e-mail. Aguarde...", SAPbouiCOM.BoMessageTime.bmt_Short, False)
 
-                    Dim Code = _Code
+                    Dim Code = _DsEvCCeCTe.GetValue("U_CodeRetEveCte", 0).Trim
 
                     If CDbl(_VerCte) = 2 Then
                         enviadorCTev400.envCTeEmail(Code, Nothing)
