@@ -123,6 +123,53 @@ Public Class SendJob2Tests
         End Try
     End Sub
 
+    ' Jobs 38 and 33 on a CC-e just sent (job 37): "Visualizar" prints it at once, and "Enviar PN"
+    ' mails the taker's marked contact the CC-e's own event, not another document's.
+    <Fact>
+    Public Sub CorrectionLetter_PrintedAndMailedRightAfterSend()
+        Dim mailDir = MailSettings("N")
+        Dim frm = SendJobTests.EnteredCTe(714)
+        Dim subMain = GetType(Norritec.CTe.Controllers.UIController).Assembly.GetType("Norritec.CTe.SubMain", True).GetProperty("_SBOApplication", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        Try
+            SendJobTests.Send(frm)
+            Dim docEntry = SendJobTests.DocEntryOf(frm)
+            frm.SBOForm.Items.Item("btnObsCCe").Click()
+            Dim obs = App().Forms.ActiveForm
+            App().MessageBoxAnswers.Enqueue(1)
+            App().RightClick(obs.UniqueID, "_GridCCe", obs.UniqueID & "_RcAddEvCCeCTe")
+            Dim cce = App().Forms.ActiveForm
+            App().RightClick(cce.UniqueID, "_GridInfC", cce.UniqueID & "_RcAddInfCorrecao")
+            Dim cce2 = App().Forms.ActiveForm
+            DirectCast(cce2.Items.Item("txt1").Specific, SAPbouiCOM.ComboBox).Select("ide", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            cce2.Items.Item("btnCpl").Click()
+            DirectCast(App().Forms.ActiveForm.Items.Item("_Grid").Specific, SAPbouiCOM.Grid).Columns.Item("natOp").Click(0, True)
+            DirectCast(cce2.Items.Item("txt3").Specific, SAPbouiCOM.EditText).Value = "Transporte de carga"
+            cce2.Items.Item("btnUP").Click()
+            cce2.Close()
+            App().MessageBoxAnswers.Enqueue(1)
+            cce.Items.Item("btnEvCCe").Click()
+            Dim ev = SendJobTests.EventsOf(docEntry, "13").Last()
+            Assert.True(CInt(ev("U_cStat")) = 135, String.Join(" | ", App().MessageBoxTexts))
+
+            ' The browser client, so the printed PDF is handed to it.
+            subMain.SetValue(Nothing, App())
+            App().ClientKind = SAPbouiCOM.BoClientType.ct_Browser
+            cce.Items.Item("btnImpCCe").Click()
+            Assert.EndsWith($"-{ev("U_nRec")}-{docEntry}-13.pdf", App().SentToBrowser.LastOrDefault(), StringComparison.Ordinal)
+
+            Dim before = IO.Directory.GetFiles(mailDir, "*.eml")
+            App().MessageBoxAnswers.Enqueue(1)
+            cce.Items.Item("btnEnvPN").Click()
+            Dim sent = IO.Directory.GetFiles(mailDir, "*.eml").Except(before).ToArray()
+            Assert.True(sent.Length = 1, String.Join(" | ", App().MessageBoxTexts))
+            Assert.Contains(String.Format("CteRecepcaoEvento-E-1-{0}-13-{1}.xml", docEntry, ev("Code")), IO.File.ReadAllText(sent(0)))
+        Finally
+            App().ClientKind = SAPbouiCOM.BoClientType.ct_Desktop
+            subMain.SetValue(Nothing, Nothing)
+            frm.SBOForm?.Close()
+        End Try
+    End Sub
+
     ' Job 39 with NF-e keys: the delivery-failure screen takes the NF-e keys of the CT-e's
     ' documents when it opens; the user corrects one through its grid (double-click, AGLCTeInsucNFe),
     ' and event 110190 goes with the corrected key in infEntrega, stored with 135. (The screen

@@ -313,12 +313,15 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 36: a credit memo on an invoice without CT-e opens as a voiding (inutilização); the code
-    ' records status 102 on both documents and sends nothing to SEFAZ.
+    ' Job 36: a credit memo on an invoice whose CT-e was entered but never authorised opens as
+    ' a voiding (inutilização); the code records status 102 on both documents and sends nothing
+    ' to SEFAZ.
     <Fact>
     Public Sub Void_Records102OnBothDocumentsWithoutSefaz()
-        Dim invoice = NewInvoice(8604)
-        Dim cm = CreditMemo(invoice.DocEntry)
+        Dim entered = EnteredCTe(8604)
+        Dim invoice = DocEntryOf(entered)
+        entered.SBOForm.Close()
+        Dim cm = CreditMemo(invoice)
         Dim frm As New LORLEZACanCTe
         frm.Show(cm, "57")
         Try
@@ -328,7 +331,7 @@ Public Class SendJobTests
             App().MessageBoxAnswers.Enqueue(1)
             f.Items.Item("btnEnv").Click()
             Assert.True(EventsOf(cm.DocEntry, "14").Length = 1, App().StatusBar.LastText)
-            For Each r In {EventsOf(cm.DocEntry, "14").Single(), EventsOf(invoice.DocEntry, "13").Single()}
+            For Each r In {EventsOf(cm.DocEntry, "14").Single(), EventsOf(invoice, "13").Single()}
                 Assert.Equal(102, CInt(r("U_cStat")))
                 Assert.Equal("CteInutilizacao", CStr(r("U_tpEvento")))
                 Assert.Equal("", CStr(r("U_XmlEnv")))
@@ -368,11 +371,13 @@ Public Class SendJobTests
 
     ' Job 37: the correction letter of an authorised CT-e, added from the observations screen's
     ' CC-e grid; a correction is picked from the authorised XML (group "ide", field natOp) and
-    ' given a new value; sending gives event 110110 with sequence 1, stored with 135.
+    ' given a new value, and one of the second infQ item; sending gives event 110110 with
+    ' sequence 1 and that item as 02, stored with 135.
     <Fact>
     Public Sub CorrectionLetter_FromAuthorisedXml_Stored135()
         Dim frm = EnteredCTe(8606)
         Try
+            AddRow("@LORLEZA_CTE_INFQ", CStr(DocEntryOf(frm)), "U_cUnid=01", "U_tpMed=PESO CUBADO", "U_qCarga=1200")
             Send(frm)
             frm.SBOForm.Items.Item("btnObsCCe").Click()
             Dim obs = App().Forms.ActiveForm
@@ -396,6 +401,14 @@ Public Class SendJobTests
             DirectCast(cce2.Items.Item("txt3").Specific, SAPbouiCOM.EditText).Value = "Transporte de carga"
             cce2.Items.Item("btnUP").Click()
             cce2.Close()
+            App().RightClick(cce.UniqueID, "_GridInfC", cce.UniqueID & "_RcAddInfCorrecao")
+            cce2 = App().Forms.ActiveForm
+            DirectCast(cce2.Items.Item("txt1").Specific, SAPbouiCOM.ComboBox).Select("infQ", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            cce2.Items.Item("btnCpl").Click()
+            DirectCast(App().Forms.ActiveForm.Items.Item("_Grid").Specific, SAPbouiCOM.Grid).Columns.Item("qCarga").Click(1, True)
+            DirectCast(cce2.Items.Item("txt3").Specific, SAPbouiCOM.EditText).Value = "1250.0000"
+            cce2.Items.Item("btnUP").Click()
+            cce2.Close()
 
             App().MessageBoxAnswers.Enqueue(1)
             cce.Items.Item("btnEvCCe").Click()
@@ -406,6 +419,7 @@ Public Class SendJobTests
             sent.LoadXml(CStr(r("U_XmlEnv")))
             Assert.Equal("110110", sent.GetElementsByTagName("tpEvento")(0).InnerText)
             Assert.Equal("Transporte de carga", sent.GetElementsByTagName("valorAlterado")(0).InnerText)
+            Assert.Equal("02", sent.GetElementsByTagName("infCorrecao")(1)("nroItemAlterado")?.InnerText)
             Assert.Equal(CStr(r("Code")), CStr(Scalar("SELECT ""U_CodeRetEveCte"" FROM ""@LORLEZA_CTE_EVCCECTE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", DocEntryOf(frm))))
         Finally
             frm.SBOForm?.Close()
