@@ -50,10 +50,10 @@ Partial Public Class AGLCTeFrFinEmi
                             btnUP.SBOButton.Caption = "Atualizar"
                         End If
 
-                    ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_ACTIVATE Then
+                    ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK Then
 
-                        ' These run on every activation of the form, before the platform handles
-                        ' the event, not only the first time.
+                        ' A double click on a listed row opens its detail window; each loader
+                        ' acts only on its own grid.
                         LoadFrmInfNFe(pVal)
                         LoadFrmInfNf(pVal)
                         LoadFrmInfOutros(pVal)

@@ -657,7 +657,7 @@ Public Class AGLCTeFrSerImp
                         btnUP.SBOButton.Caption = "Atualizar"
 
                     End If
-                ElseIf pVal.EventType = BoEventTypes.et_MATRIX_LINK_PRESSED Then
+                ElseIf pVal.EventType = BoEventTypes.et_DOUBLE_CLICK Then
                     LoadFrmComp(pVal)
                 ElseIf pVal.EventType() = BoEventTypes.et_FORM_CLOSE Then
                     DisposeFRM()

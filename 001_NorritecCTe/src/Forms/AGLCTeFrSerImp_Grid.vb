@@ -74,7 +74,7 @@ Partial Public Class AGLCTeFrSerImp
 
         _GridComp.Columns.Item("Code").Visible = False
 
-        ' The grid is read-only. Components are edited in AGLCTeComp, opened by the row link or
+        ' The grid is read-only. Components are edited in AGLCTeComp, opened by a double click or
         ' the context menu.
         For i = 0 To _GridComp.Columns.Count - 1
             _GridComp.Columns.Item(i).Editable = False
@@ -100,7 +100,7 @@ Partial Public Class AGLCTeFrSerImp
     End Sub
 
     ''' <summary>
-    ''' Opens the component of the linked row, using the hidden Code column for that row.
+    ''' Opens the component of the double-clicked row, using the hidden Code column for that row.
     ''' </summary>
     Private Sub LoadFrmComp(ByRef pVal As SAPbouiCOM.ItemEvent)
         Dim Code As String

@@ -479,9 +479,9 @@ Public Class AGLCTeOSFrFiEmSCA
                     If pVal.CharPressed <> 9 Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
-                ElseIf pVal.EventType = BoEventTypes.et_MATRIX_LINK_PRESSED Then
+                ElseIf pVal.EventType = BoEventTypes.et_DOUBLE_CLICK Then
                     LoadFrmInfSeg(pVal)
-                    ' All three loaders run for every link press. Each checks the pressed item
+                    ' All three loaders run for every double click. Each checks the pressed item
                     ' against its own grid, so only the matching child form opens.
                     LoadFrmInfDocRef(pVal)
                     LoadFrmInfGvte(pVal)
@@ -950,8 +950,8 @@ Public Class AGLCTeOSFrFiEmSCA
 
         'generic settings:
         For columnN As Integer = 0 To _GridInfSeg.Columns.Count - 1
-            ' All cells are read-only. Rows are changed through the child form opened from the
-            ' link arrow or the context menu.
+            ' All cells are read-only. Rows are changed through the child form opened from a
+            ' double click or the context menu.
             _GridInfSeg.Columns.Item(columnN).Editable = False
         Next
 
@@ -966,7 +966,7 @@ Public Class AGLCTeOSFrFiEmSCA
 
             If MenuUID = UniqueIDMenu Then
                 Dim Frm As New AGLCTeSegOs
-                ' The child form receives "-1" where the link handler passes the Code of the
+                ' The child form receives "-1" where the double-click handler passes the Code of the
                 ' clicked row.
                 Frm.Show(Me, _Doc.DocEntry, _Doc.DocObjectCodeEx, "-1")
             End If
@@ -978,7 +978,7 @@ Public Class AGLCTeOSFrFiEmSCA
     Private Sub LoadFrmInfSeg(ByRef pVal As ItemEvent)
         If pVal.ItemUID = _ItemGridInfSeg.UniqueID Then
             Try
-                ' The row index comes from the link event and reads Code from the same DataTable
+                ' The row index comes from the double click and reads Code from the same DataTable
                 ' that feeds the grid. The Code column is hidden, but it stays in the table for
                 ' this lookup.
                 Dim code As String = CType(_DtInfSeg.GetValue("Code", pVal.Row), Object).ToString.Trim

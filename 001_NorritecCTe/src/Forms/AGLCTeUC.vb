@@ -307,16 +307,16 @@ Partial Public Class AGLCTeUC
                     Dim Ds As New DataSet
 
                     ' ReadXml infers one table per repeated element, so the seals appear as table
-                    ' "nLacre", and column 0 of each row holds the seal number.
+                    ' "lacres", and its column "nLacre" holds the seal number.
                     Ds.ReadXml(strFilePath)
 
-                    If Not Ds.Tables.Contains("nLacre") Then
+                    If Not Ds.Tables.Contains("lacres") Then
                         Throw New Exception("Lacres não encontrados no XML.")
                     End If
 
                     ' If a seal fails Validate or Save, the loop stops at that seal. Seals saved
                     ' before it stay in the table and the grid is not reloaded.
-                    For Row As Integer = 0 To Ds.Tables("nLacre").Rows.Count - 1
+                    For Row As Integer = 0 To Ds.Tables("lacres").Rows.Count - 1
                         ' Clearing and inserting one fresh record per seal makes each Save write a
                         ' separate row instead of rewriting the previous seal. After Clear, Size
                         ' is 0, so InsertRecord always runs.
@@ -324,10 +324,10 @@ Partial Public Class AGLCTeUC
                         If _DsLUTC.Size = 0 Then
                             _DsLUTC.InsertRecord(0)
                         End If
-                        Dim dtR As DataRow = Ds.Tables("nLacre").Rows(Row)
+                        Dim dtR As DataRow = Ds.Tables("lacres").Rows(Row)
                         _DsLUTC.SetValue("U_CodeUT", 0, "*")
                         _DsLUTC.SetValue("U_CodeUC", 0, CodeUC)
-                        _DsLUTC.SetValue("U_nLacre", 0, CStr(dtR(0)))
+                        _DsLUTC.SetValue("U_nLacre", 0, CStr(dtR("nLacre")))
 
                         Dim LUT As Entities.Crud.CrudLacUnidTransp
                         LUT = New Entities.Crud.CrudLacUnidTransp(_DsLUTC, AGLCTeLUT.GetFieldsMapLacUnidTransp, Me.SBOCompany)

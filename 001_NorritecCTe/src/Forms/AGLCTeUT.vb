@@ -362,14 +362,13 @@ Partial Public Class AGLCTeUT
                     Using reader As XmlReader = XmlReader.Create(pathTempFile, readerSettings)
                         ds.ReadXml(reader)
                     End Using
-                    ' ReadXml infers tables from element names, so this table exists only when the
-                    ' XML holds nLacre elements. The first column of each row is stored as the
-                    ' seal number.
-                    If Not ds.Tables.Contains("nLacre") Then
+                    ' ReadXml infers one table "lacres" (one row a seal) only when the XML holds
+                    ' seals; its column "nLacre" is stored as the seal number.
+                    If Not ds.Tables.Contains("lacres") Then
                         Throw New Exception("Lacres não encontrados no XML.")
                     End If
 
-                    For i As Integer = 0 To ds.Tables("nLacre").Rows.Count - 1
+                    For i As Integer = 0 To ds.Tables("lacres").Rows.Count - 1
                         ' Each seal is saved from row 0 of a single-row data source. Clear empties
                         ' it every pass, so a new record is always inserted. A failing Validate or
                         ' Save stops the loop, keeps the seals already saved, and skips the grid
@@ -379,13 +378,13 @@ Partial Public Class AGLCTeUT
                             _DsLUTC.InsertRecord(0)
                         End If
 
-                        Dim dr As DataRow = ds.Tables("nLacre").Rows(i)
+                        Dim dr As DataRow = ds.Tables("lacres").Rows(i)
 
                         _DsLUTC.SetValue("U_CodeUT", 0, cdUnidTrans)
                         ' "*" is the same value this form passes to AGLCTeLUT when a seal is added
                         ' by hand.
                         _DsLUTC.SetValue("U_CodeUC", 0, "*")
-                        _DsLUTC.SetValue("U_nLacre", 0, CStr(dr(0)))
+                        _DsLUTC.SetValue("U_nLacre", 0, CStr(dr("nLacre")))
 
                         Dim crud As New CrudLacUnidTransp(_DsLUTC, AGLCTeLUT.GetFieldsMapLacUnidTransp, SBOCompany)
                         crud.Validate()
