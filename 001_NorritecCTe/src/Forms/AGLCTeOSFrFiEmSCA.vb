@@ -881,9 +881,9 @@ Public Class AGLCTeOSFrFiEmSCA
         UTB_INFGTVe.UserFields.Fields.Item("U_ObjType").Value = _Doc.DocObjectCodeEx
         UTB_INFGTVe.UserFields.Fields.Item("U_chave").Value = chave
         UTB_INFGTVe.UserFields.Fields.Item("U_tpComp").Value = tipo
-        ' Under a comma-decimal culture, "12,5" becomes "12,50" through FormatNumber and then
-        ' "12.50" after the replace.
-        UTB_INFGTVe.UserFields.Fields.Item("U_vComp").Value = FormatNumber(valor, 2).Replace(",", ".")
+        ' Under a comma-decimal culture, "1.500,5" becomes "1500,50" through FormatNumber (no
+        ' digit grouping) and then "1500.50" after the replace.
+        UTB_INFGTVe.UserFields.Fields.Item("U_vComp").Value = FormatNumber(valor, 2, , , TriState.False).Replace(",", ".")
         UTB_INFGTVe.UserFields.Fields.Item("U_xComp").Value = nome
 
 
