@@ -271,7 +271,8 @@ Public Class CTeEntryTests
 
     ' Job 23: components and taxes. ICMS comes from the document's taxes (CST 00, one ICMS row); a
     ' component added through the grid's context menu (AGLCTeComp) raises the total; a component
-    ' without a name is refused. Saving writes ICMS, COMP and IDE and the screen shows them again.
+    ' without a name is refused; a double click on its row reopens it. Saving writes ICMS, COMP and
+    ' IDE and the screen shows them again.
     <Fact>
     Public Sub ServicesAndTaxes_IcmsFromDocumentTaxes_ComponentAdded()
         Dim doc = NewInvoice(504)
@@ -294,6 +295,10 @@ Public Class CTeEntryTests
             comp.Items.Item("btnUP").Click()
             comp.Close()
             Assert.Equal(50D, CDec(Scalar("SELECT ""U_vComp"" FROM ""@LORLEZA_CTE_COMP"" WHERE ""U_DocEntry"" = @p0 AND ""U_xNome"" = 'Seguro'", doc.DocEntry)))
+            Dim comps As SAPbouiCOM.Grid = ser.Items.Item("_GridComp").Specific
+            comps.Columns.Item("U_xNome").Click(Enumerable.Range(0, comps.Rows.Count).First(Function(r) CStr(comps.DataTable.GetValue("U_xNome", r)).Trim() = "Seguro"), DoubleClick:=True)
+            Assert.Equal("Seguro", DirectCast(App().Forms.ActiveForm.Items.Item("txt260").Specific, SAPbouiCOM.EditText).Value.Trim())
+            App().Forms.ActiveForm.Close()
 
             ser.Items.Item("btnUP").Click()
             Dim icms = Row("@LORLEZA_CTE_ICMS", doc)
@@ -687,13 +692,15 @@ Public Class CTeEntryTests
 
     ' Job 24, NF-e of the cargo (AGLCTeNFe, added through the grid's context menu): the NF-e XML the
     ' user uploads (browser client) is refused when its key differs from the key typed, and taken
-    ' with its key when none is typed; the INFNFE row keeps the XML and is listed again.
+    ' with its key when none is typed; the INFNFE row keeps the XML and is listed again. A double
+    ' click reopens it; a transport unit and a cargo unit of it each take the XML's two seals.
     <Fact>
     Public Sub TransportedNFe_XmlAttached()
         Dim key = "35260344555666000181550010000012341000012345"
         Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "cte-entry-nfe.xml")
         IO.File.WriteAllText(file, "<nfeProc xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe Id=""NFe" & key & """ versao=""4.00"">" &
-                             "<det nItem=""1""><prod><cProd>1</cProd><CFOP>5102</CFOP></prod></det></infNFe></NFe></nfeProc>")
+                             "<det nItem=""1""><prod><cProd>1</cProd><CFOP>5102</CFOP></prod></det><transp><vol><qVol>2</qVol>" &
+                             "<lacres><nLacre>LAC-01</nLacre></lacres><lacres><nLacre>LAC-02</nLacre></lacres></vol></transp></infNFe></NFe></nfeProc>")
         Dim doc = NewInvoice(514)
         Dim frm = SavedIde(doc)
         Try
@@ -724,6 +731,24 @@ Public Class CTeEntryTests
             frm.SBOForm.Items.Item("btnFinEmi").Click()
             fin = App().Forms.ActiveForm
             Assert.Equal(key, CStr(fin.DataSources.DataTables.Item("_DtInfNFe").GetValue("U_chave", 0)).Trim())
+            DirectCast(fin.Items.Item("_GridNFe").Specific, SAPbouiCOM.Grid).Columns.Item("U_chave").Click(0, DoubleClick:=True)
+            nfe = App().Forms.ActiveForm
+            Assert.Equal(key, DirectCast(nfe.Items.Item("txt300").Specific, SAPbouiCOM.EditText).Value.Trim())
+            For Each unitKind In {"UT", "UC"}
+                App().RightClick(nfe.UniqueID, "_Grid" & If(unitKind = "UT", "InfUT", "UC"), nfe.UniqueID & If(unitKind = "UT", "_RcAddInfUnidTransp", "_RcAddInfUnidCarga"))
+                Dim unit = App().Forms.ActiveForm
+                DirectCast(unit.Items.Item("txt1").Specific, SAPbouiCOM.ComboBox).Select("1", SAPbouiCOM.BoSearchKey.psk_ByValue)
+                Fill(unit, "txt2", "UNID-" & unitKind)
+                unit.Items.Item("btnUP").Click()
+                App().MessageBoxAnswers.Enqueue(1)
+                unit.Items.Item("btnLXml").Click()
+                Assert.Equal("Registros importados com sucesso.", App().StatusBar.LastText)
+                Dim seals = unit.DataSources.DataTables.Item("_DtLUT")
+                Assert.Equal(2, seals.Rows.Count)
+                Assert.Equal("LAC-02", CStr(seals.GetValue("U_nLacre", 1)).Trim())
+                unit.Close()
+            Next
+            nfe.Close()
             fin.Close()
         Finally
             App().ClientKind = SAPbouiCOM.BoClientType.ct_Desktop

@@ -240,11 +240,15 @@ Public Class CTeOSEntryTests
     End Sub
 
     ''' <summary>The all-in-one CT-e editor is opened by nothing in the add-on; it opens through its own Show for a document
-    ''' (it then becomes SubMain.CurrentFrmCTe), and the sub-forms that take it as parent save their rows.</summary>
+    ''' (it then becomes SubMain.CurrentFrmCTe); its own button saves, and the sub-forms that take it as parent save their rows.</summary>
     <Fact>
     Public Sub CTeEditor_SubFormsSaveTheirRows()
         Dim app = Client()
         Dim doc = AddInvoice(57, 1)
+        ' The customer's tax IDs and ship-to address as the client copies them onto the document.
+        SAPbobsCOM.CompanyDatabase.Execute("INSERT INTO ""INV12"" (""DocEntry"", ""StreetS"", ""StreetNoS"", ""BlockS"", ""ZipCodeS"", ""CountyS"", ""StateS"", ""CountryS"", ""AddrTypeS"", ""TaxId0"", ""TaxId1"") " &
+                                           "VALUES (@p0, 'das Flores', '100', 'Centro', '01001-000', '8001', 'SP', 'BR', 'Rua', '33.444.555/0001-81', '222222222222')", doc.DocEntry)
+        Assert.True(doc.GetByKey(doc.DocEntry))
         Dim editor As New Norritec.CTe.Forms.LORLEZAFrmCTe()
         editor.Show(doc, 133)
         Dim current = GetType(Norritec.CTe.Controllers.UIController).Assembly.GetType("Norritec.CTe.SubMain", True).GetProperty("CurrentFrmCTe")
@@ -252,6 +256,23 @@ Public Class CTeOSEntryTests
             Assert.Equal("", app.StatusBar.LastText)
             Assert.StartsWith("CT-e emitido por 11.222.333/0001-81", editor.SBOForm.Title)
             Assert.Same(editor, current.GetValue(Nothing))
+            ' A key typed marks it changed; its own button then saves IDE, COMPL and the rows of its tabs.
+            Type(editor.SBOForm, "txt4", "Prestação de serviço de transporte")
+            For Each party In {"txtExp", "txtRec"}
+                DirectCast(editor.SBOForm.Items.Item(party).Specific, SAPbouiCOM.ComboBox).Select("0", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            Next
+            editor.SBOForm.ChooseFromList("txt187", "C8001")
+            DirectCast(editor.SBOForm.Items.Item("txt290").Specific, SAPbouiCOM.ComboBox).Select("40", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            Type(editor.SBOForm, "txt470", "12345678")
+            editor.SBOForm.Items.Item("btnUP").Click()
+            Assert.Equal("Registro atualizado com sucesso.", app.StatusBar.LastText)
+            Assert.Equal("CT-e " & GetType(Norritec.CTe.Forms.LORLEZAFrmCTe).Assembly.GetName().Version.ToString(), CStr(Scalar("SELECT ""U_verProc"" FROM ""@LORLEZA_CTE_IDE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
+            Assert.Equal("manager", CStr(Scalar("SELECT ""U_xEmi"" FROM ""@LORLEZA_CTE_COMPL"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
+            Assert.Equal("40", CStr(Scalar("SELECT ""U_CST"" FROM ""@LORLEZA_CTE_ICMS"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
+            Assert.Equal("33444555000181", CStr(Scalar("SELECT ""U_CNPJ"" FROM ""@LORLEZA_CTE_DEST"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
+            Assert.Equal("12345678", CStr(Scalar("SELECT ""U_RNTRC"" FROM ""@LORLEZA_CTE_RODO"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
+            ' A right click on one of its grids offers "Adicionar linha".
+            app.RightClick(editor.SBOForm.UniqueID, "_GridObsC", editor.SBOForm.UniqueID & "_RcAddObsCont")
             EditorSubForms(app, editor, doc)
             ' As the current CT-e form, the editor follows the marketing document the user finds next (DocumentForm reloads it).
             Dim other = AddInvoice(57, 1)
@@ -263,7 +284,7 @@ Public Class CTeOSEntryTests
             Assert.Equal(other.DocEntry, editor.DocPublic.DocEntry)
             invoice.Close()
         Finally
-            ' The editor's own unload handler is not wired (no Handles), so closing it leaves CurrentFrmCTe set.
+            ' Closing runs the editor's unload handler, which clears CurrentFrmCTe; cleared here too should the test stop early.
             editor.Close()
             current.SetValue(Nothing, Nothing)
         End Try
@@ -373,9 +394,13 @@ Public Class CTeOSEntryTests
         Dim doc As SAPbobsCOM.Documents = Nothing
         Dim ide = SavedCTeOS(app, doc)
         Assert.Equal(150.0, CDbl(Scalar("SELECT ""U_vComp"" FROM ""@LORLEZA_CTE_COMP"" WHERE ""U_DocEntry"" = @p0 AND ""U_xNome"" = 'Frete'", doc.DocEntry)))
+        ' The invoice's federal taxes (PIS, COFINS) as the client keeps them in INV4.
+        SAPbobsCOM.CompanyDatabase.Execute("DELETE FROM ""OSTT"" WHERE ""AbsId"" IN (9120, 9121); INSERT INTO ""OSTT"" (""AbsId"", ""Name"") VALUES (9120, 'PIS'), (9121, 'COFINS')")
+        SAPbobsCOM.CompanyDatabase.Execute("INSERT INTO ""INV4"" (""DocEntry"", ""LineNum"", ""StaType"", ""TaxRate"", ""TaxSum"", ""BaseSum"") VALUES (@p0, 0, 9120, 0.65, 0.98, 150), (@p0, 0, 9121, 3, 4.5, 150)", doc.DocEntry)
         ide.Items.Item("btnServImp").Click()
         Dim taxes = app.Forms.ActiveForm
         Assert.Equal("AGLCTeOsFrSer", taxes.TypeEx)
+        Assert.Equal("", app.StatusBar.LastText)
         Dim grid As SAPbouiCOM.Grid = taxes.Items.Item("_GridComp").Specific
         Assert.Equal("Frete", CStr(grid.DataTable.GetValue("U_xNome", 0)).Trim())
         taxes.Items.Item("btnUP").Click()
@@ -385,6 +410,7 @@ Public Class CTeOSEntryTests
         Assert.Equal("Registro atualizado com sucesso.", app.StatusBar.LastText)
         Assert.Equal("40", CStr(Scalar("SELECT ""U_CST"" FROM ""@LORLEZA_CTE_ICMS"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
         Assert.NotNull(Scalar("SELECT ""Code"" FROM ""@LORLEZA_CTE_IMP_FEDERAL"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry))
+        Assert.Equal(4.5, CDbl(Scalar("SELECT ""U_vCOFINS"" FROM ""@LORLEZA_CTE_IMP_FEDERAL"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
 
         ' A component added through the grid's context menu (AGLCTeCompOS) needs its number.
         app.RightClick(taxes.UniqueID, "_GridComp", taxes.UniqueID & "_RcAddComp")
@@ -437,6 +463,14 @@ Public Class CTeOSEntryTests
         Type(insurance, "txt3", "APOL-77")
         insurance.Items.Item("btnUP").Click()
         Assert.Equal("APOL-77", CStr(Scalar("SELECT ""U_nApol"" FROM ""@LORLEZA_CTE_SEG"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13' AND ""U_respSeg"" = '4'", doc.DocEntry)))
+        ' A double click on the listed insurance reopens it, and its Delete removes it.
+        insurance.Close()
+        DirectCast(fin.Items.Item("_GridSeg").Specific, SAPbouiCOM.Grid).Columns.Item("U_nApol").Click(0, DoubleClick:=True)
+        insurance = app.Forms.ActiveForm
+        Assert.Equal("APOL-77", Text(insurance, "txt3").Value.Trim())
+        app.MessageBoxAnswers.Enqueue(1)
+        insurance.Items.Item("btnDel").Click()
+        Assert.Null(Scalar("SELECT ""Code"" FROM ""@LORLEZA_CTE_SEG"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry))
 
         app.RightClick(fin.UniqueID, "_GridDcRf", fin.UniqueID & "_RcAddDcRef")
         Dim reference = app.Forms.ActiveForm
@@ -448,11 +482,13 @@ Public Class CTeOSEntryTests
         Assert.Equal("Registro atualizado com sucesso.", app.StatusBar.LastText)
         Assert.Equal("4711", CStr(Scalar("SELECT ""U_nDoc"" FROM ""@LORLEZA_CTE_INFNF"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
 
-        ' GTV-e from a CSV the user uploads (browser client): only the rows of the tomador's CNPJ are taken.
+        ' GTV-e from a CSV the user uploads (browser client): only the rows of the tomador's CNPJ are taken, values of
+        ' 1000 or more with their thousands separator.
         Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "gtve-" & doc.DocEntry & ".csv")
         Dim key = "35" & doc.DocEntry.ToString().PadLeft(42, "0"c)
         IO.File.WriteAllText(csv, "cnpj;chave;tipo;valor;nome" & vbCrLf & "33.444.555/0001-81;" & key & ";1;12,50;Custodia" & vbCrLf &
-                                  "99.999.999/0001-99;" & key.Replace("35", "41") & ";2;9,00;Embarque" & vbCrLf)
+                                  "99.999.999/0001-99;" & key.Replace("35", "41") & ";2;9,00;Embarque" & vbCrLf &
+                                  "33.444.555/0001-81;" & key.Replace("35", "43") & ";1;1.500,00;Custodia" & vbCrLf)
         Try
             ClientOfSubMain(app)
             app.ClientKind = SAPbouiCOM.BoClientType.ct_Browser
@@ -464,16 +500,19 @@ Public Class CTeOSEntryTests
             ClientOfSubMain(Nothing)
             IO.File.Delete(csv)
         End Try
-        Dim gtve = SAPbobsCOM.CompanyDatabase.Query("SELECT ""U_chave"", ""U_vComp"" FROM ""@LORLEZA_CTE_INFGTVE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)
-        Assert.Equal(1, gtve.Rows.Count)
+        Dim gtve = SAPbobsCOM.CompanyDatabase.Query("SELECT ""U_chave"", ""U_vComp"" FROM ""@LORLEZA_CTE_INFGTVE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13' ORDER BY ""U_vComp""", doc.DocEntry)
+        Assert.Equal(2, gtve.Rows.Count)
         Assert.Equal(key, CStr(gtve.Rows(0)(0)))
         Assert.Equal(12.5, CDbl(gtve.Rows(0)(1)))
+        Assert.Equal(1500.0, CDbl(gtve.Rows(1)(1)))
 
         fin.Close()
         ide.Items.Item("btnFinEmi").Click()
         fin = app.Forms.ActiveForm
         Assert.Equal("Transporte de valores", Text(fin, "txt10").Value)
         Assert.Equal(key, CStr(fin.DataSources.DataTables.Item("_DtInfGvte").GetValue("U_chave", 0)).Trim())
+        DirectCast(fin.Items.Item("_GridGvte").Specific, SAPbouiCOM.Grid).Columns.Item("U_chave").Click(0, DoubleClick:=True)
+        Assert.Equal(key, Text(app.Forms.ActiveForm, "txtChGtve").Value.Trim())
     End Sub
 
     ''' <summary>Road modal of the CT-e OS (AGLCTeOsFrModal): the vehicle comes from the vehicle register through the zoom,

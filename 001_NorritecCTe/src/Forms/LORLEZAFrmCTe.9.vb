@@ -199,7 +199,7 @@ Partial Public Class LORLEZAFrmCTe
 #Region " App_Events "
 
 #Region " ItemEvent "
-    Private Sub _Application_ItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
+    Private Sub _Application_ItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
 #Region " BeforeAction "
         ' Every application item event arrives here, so everything is limited to this form's own
         ' UID.
@@ -294,7 +294,7 @@ Partial Public Class LORLEZAFrmCTe
     ''' <summary>
     ''' RightClick event Implementation
     ''' </summary>
-    Private Sub _Application_RightClickEvent(ByRef eventInfo As SAPbouiCOM.ContextMenuInfo, ByRef BubbleEvent As Boolean)
+    Private Sub _Application_RightClickEvent(ByRef eventInfo As SAPbouiCOM.ContextMenuInfo, ByRef BubbleEvent As Boolean) Handles _Application.RightClickEvent
         ' One add-line context entry is offered per grid; each call gets the clicked item in
         ' eventInfo along with its grid's UID.
         If eventInfo.FormUID = Me.SBOForm.UniqueID Then
@@ -323,7 +323,7 @@ Partial Public Class LORLEZAFrmCTe
 
 #Region " MenuEvent "
 
-    Private Sub SBO_Application_MenuEvent(ByRef pVal As SAPbouiCOM.MenuEvent, ByRef BubbleEvent As Boolean)
+    Private Sub SBO_Application_MenuEvent(ByRef pVal As SAPbouiCOM.MenuEvent, ByRef BubbleEvent As Boolean) Handles _Application.MenuEvent
         ' Sub-forms are created only after the menu action; every creator receives the MenuUID, so
         ' each must act only on its own menu ID.
         If Not pVal.BeforeAction Then
