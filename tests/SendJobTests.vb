@@ -706,4 +706,21 @@ Public Class SendJobTests
         End Try
     End Sub
 
+    ' Job 30 (issue 25): a CT-e whose parties screen saved an empty sender and that has no ICMS in
+    ' imp is refused by the schema validation with its message; nothing goes to SEFAZ.
+    <Fact>
+    Public Sub Send_EmptySender_RefusedBySchemaBeforeSending()
+        Dim frm = EnteredCTe(8625)
+        Try
+            Dim docEntry = DocEntryOf(frm)
+            Sql("UPDATE ""@LORLEZA_CTE_REM"" SET ""U_CNPJ"" = '', ""U_CPF"" = '', ""U_IE"" = '', ""U_xNome"" = '', ""U_xLgr"" = '', ""U_nro"" = '', ""U_xBairro"" = '', ""U_cMun"" = '', ""U_xMun"" = '', ""U_CEP"" = '', ""U_UF"" = '', ""U_cPais"" = '', ""U_xPais"" = '' WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", docEntry)
+            Send(frm)
+            Assert.StartsWith("Mensagem: ", App().MessageBoxTexts.Last())
+            Assert.Contains("enderReme", App().MessageBoxTexts.Last())
+            Assert.Equal(0, Events(docEntry).Rows.Count)
+        Finally
+            frm.SBOForm?.Close()
+        End Try
+    End Sub
+
 End Class
