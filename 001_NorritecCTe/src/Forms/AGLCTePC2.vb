@@ -232,7 +232,7 @@ Public Class AGLCTePC2
 
         'Populando Grid
         Me._Grid.DataTable = Me._DataTable
-        Me._Grid.SelectionMode = SAPbouiCOM.BoMatrixSelect.ms_Single
+        Me._Grid.SelectionMode = SAPbouiCOM.BoMatrixSelect.ms_Auto
         ' Every status query must return these columns, because Columns.Item fails on a missing
         ' name. They stay hidden but are read back by PopulateSelectedRows and btnOpenDoc.
         Me._Grid.Columns.Item("ObjType").Visible = False
@@ -343,8 +343,7 @@ Public Class AGLCTePC2
                                                  End Try
                                              End Sub)
             Else
-                ' The message asks for Ctrl+Click; the grid is set to single selection, while
-                ' btnAllSel adds every row.
+                ' The grid takes several rows with Ctrl+Click; btnAllSel adds every row.
                 Throw New Exception($"Nenhum documento foi selecionado.{vbCrLf}Use Ctrl+Clique para selecionar uma ou mais linhas.")
             End If
         Catch ex As Exception
