@@ -453,9 +453,10 @@ Public Class ConfigJobTests
     End Sub
 
     ' Job 12: the chooser lists the Crystal runtimes installed where the code looks (the Windows
-    ' folder's assembly cache, here the stand-in's runtime placed there as its set-up does); the one
-    ' chosen replaces the configured version in the add-on's .exe.config (setting and binding
-    ' redirects), and the add-on is asked to restart.
+    ' folder's assembly cache, here the stand-in's runtime placed there as its set-up does) and opens
+    ' with it selected, as it exports the shipped RptTeste.rpt; the one chosen replaces the configured
+    ' version in the add-on's .exe.config (setting and binding redirects), and the add-on is asked to
+    ' restart.
     <Fact>
     Public Sub ReportRuntimeChooser_ListsTheInstalledRuntimeAndWritesTheChosenOneIntoTheConfig()
         Dim app = Client()
@@ -477,6 +478,7 @@ Public Class ConfigJobTests
             Dim form = app.Forms.ActiveForm
             Dim combo = CType(form.Items.Item("ddlV").Specific, SAPbouiCOM.ComboBox)
             Assert.Contains(version, combo.ValidValues.Cast(Of SAPbouiCOM.ValidValue)().Select(Function(v) v.Description))
+            Assert.Equal(version, combo.Selected.Description)
             combo.Select(version, SAPbouiCOM.BoSearchKey.psk_ByDescription)
             form.Items.Item("btnSave").Click()
 

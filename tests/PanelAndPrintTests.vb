@@ -328,8 +328,8 @@ Public Class PanelAndPrintTests
             Assert.Equal(after(4), grid.Rows.Count)
             ' The user picks the two CT-es of this test (Ctrl+Click) and exports their PDFs.
             Dim rowOf = Function(e As Integer) Enumerable.Range(0, grid.Rows.Count).First(Function(r) CInt(grid.DataTable.GetValue("Numerador", r)) = e)
-            grid.Rows.SelectedRows.Add(rowOf(good))
-            grid.Rows.SelectedRows.Add(rowOf(bad))
+            grid.Columns.Item("Numerador").Click(rowOf(good))
+            grid.Columns.Item("Numerador").Click(rowOf(bad), Modifiers:=SAPbouiCOM.BoModifiersEnum.mt_CTRL)
             list.Items.Item("btnExpPDF").Click()
             Dim log = Function() CStr(list.Items.Item("txtLog").Specific.Value)
             Dim waited = Stopwatch.StartNew()
@@ -379,8 +379,8 @@ Public Class PanelAndPrintTests
 
     ' Job 41: for branch 1 and a date range, the XML restore refuses an empty range with its message,
     ' "juntar XML" rebuilds the missing cteProc record, then writes <key>-CTe.xml and <key>-CancCTe.xml
-    ' into year/month/day folders, logs a row that cannot be restored and goes on, and overwrites a
-    ' file only when asked.
+    ' into year/month/day folders (a CC-e is no cancellation file), logs a row that cannot be restored
+    ' and goes on, and overwrites a file only when asked, with and without the folders.
     <Fact>
     Public Sub RestoreXml_WritesAuthorisedAndCancellationXmls_JoinsMissingProc_RefusesEmptyRange()
         Dim app = Client()
@@ -401,6 +401,14 @@ Public Class PanelAndPrintTests
                "U_XmlRet=" & $"<cteProc versao=""4.00"" {ns}><CTe><infCte Id=""CTe{Key(canc)}""/></CTe>{prot(Key(canc))}</cteProc>")
         AddRow("@LORLEZA_CTE_RETEVECTE", canc, "U_tpEvento=CteRecepcaoEvento", "U_cStat=135", "U_Ordenador=2", "U_XmlEnv=<eventoCTe><infEvento><tpEvento>110111</tpEvento></infEvento></eventoCTe>",
                "U_XmlRet=<procEventoCTe><retEventoCTe><infEvento><cStat>135</cStat></infEvento></retEventoCTe></procEventoCTe>")
+        Dim cce = Sub(entry As Integer, ord As String) AddRow("@LORLEZA_CTE_RETEVECTE", entry, "U_tpEvento=CteRecepcaoEvento", "U_cStat=135", "U_Ordenador=" & ord,
+                                      "U_XmlEnv=<eventoCTe><infEvento><tpEvento>110110</tpEvento></infEvento></eventoCTe>",
+                                      "U_XmlRet=<procEventoCTe><retEventoCTe><infEvento><tpEvento>110110</tpEvento><cStat>135</cStat></infEvento></retEventoCTe></procEventoCTe>")
+        cce(canc, "3")
+        Dim corr = NewCTe(725, docDate:=day)
+        AddRow("@LORLEZA_CTE_RETEVECTE", corr, "U_tpEvento=CteRecepcao", "U_cStat=100", "U_Ordenador=1", "U_XmlEnv=" & env(Key(corr)),
+               "U_XmlRet=" & $"<cteProc versao=""4.00"" {ns}><CTe><infCte Id=""CTe{Key(corr)}""/></CTe>{prot(Key(corr))}</cteProc>")
+        cce(corr, "2")
         Dim inut = NewCTe(724, docDate:=day)
         AddRow("@LORLEZA_CTE_RETEVECTE", inut, "U_tpEvento=CteInutilizacao", "U_cStat=102", "U_Ordenador=1", "U_XmlEnv=<inutCTe><infInut/></inutCTe>", "U_XmlRet=<retInutCTe/>")
         Try
@@ -427,13 +435,16 @@ Public Class PanelAndPrintTests
             check("ckJuntaXml", False)
             check("ckAllDiv", True)
             form.Items.Item("btnRest").Click()
-            Assert.Equal($"4 arquivo(s) gerado(s) com sucesso. 1 arquivo(s) com falha(s). Veja as falhas no arquivo [{dir}].", app.MessageBoxTexts.Last())
+            Assert.Equal($"5 arquivo(s) gerado(s) com sucesso. 1 arquivo(s) com falha(s). Veja as falhas no arquivo [{dir}].", app.MessageBoxTexts.Last())
             Dim folder = IO.Path.Combine(dir, "Ano 2026", "Mes 5", "Dia 4")
             Dim autFile = IO.Path.Combine(folder, Key(aut) & "-CTe.xml")
             Assert.Contains("<protCTe", IO.File.ReadAllText(autFile))
             Assert.Equal(rebuilt, IO.File.ReadAllText(IO.Path.Combine(folder, Key(join) & "-CTe.xml")))
             Assert.True(IO.File.Exists(IO.Path.Combine(folder, Key(canc) & "-CTe.xml")))
             Assert.Contains("<cStat>135</cStat>", IO.File.ReadAllText(IO.Path.Combine(folder, Key(canc) & "-CancCTe.xml")))
+            Assert.DoesNotContain("110110", IO.File.ReadAllText(IO.Path.Combine(folder, Key(canc) & "-CancCTe.xml")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(folder, Key(corr) & "-CTe.xml")))
+            Assert.False(IO.File.Exists(IO.Path.Combine(folder, Key(corr) & "-CancCTe.xml")))
             Assert.Empty(IO.Directory.GetFiles(dir, "*.xml"))
             Dim log = IO.File.ReadAllText(IO.Path.Combine(dir, "Log.txt"))
             Assert.Contains($"Doc: {inut} Tipo: ", log)
@@ -446,6 +457,17 @@ Public Class PanelAndPrintTests
             check("ckSob", True)
             form.Items.Item("btnRest").Click()
             Assert.Contains("<protCTe", IO.File.ReadAllText(autFile))
+            ' The same straight into the chosen folder.
+            check("ckAllDiv", False)
+            form.Items.Item("btnRest").Click()
+            Dim rootFile = IO.Path.Combine(dir, Key(aut) & "-CTe.xml")
+            IO.File.WriteAllText(rootFile, "antigo")
+            check("ckSob", False)
+            form.Items.Item("btnRest").Click()
+            Assert.Equal("antigo", IO.File.ReadAllText(rootFile))
+            check("ckSob", True)
+            form.Items.Item("btnRest").Click()
+            Assert.Contains("<protCTe", IO.File.ReadAllText(rootFile))
         Finally
             Release(app)
         End Try

@@ -645,9 +645,6 @@ Public Class LORLEZARestXML
     End Function
 
     Private Shared Sub WriteAllXmlInFile(ByRef Doc As RestXMLModel, ByVal FullName As String)
-        'Se o arquivo já existir não faz nada
-        If My.Computer.FileSystem.FileExists(FullName) Then Exit Sub
-
         Dim xml As String = Doc.Xml
         ' A document with no stored XML fails instead of producing an empty file.
         If String.IsNullOrEmpty(xml) Then Throw New Exception("Arquivo não encontrado.")
