@@ -16,8 +16,9 @@ Public Class PanelSendTests
         SendJobTests.WriteSettings()
         Dim entries = {8801, 8802, 8803}.Select(Function(s)
                                                      Dim frm = SendJobTests.EnteredCTe(s)
+                                                     Dim docEntry = SendJobTests.DocEntryOf(frm)
                                                      frm.SBOForm.Close()
-                                                     Return SendJobTests.DocEntryOf(frm)
+                                                     Return docEntry
                                                  End Function).ToArray()
         Try
             app.ActivateMenuItem("MN_LORLEZA_CTE_CTRL")
