@@ -54,6 +54,11 @@ Partial Public Class Application
         StatusBar.SetText(Text, Seconds, If(IsError, BoStatusBarMessageType.smt_Error, BoStatusBarMessageType.smt_Warning))
     End Sub
 
+    ''' <summary>Takes the Windows messages of the type out of the client's message queue (or lets them through again); this client
+    ''' has no window, so no message waits.</summary>
+    Public Sub RemoveWindowsMessage(WindowsMessage As BoWindowsMessageType, Remove As Boolean)
+    End Sub
+
     Public Function CreateObject(Type As BoCreatableObjectType) As Object
         Select Case Type
             Case BoCreatableObjectType.cot_MenuCreationParams : Return New MenuCreationParams()
@@ -133,33 +138,37 @@ Partial Public Class Application
         Return ""
     End Function
 
-    Friend Function RaiseItem(pVal As ItemEvent) As Boolean
-        Dim bubble = True
-        If ItemEventEvent Is Nothing Then Return bubble
-        ' A handler removed while the event is handed out (e.g. by a form that closed) gets no more of it.
-        For Each h As ItemEventEventHandler In ItemEventEvent.GetInvocationList()
-            If ItemEventEvent IsNot Nothing AndAlso Array.IndexOf(ItemEventEvent.GetInvocationList(), h) >= 0 Then h(pVal.FormUID, pVal, bubble)
+    ''' <summary>Hands an event to each of its handlers in turn and returns the arguments as the handlers left them. A handler
+    ''' removed meanwhile (e.g. by a form that closed) gets no more of it; one that throws is reported, as the client reports it,
+    ''' and the other handlers still get the event.</summary>
+    Private Function Hand(handlers As Func(Of [Delegate]), ParamArray args() As Object) As Object()
+        If handlers() Is Nothing Then Return args
+        For Each h In handlers().GetInvocationList()
+            If handlers() Is Nothing OrElse Array.IndexOf(handlers().GetInvocationList(), h) < 0 Then Continue For
+            Try
+                h.DynamicInvoke(args)
+            Catch ex As Reflection.TargetInvocationException
+                Console.Error.WriteLine("Add-on event handler " & h.Method.DeclaringType.FullName & "." & h.Method.Name & " failed: " & ex.InnerException.ToString())
+            End Try
         Next
-        Return bubble
+        Return args
+    End Function
+
+    Friend Function RaiseItem(pVal As ItemEvent) As Boolean
+        Return CBool(Hand(Function() ItemEventEvent, pVal.FormUID, pVal, True)(2))
     End Function
 
     Friend Function RaiseMenu(uid As String, before As Boolean) As Boolean
-        Dim bubble = True
         Dim e As New MenuEvent With {.MenuUID = uid, .BeforeAction = before}
-        RaiseEvent MenuEvent(e, bubble)
-        Return bubble
+        Return CBool(Hand(Function() MenuEventEvent, e, True)(1))
     End Function
 
     Friend Function RaiseFormData(info As BusinessObjectInfo) As Boolean
-        Dim bubble = True
-        RaiseEvent FormDataEvent(info, bubble)
-        Return bubble
+        Return CBool(Hand(Function() FormDataEventEvent, info, True)(1))
     End Function
 
     Friend Function RaiseRightClick(info As ContextMenuInfo) As Boolean
-        Dim bubble = True
-        RaiseEvent RightClickEvent(info, bubble)
-        Return bubble
+        Return CBool(Hand(Function() RightClickEventEvent, info, True)(1))
     End Function
 
     ''' <summary>A user's right click on an item: RightClickEvent before (handlers add their context menus), the menu the user
@@ -173,7 +182,7 @@ Partial Public Class Application
     End Sub
 
     Friend Sub RaiseApp(type As BoAppEventTypes)
-        RaiseEvent AppEvent(type)
+        Hand(Function() AppEventEvent, type)
     End Sub
 End Class
 

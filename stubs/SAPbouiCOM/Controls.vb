@@ -38,7 +38,7 @@ Partial Public Class WebBrowser
     End Sub
 End Class
 
-''' <summary>A text box. Setting Value or String is the user's typing: et_VALIDATE before/after, then et_LOST_FOCUS.</summary>
+''' <summary>A text box. Setting Value or String is the user's typing: et_VALIDATE, then et_LOST_FOCUS, each before/after.</summary>
 Partial Public Class EditText
     Friend ReadOnly Owner As Item
     Private _value As String = ""
@@ -72,8 +72,9 @@ Partial Public Class EditText
         _raising = True
         Try
             If Owner.Form.Act(BoEventTypes.et_VALIDATE, Owner.UniqueID, Sub() SetText(v)) Then
-                Owner.Form.Raise(BoEventTypes.et_LOST_FOCUS, Owner.UniqueID, False)
+                Owner.Form.Act(BoEventTypes.et_LOST_FOCUS, Owner.UniqueID, Nothing)
             End If
+            If Active Then Owner.Form.FocusValue = GetText()
         Finally
             _raising = False
         End Try
@@ -98,13 +99,26 @@ Partial Public Class EditText
     End Property
 End Class
 
-''' <summary>A drop-down list. Select is the user's choice: et_COMBO_SELECT before/after.</summary>
+''' <summary>A drop-down list. Select is the user's choice: the focus moves to it, et_COMBO_SELECT before/after.</summary>
 Partial Public Class ComboBox
     Friend ReadOnly Owner As Item
     Private _value As String = ""
     Public ReadOnly Property DataBind As DataBind
     Public ReadOnly Property ValidValues As New ValidValues()
+
+    ''' <summary>True when the combo has the focus (it is its form's ActiveItem).</summary>
     Public Property Active As Boolean
+        Get
+            Return Owner.Form.ActiveItem = Owner.UniqueID
+        End Get
+        Set(value As Boolean)
+            If value Then
+                Owner.Form.MoveFocus(Owner.UniqueID)
+            ElseIf Active Then
+                Owner.Form.MoveFocus("")
+            End If
+        End Set
+    End Property
 
     Friend Sub New(it As Item)
         Owner = it
@@ -137,6 +151,7 @@ Partial Public Class ComboBox
 
     Public Sub [Select](Index As Object, Optional SearchKey As BoSearchKey = BoSearchKey.psk_Index)
         Dim vv = ValidValues.Find(Index, SearchKey)
+        Owner.Form.MoveFocus(Owner.UniqueID)
         If vv.Value = GetText() Then Return
         Owner.Form.Act(BoEventTypes.et_COMBO_SELECT, Owner.UniqueID, Sub() SetText(vv.Value))
     End Sub

@@ -43,6 +43,9 @@ End Class
 Partial Public Class DBDataSource
     Private ReadOnly _columns As New List(Of System.Data.DataColumn)
     Private ReadOnly _rows As New List(Of String())
+    ''' <summary>The most characters of each text field, and the user fields' default values, as the company database has them.</summary>
+    Private ReadOnly _sizes As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+    Private ReadOnly _defaults As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
     Public ReadOnly Property TableName As String
     Public Property Offset As Integer
@@ -55,7 +58,19 @@ Partial Public Class DBDataSource
             _columns.Add(c)
         Next
         Fields = New Fields(_columns.Select(Function(c) c.ColumnName).ToList())
+        For Each r As System.Data.DataRow In SAPbobsCOM.CompanyDatabase.Query("SELECT c.column_name, c.character_maximum_length, f.""Dflt"" FROM information_schema.columns c " &
+                "LEFT JOIN ""CUFD"" f ON f.""TableID"" = c.table_name AND 'U_' || f.""AliasID"" = c.column_name WHERE c.table_schema = current_schema() AND c.table_name = @p0", table).Rows
+            If Not IsDBNull(r(1)) Then _sizes(CStr(r(0))) = CInt(r(1))
+            If Not IsDBNull(r(2)) AndAlso CStr(r(2)) <> "" Then _defaults(CStr(r(0))) = CStr(r(2))
+        Next
     End Sub
+
+    ''' <summary>The most characters the field takes (0 when it has no such limit).</summary>
+    Friend Function FieldSize(Index As Object) As Integer
+        Dim size As Integer
+        _sizes.TryGetValue(_columns(ColumnIndex(Index)).ColumnName, size)
+        Return size
+    End Function
 
     Public ReadOnly Property Size As Integer
         Get
@@ -81,11 +96,18 @@ Partial Public Class DBDataSource
         _rows(RecordNumber)(ColumnIndex(Index)) = If(String.IsNullOrEmpty(NewVal), BlankValue(Index), NewVal)
     End Sub
 
-    ''' <summary>Inserts a blank record before the given position (at the end when it is the size): numbers 0, the rest empty.</summary>
+    ''' <summary>Inserts a new record before the given position (at the end when it is the size): each user field its default value,
+    ''' as in the client; the other fields are blank (numbers 0, the rest empty).</summary>
     Public Sub InsertRecord(RecordNumber As Integer)
+        InsertRecord(RecordNumber, True)
+    End Sub
+
+    ''' <summary>A new record, without the default values when defaults is False (a record to find by).</summary>
+    Friend Sub InsertRecord(RecordNumber As Integer, defaults As Boolean)
         Dim row(_columns.Count - 1) As String
         For i = 0 To row.Length - 1
-            row(i) = BlankValue(i)
+            Dim d As String = Nothing
+            row(i) = If(defaults AndAlso _defaults.TryGetValue(_columns(i).ColumnName, d), ToSapText(ToDbValue(d, _columns(i).DataType)), BlankValue(i))
         Next
         _rows.Insert(Math.Min(Math.Max(RecordNumber, 0), _rows.Count), row)
     End Sub
@@ -262,10 +284,16 @@ Partial Public Class DataTable
         Columns = New DataColumns(Me)
     End Sub
 
-    ''' <summary>As in the client, a query without rows leaves one empty row.</summary>
+    ''' <summary>The grids that were given the table.</summary>
+    Friend ReadOnly Grids As New List(Of Grid)
+
+    ''' <summary>As in the client, a query without rows leaves one empty row, and the grids that show the table lose their selected rows.</summary>
     Public Sub ExecuteQuery(QueryStr As String)
         Table = SAPbobsCOM.CompanyDatabase.Query(QueryStr)
         If Table.Rows.Count = 0 Then Table.Rows.Add(Table.NewRow())
+        For Each g In Grids.Where(Function(x) x.DataTable Is Me)
+            g.Rows.SelectedRows.Clear()
+        Next
     End Sub
 
     Public Sub Clear()

@@ -34,6 +34,10 @@ Public Enum BoAppEventTypes
     aet_ServerTerminition = 4
 End Enum
 
+Public Enum BoWindowsMessageType
+    bo_WM_TIMER = 275
+End Enum
+
 Public Enum BoClientType
     ct_Desktop = 0
     ct_Browser = 1

@@ -18,9 +18,9 @@ Partial Public Class EditText
         End Get
         Set(value As Boolean)
             If value Then
-                Owner.Form.ActiveItem = Owner.UniqueID
+                Owner.Form.MoveFocus(Owner.UniqueID)
             ElseIf Active Then
-                Owner.Form.ActiveItem = ""
+                Owner.Form.MoveFocus("")
             End If
         End Set
     End Property

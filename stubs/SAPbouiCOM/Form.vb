@@ -25,6 +25,8 @@ Partial Public Class Form
     ''' <summary>The business object type of the client's own document forms (e.g. "13").</summary>
     Friend Property ObjectType As String = ""
     Friend Property Closed As Boolean
+    ''' <summary>The value of the active item (ActiveItem) when it got the focus.</summary>
+    Friend Property FocusValue As String
 
     Friend Sub New(app As Application, uid As String, formType As String)
         Me.App = app
@@ -71,6 +73,28 @@ Partial Public Class Form
         If Closed Then Throw New InvalidOperationException("Form is closed: " & UniqueID)
     End Sub
 
+    ''' <summary>The focus moves to the item ("" for none). The edit field or combo that had it is left first, as in the client:
+    ''' et_VALIDATE when its value changed since it got the focus, then et_LOST_FOCUS, each before and after.</summary>
+    Friend Sub MoveFocus(itemUID As String)
+        Dim left = ActiveItem
+        If left = itemUID Then Return
+        Dim was = FocusValue
+        Dim now = ValueOf(left)
+        ActiveItem = itemUID
+        FocusValue = ValueOf(itemUID)
+        If now Is Nothing Then Return
+        If now <> was Then Act(BoEventTypes.et_VALIDATE, left, Nothing)
+        Act(BoEventTypes.et_LOST_FOCUS, left, Nothing)
+    End Sub
+
+    ''' <summary>The value of an edit field or combo; Nothing for other items.</summary>
+    Private Function ValueOf(itemUID As String) As String
+        Dim s = Items.Cast(Of Item)().FirstOrDefault(Function(x) x.UniqueID = itemUID)?.Specific
+        If TypeOf s Is EditText Then Return DirectCast(s, EditText).GetText()
+        If TypeOf s Is ComboBox Then Return DirectCast(s, ComboBox).GetText()
+        Return Nothing
+    End Function
+
     ''' <summary>Raises one item event of this form; returns BubbleEvent.</summary>
     Friend Function Raise(type As BoEventTypes, itemUID As String, before As Boolean, Optional colUID As String = "", Optional row As Integer = -1, Optional charPressed As Integer = 0, Optional modifiers As BoModifiersEnum = BoModifiersEnum.mt_None) As Boolean
         Dim e As New ItemEvent With {
@@ -102,19 +126,20 @@ Partial Public Class Form
             .FormTypeEx = TypeEx, .FormMode = CInt(Mode), .ItemUID = itemUID, .ChooseFromListUID = cflUID, .SelectedObjects = picked})
     End Sub
 
-    ''' <summary>A user's action: the event before, the action (unless a handler set BubbleEvent False), the event after.</summary>
+    ''' <summary>A user's action: the event before, the action (unless a handler set BubbleEvent False), the event after. Once a
+    ''' handler has closed the form, the action goes no further (False), as in the client.</summary>
     Friend Function Act(type As BoEventTypes, itemUID As String, action As System.Action, Optional colUID As String = "", Optional row As Integer = -1, Optional modifiers As BoModifiersEnum = BoModifiersEnum.mt_None) As Boolean
-        If Not Raise(type, itemUID, True, colUID, row, 0, modifiers) Then Return False
+        If Not Raise(type, itemUID, True, colUID, row, 0, modifiers) OrElse Closed Then Return False
         If action IsNot Nothing Then action()
-        Raise(type, itemUID, False, colUID, row, 0, modifiers)
-        Return True
+        If Not Closed Then Raise(type, itemUID, False, colUID, row, 0, modifiers)
+        Return Not Closed
     End Function
 
-    ''' <summary>Empties the data sources to one blank record (find and add mode).</summary>
+    ''' <summary>Empties the data sources to one new record (add mode), blank in find mode.</summary>
     Friend Sub ClearRecord()
         For Each ds As DBDataSource In DataSources.DBDataSources
             ds.Clear()
-            ds.InsertRecord(0)
+            ds.InsertRecord(0, Mode <> BoFormMode.fm_FIND_MODE)
         Next
     End Sub
 
@@ -281,9 +306,10 @@ Partial Public Class Item
         End Get
     End Property
 
-    ''' <summary>A user's click: et_CLICK, then for buttons, check boxes and folders et_ITEM_PRESSED with the item's action.</summary>
+    ''' <summary>A user's click: the focus moves to the item, et_CLICK, then for buttons, check boxes and folders et_ITEM_PRESSED with the item's action.</summary>
     Public Sub Click(Optional ClickType As BoCellClickType = BoCellClickType.ct_Regular)
         If Not Enabled OrElse Not Visible Then Throw New InvalidOperationException("Item cannot be clicked: " & UniqueID)
+        Form.MoveFocus(UniqueID)
         If Not Form.Act(BoEventTypes.et_CLICK, UniqueID, Nothing) Then Return
         Select Case Type
             Case BoFormItemTypes.it_BUTTON
@@ -353,7 +379,9 @@ Partial Public Class DataBind
         Else
             Dim ds = _item.Form.DataSources.DBDataSources.Item(TableName)
             If ds.Size = 0 Then ds.InsertRecord(0)
-            ds.SetValue([Alias], ds.Offset, value)
+            ' Typing stops at the size of the table field, as in the client.
+            Dim size = ds.FieldSize([Alias])
+            ds.SetValue([Alias], ds.Offset, If(size > 0 AndAlso value.Length > size, value.Substring(0, size), value))
         End If
         Return True
     End Function

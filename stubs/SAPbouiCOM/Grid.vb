@@ -28,6 +28,7 @@ Partial Public Class Grid
         Set(v As DataTable)
             _dt = v
             Rows.SelectedRows.Clear()
+            If v IsNot Nothing Then v.Grids.Add(Me)
         End Set
     End Property
 
@@ -88,11 +89,12 @@ Partial Public Class GridColumn
         TitleObject.Caption = uid
     End Sub
 
-    ''' <summary>A user's click on a cell: et_CLICK before/after selects the row as the selection mode allows (Ctrl adds in ms_Auto); a double click follows with et_DOUBLE_CLICK.</summary>
+    ''' <summary>A user's click on a cell: the focus moves to the grid, et_CLICK before/after selects the row as the selection mode allows (Ctrl adds in ms_Auto); a double click follows with et_DOUBLE_CLICK.</summary>
     Public Sub Click(RowIndex As Integer, Optional DoubleClick As Boolean = False, Optional Modifiers As BoModifiersEnum = BoModifiersEnum.mt_None)
         If RowIndex < 0 OrElse RowIndex >= Grid.Rows.Count Then Throw New ArgumentOutOfRangeException(NameOf(RowIndex))
         Dim f = Grid.Owner.Form
         Dim uid = Grid.Owner.UniqueID
+        f.MoveFocus(uid)
         If Not f.Act(BoEventTypes.et_CLICK, uid,
                      Sub()
                          Dim sel = Grid.Rows.SelectedRows
