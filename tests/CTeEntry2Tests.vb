@@ -128,8 +128,9 @@ Public Class CTeEntry2Tests
     End Sub
 
     ' Job 22, a forecast "in the period": choosing it shows the end date (hidden for a single date);
-    ' without the end date the save is refused; both dates are saved. A passage is reopened from
-    ' its list with a double-click and removed (confirmed).
+    ' without the end date the save is refused; both dates are saved, and a change made through the
+    ' combo alone is saved too. A passage is reopened from its list with a double-click and removed
+    ' (confirmed).
     <Fact>
     Public Sub DeliveryForecastInPeriod_PassageReopenedAndRemoved()
         Dim doc = CTeEntryTests.NewInvoice(714)
@@ -154,6 +155,10 @@ Public Class CTeEntry2Tests
             Dim prev = Row("@LORLEZA_CTE_PREVENT", doc)
             Assert.Equal("4", CStr(prev("U_tpPer")))
             Assert.Equal(New Date(2026, 3, 20), CDate(prev("U_d2")))
+            ' Changed through its combo only, the forecast is saved by the next click.
+            period.Select("3", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            ent.Items.Item("btnUP").Click()
+            Assert.Equal("3", CStr(Row("@LORLEZA_CTE_PREVENT", doc)("U_tpPer")))
 
             App().RightClick(ent.UniqueID, "_GridPass", ent.UniqueID & "_RcAddPass")
             Dim pass = App().Forms.ActiveForm

@@ -1084,7 +1084,7 @@ Public Class CTeEntryTests
 
     ' Job 24, "Importar Doc": the customer's A/R invoices with a paper NF model (01) are listed in
     ' AGLCTeDocSAP by type and partner; the selected one becomes an INFNF row of the CT-e that points
-    ' back at it.
+    ' back at it. Of two NFs listed, "Remover" removes the selected one.
     <Fact>
     Public Sub SapDocumentImport_PaperNFOfTheCustomer()
         Dim source = NewInvoice(601)
@@ -1113,6 +1113,19 @@ Public Class CTeEntryTests
             Assert.Equal("01", CStr(nf("U_mod")))
             Assert.Equal(CStr(source.DocEntry), CStr(nf("U_DocEntryOri")))
             Assert.Equal("601", CStr(nf("U_nDoc")))
+            ' With a second NF listed, "Remover" removes the one selected only.
+            Dim code = (UserTableController.GetMaxCode("LORLEZA_CTE_INFNF") + 1).ToString().PadLeft(8, "0"c)
+            Sql("INSERT INTO ""@LORLEZA_CTE_INFNF"" (""Code"", ""Name"", ""U_DocEntry"", ""U_ObjType"", ""U_nDoc"") VALUES (@p0, @p0, @p1, '13', '602')", code, doc.DocEntry)
+            fin.Close()
+            frm.SBOForm.Items.Item("btnFinEmi").Click()
+            fin = App().Forms.ActiveForm
+            Dim grid As SAPbouiCOM.Grid = fin.Items.Item("_GridNf").Specific
+            Dim picked = CStr(grid.DataTable.GetValue("U_nDoc", 0)).Trim()
+            grid.Columns.Item("U_nDoc").Click(0)
+            fin.Items.Item("btnRemove").Click()
+            Dim left = SAPbobsCOM.CompanyDatabase.Query("SELECT ""U_nDoc"" FROM ""@LORLEZA_CTE_INFNF"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)
+            Assert.Equal(1, left.Rows.Count)
+            Assert.NotEqual(picked, CStr(left.Rows(0)(0)).Trim())
             fin.Close()
         Finally
             frm.SBOForm?.Close()

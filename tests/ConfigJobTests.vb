@@ -254,9 +254,10 @@ Public Class ConfigJobTests
     End Sub
 
     ' Job 7: the branch's settings typed into the form and saved are one row of @LORLEZA_CTE_CONFIG
-    ' (Code = the branch) that ConfigCTeController reads back, the e-mail password encrypted;
-    ' production with a key that is not valid is refused; the logo chosen is copied under the
-    ' company's bitmap folder; "test e-mail" sends with the saved settings to the mail server.
+    ' (Code = the branch) that ConfigCTeController reads back, the e-mail password encrypted, a flag
+    ' left alone at its field's default; production with a key that is not valid is refused; the
+    ' logo chosen is copied under the company's bitmap folder; "test e-mail" sends with the saved
+    ' settings to the mail server.
     <Fact>
     Public Sub BranchSettings_AreSavedReadBackAndUsedForTheTestMail()
         Dim app = Client()
@@ -294,6 +295,7 @@ Public Class ConfigJobTests
             Assert.Equal("OK", form.Items.Item("btnUP").Specific.Caption)
             Dim row = Db("SELECT * FROM ""@LORLEZA_CTE_CONFIG""").Rows.Cast(Of DataRow)().Single()
             Assert.Equal("1", row("Code"))
+            Assert.Equal("N", row("U_SemValidar"))
             Assert.NotEqual("segredo", row("U_SenhaEmail"))
             Dim config = ConfigCTeController.GetConfigCTe(1)
             Assert.Equal("2", config.AmbienteCTe)
@@ -308,6 +310,7 @@ Public Class ConfigJobTests
             Assert.Equal(zone, config.TimeZone.StandardName)
             Assert.Equal(-180, CInt(config.FusoHorario))
             Assert.False(config.ChaveAddOnValida)
+            Assert.False(config.SemValidar)
 
             ' Production needs a valid licence key: the settings stay as they were.
             CType(form.Items.Item("ddlAmb").Specific, SAPbouiCOM.ComboBox).Select("1", SAPbouiCOM.BoSearchKey.psk_ByValue)

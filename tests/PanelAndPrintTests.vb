@@ -380,7 +380,7 @@ Public Class PanelAndPrintTests
     ' Job 41: for branch 1 and a date range, the XML restore refuses an empty range with its message,
     ' "juntar XML" rebuilds the missing cteProc record, then writes <key>-CTe.xml and <key>-CancCTe.xml
     ' into year/month/day folders, logs a row that cannot be restored and goes on, and overwrites a
-    ' file only when asked.
+    ' file only when asked. Once it is closed, the control panel still answers.
     <Fact>
     Public Sub RestoreXml_WritesAuthorisedAndCancellationXmls_JoinsMissingProc_RefusesEmptyRange()
         Dim app = Client()
@@ -446,6 +446,13 @@ Public Class PanelAndPrintTests
             check("ckSob", True)
             form.Items.Item("btnRest").Click()
             Assert.Contains("<protCTe", IO.File.ReadAllText(autFile))
+
+            ' Once the screen is closed, the control panel still answers.
+            form.Close()
+            app.ActivateMenuItem("MN_LORLEZA_CTE_CTRL")
+            Dim panel = app.Forms.ActiveForm
+            panel.Items.Item("btnUP").Click()
+            Assert.NotEqual("", CStr(panel.Items.Item("txtAE").Specific.Value))
         Finally
             Release(app)
         End Try

@@ -228,6 +228,20 @@ Public Class StartTests
         End Try
     End Sub
 
+    ' Job 3: "Cancelar" closes the registration form, and its unload ends the add-on, without an error.
+    <Fact>
+    Public Sub Cancel_ClosesTheFormAndEndsTheAddOn()
+        Dim frm = Registration()
+        Try
+            frm.SBOForm.Items.Item("btnCancel").Click()
+            Assert.Null(frm.SBOForm)
+            Assert.True(CBool(SubMainType.GetProperty("SBOShutDown", Flags).GetValue(Nothing)))
+        Finally
+            SubMainType.GetField("_SBOShutDown", Flags).SetValue(Nothing, False)
+            Release(frm)
+        End Try
+    End Sub
+
     Private Shared Function Warnings() As System.Data.DataTable
         Return SAPbobsCOM.CompanyDatabase.Query("SELECT A.""Subject"", A.""UserText"" FROM ""OALR"" A INNER JOIN ""OAIB"" B ON B.""AlertCode"" = A.""Code"" " &
                                                 "INNER JOIN ""OUSR"" U ON U.""USERID"" = B.""UserSign"" WHERE U.""USER_CODE"" = @p0 AND A.""Subject"" LIKE 'Aviso importante%' ORDER BY A.""Code""",
