@@ -218,6 +218,39 @@ Public Class ConfigJobTests
         End Try
     End Sub
 
+    ' Job 14 on the desktop client: the file dialog opens (without an owner, as user32 cannot be had
+    ' here), the user types the CSV's path into its focused field and accepts, and the file is imported.
+    <Fact>
+    Public Sub IbptImport_OnTheDesktop_TakesTheFilePickedInTheDialog()
+        Dim app = Client()
+        Try
+            SAPbobsCOM.CompanyDatabase.Execute("DELETE FROM ""@LORLEZA_IBPT"" WHERE ""U_UF"" = 'MG'")
+            Dim file = WriteCsv("TabelaIBPTaxMG24.1.A.csv", "codigo;ex;tipo;descricao;nacionalfederal;importadosfederal;estadual;municipal;vigenciainicio;vigenciafim;chave;versao;fonte",
+                                "01012100;;0;Cavalos reprodutores;13.45;15.45;18.00;0.00;01/01/2024;30/06/2024;A1B2C3;24.1.A;IBPT")
+            app.MessageBoxAnswers.Enqueue(1)
+            Dim user As New Threading.Thread(
+                Sub()
+                    Dim dialog As Windows.Forms.Form = Nothing
+                    Do While dialog Is Nothing
+                        Threading.Thread.Sleep(100)
+                        dialog = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(f) f.AcceptButton IsNot Nothing)
+                    Loop
+                    ' On the dialog's own thread.
+                    dialog.Invoke(Sub()
+                                      dialog.ActiveControl.Text = file
+                                      dialog.AcceptButton.PerformClick()
+                                  End Sub)
+                End Sub) With {.IsBackground = True}
+            user.Start()
+            app.ActivateMenuItem("MN_LORLEZA_CTE_IBPT")
+
+            Assert.Equal("Registros atualizados com sucesso.", app.StatusBar.LastText)
+            Assert.Equal("01012100", Db("SELECT ""U_NCM_NBS"" FROM ""@LORLEZA_IBPT"" WHERE ""U_UF"" = 'MG'").Rows.Cast(Of DataRow)().Single()(0))
+        Finally
+            Release(app)
+        End Try
+    End Sub
+
     Private Shared Function WriteCsv(name As String, ParamArray lines() As String) As String
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "ibpt-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(dir)

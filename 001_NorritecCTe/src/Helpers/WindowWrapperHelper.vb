@@ -16,7 +16,11 @@ Public Class WindowWrapperHelper
     ''' </summary>
     Public Sub New()
         ' Armazena o handle da janela ativa
-        _hwnd = GetForegroundWindow
+        Try
+            _hwnd = GetForegroundWindow
+        Catch ex As TypeLoadException
+            ' No user32 here (e.g. under Mono): the handle stays zero and the dialog opens without an owner.
+        End Try
     End Sub
 
     Public Sub New(ByVal hwnd As IntPtr)
