@@ -80,6 +80,7 @@ Namespace B1.Forms.Adapters
             FormBorderStyle = If(BorderType = SAPbouiCOM.BoFormBorderStyle.fbs_Sizable, System.Windows.Forms.FormBorderStyle.Sizable,
                 If(BorderType = SAPbouiCOM.BoFormBorderStyle.fbs_FixedNoTitle, System.Windows.Forms.FormBorderStyle.None, System.Windows.Forms.FormBorderStyle.FixedDialog))
             If LocationCenter Then StartPosition = FormStartPosition.CenterScreen
+            ClientSize = New Drawing.Size(_sboForm.Width, _sboForm.Height)
             MyBase.Show()
             RaiseFormEvent(SAPbouiCOM.BoEventTypes.et_FORM_LOAD)
         End Sub
@@ -161,12 +162,12 @@ Namespace B1.Forms.Adapters
             Close()
         End Sub
 
-        ''' <summary>The window is resized: the SAP form takes the new size and raises et_FORM_RESIZE.</summary>
+        ''' <summary>The window is resized: the SAP form takes the new size inside the frame and raises et_FORM_RESIZE.</summary>
         Protected Overrides Sub OnResize(e As EventArgs)
             MyBase.OnResize(e)
-            If _sboForm Is Nothing OrElse (_sboForm.Width = Width AndAlso _sboForm.Height = Height) Then Return
-            _sboForm.Width = Width
-            _sboForm.Height = Height
+            If _sboForm Is Nothing OrElse (_sboForm.Width = ClientSize.Width AndAlso _sboForm.Height = ClientSize.Height) Then Return
+            _sboForm.Width = ClientSize.Width
+            _sboForm.Height = ClientSize.Height
             RaiseFormEvent(SAPbouiCOM.BoEventTypes.et_FORM_RESIZE)
         End Sub
 

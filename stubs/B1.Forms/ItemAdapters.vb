@@ -105,6 +105,12 @@ Namespace B1.Forms.Adapters
             MyBase.OnClick(e)
             If SBOForm IsNot Nothing Then SBOItem.Click()
         End Sub
+
+        ''' <summary>Mono draws no caption where its text box (the button less 4 pixels a side, at least the font's height) is lower than the text, as on the designer's 19-20 pixel buttons: the caption is drawn here then.</summary>
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If Math.Max(Height - 8, Font.Height) < TextRenderer.MeasureText(Text, Font).Height Then TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(MyBase.Enabled, ForeColor, Drawing.SystemColors.GrayText), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        End Sub
     End Class
 
     Public Class StaticTextAdapter
