@@ -109,7 +109,9 @@ Namespace B1.Forms.Adapters
         ''' <summary>Mono draws no caption where its text box (the button less 4 pixels a side, at least the font's height) is lower than the text, as on the designer's 19-20 pixel buttons: the caption is drawn here then.</summary>
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
-            If Math.Max(Height - 8, Font.Height) < TextRenderer.MeasureText(Text, Font).Height Then TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(MyBase.Enabled, ForeColor, Drawing.SystemColors.GrayText), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+            If Math.Max(Height - 8, Font.Height) >= TextRenderer.MeasureText(Text, Font).Height Then Return
+            Dim flags = TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter
+            If MyBase.Enabled Then TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, ForeColor, flags) Else ControlPaint.DrawStringDisabled(e.Graphics, Text, Font, BackColor, ClientRectangle, flags)
         End Sub
     End Class
 
