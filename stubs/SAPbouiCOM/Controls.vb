@@ -109,14 +109,10 @@ Partial Public Class ComboBox
     ''' <summary>True when the combo has the focus (it is its form's ActiveItem).</summary>
     Public Property Active As Boolean
         Get
-            Return Owner.Form.ActiveItem = Owner.UniqueID
+            Return Owner.HasFocus
         End Get
         Set(value As Boolean)
-            If value Then
-                Owner.Form.MoveFocus(Owner.UniqueID)
-            ElseIf Active Then
-                Owner.Form.MoveFocus("")
-            End If
+            Owner.HasFocus = value
         End Set
     End Property
 

@@ -260,6 +260,20 @@ Partial Public Class Item
     Public Property Top As Integer
     Public Property Width As Integer = 80
     Public Property Height As Integer = 15
+
+    ''' <summary>True when the item has the focus (it is its form's ActiveItem); setting it moves the focus to it, or away from it.</summary>
+    Friend Property HasFocus As Boolean
+        Get
+            Return Form.ActiveItem = UniqueID
+        End Get
+        Set(value As Boolean)
+            If value Then
+                Form.MoveFocus(UniqueID)
+            ElseIf HasFocus Then
+                Form.MoveFocus("")
+            End If
+        End Set
+    End Property
     Public Property FromPane As Integer Implements IItem.FromPane
     Public Property ToPane As Integer Implements IItem.ToPane
     Public Property Visible As Boolean = True
