@@ -266,7 +266,7 @@ Public Class CTeOSEntryTests
             Type(editor.SBOForm, "txt470", "12345678")
             editor.SBOForm.Items.Item("btnUP").Click()
             Assert.Equal("Registro atualizado com sucesso.", app.StatusBar.LastText)
-            Assert.Equal("CT-e " & GetType(Norritec.CTe.Forms.LORLEZAFrmCTe).Assembly.GetName().Version.ToString(), CStr(Scalar("SELECT ""U_verProc"" FROM ""@LORLEZA_CTE_IDE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
+            Assert.Equal("NRTC CT-e " & GetType(Norritec.CTe.Forms.LORLEZAFrmCTe).Assembly.GetName().Version.ToString(), CStr(Scalar("SELECT ""U_verProc"" FROM ""@LORLEZA_CTE_IDE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
             Assert.Equal("manager", CStr(Scalar("SELECT ""U_xEmi"" FROM ""@LORLEZA_CTE_COMPL"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
             Assert.Equal("40", CStr(Scalar("SELECT ""U_CST"" FROM ""@LORLEZA_CTE_ICMS"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
             Assert.Equal("33444555000181", CStr(Scalar("SELECT ""U_CNPJ"" FROM ""@LORLEZA_CTE_DEST"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))

@@ -311,10 +311,10 @@ Namespace Forms
                 _DsIde.SetValue("U_nCT", 0, CStr(_Doc.SequenceSerial))
                 _DsIde.SetValue("U_tpCTe", 0, "0")
                 ' SequenceCode -2 gives procEmi "3" with an empty verProc, and unlocks txt15 and
-                ' txt16 for editing. Any other value gives "0", "CT-e" and the version, and
+                ' txt16 for editing. Any other value gives "0", the add-on name and version, and
                 ' locked fields.
                 Dim procEmi As String = CStr(IIf(_Doc.SequenceCode = -2, "3", "0"))
-                Dim verProc As String = String.Format("CT-e {0}", My.Application.Info.Version.ToString())
+                Dim verProc As String = String.Format("{0} CT-e {1}", My.Resources.CompanyShortName, My.Application.Info.Version.ToString())
                 If procEmi = "3" Then verProc = ""
                 txt15.SBOItem.Enabled = procEmi = "3"
                 txt16.SBOItem.Enabled = procEmi = "3"
