@@ -522,7 +522,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 22: delivery forecast and passages. "On the date" without a date is refused; the forecast
+    ' Job 22: delivery forecast and passages. "On the date" without a date is refused, new or stored; the forecast
     ' (PREVENT), the pick-up flag (IDE) and a passage (PASS, through AGLCTePass) are saved and shown again.
     <Fact>
     Public Sub DeliveryForecastAndPassages()
@@ -557,6 +557,17 @@ Public Class CTeEntryTests
             ent = App().Forms.ActiveForm
             Assert.Equal("20260315", Ds(ent, "@LORLEZA_CTE_PREVENT", "U_d1"))
             Assert.Equal("GRU", CStr(ent.DataSources.DataTables.Item("_DtPass").GetValue("U_xPass", 0)).Trim())
+            ' Stored "without a date", the forecast's date reads back empty, so "On the date" is refused again (issue 29).
+            DirectCast(ent.Items.Item("txt61").Specific, SAPbouiCOM.EditText).Value = ""
+            Dim period As SAPbouiCOM.ComboBox = ent.Items.Item("txt60").Specific
+            period.Select("0", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            ent.Items.Item("btnUP").Click()
+            Assert.Equal("Registro atualizado com sucesso.", App().StatusBar.LastText)
+            period.Select("1", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            ent.Items.Item("btnUP").Click()
+            Assert.Equal("Campo da previsão de entrega 'Na data' deve ser preenchido.", App().MessageBoxTexts.Last())
+            Assert.Equal("0", CStr(Row("@LORLEZA_CTE_PREVENT", doc)("U_tpPer")))
+            Assert.Equal("", Ds(ent, "@LORLEZA_CTE_PREVENT", "U_d1"))
             ent.Close()
         Finally
             frm.SBOForm?.Close()
@@ -748,6 +759,8 @@ Public Class CTeEntryTests
                 Assert.Equal("LAC-02", CStr(seals.GetValue("U_nLacre", 1)).Trim())
                 unit.Close()
             Next
+            ' The NF-e's own cargo unit (issue 28) is listed in its grid and reopens on double click.
+            ReopensCargoUnit(nfe, "UNID-UC")
             nfe.Close()
             fin.Close()
         Finally
@@ -835,6 +848,16 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
+    ''' <summary>The document window's cargo-unit grid lists the unit, and a double click on it opens the unit again.</summary>
+    Private Shared Sub ReopensCargoUnit(docForm As SAPbouiCOM.Form, id As String)
+        Assert.Equal(id, CStr(docForm.DataSources.DataTables.Item("_DtInfUC").GetValue("U_idUnidCarga", 0)).Trim())
+        DirectCast(docForm.Items.Item("_GridUC").Specific, SAPbouiCOM.Grid).Columns.Item("U_idUnidCarga").Click(0, DoubleClick:=True)
+        Dim unit = App().Forms.ActiveForm
+        Assert.NotEqual(docForm.UniqueID, unit.UniqueID)
+        Assert.Equal(id, DirectCast(unit.Items.Item("txt2").Specific, SAPbouiCOM.EditText).Value.Trim())
+        unit.Close()
+    End Sub
+
     ''' <summary>Sets the values of edit texts of a form, as the user types them.</summary>
     Private Shared Sub Fill(form As SAPbouiCOM.Form, ParamArray pairs() As String)
         For i = 0 To pairs.Length - 1 Step 2
@@ -882,6 +905,14 @@ Public Class CTeEntryTests
             seal.Close()
             Assert.Equal("L-998877", CStr(unit.DataSources.DataTables.Item("_DtLUT").GetValue("U_nLacre", 0)).Trim())
             unit.Close()
+            ' Its cargo unit (AGLCTeUC) is listed in the NF's grid and reopens on double click.
+            App().RightClick(nf.UniqueID, "_GridUC", nf.UniqueID & "_RcAddInfUnidCarga")
+            Dim cargo = App().Forms.ActiveForm
+            DirectCast(cargo.Items.Item("txt1").Specific, SAPbouiCOM.ComboBox).Select("1", SAPbouiCOM.BoSearchKey.psk_ByValue)
+            Fill(cargo, "txt2", "MSKU7788990")
+            cargo.Items.Item("btnUP").Click()
+            cargo.Close()
+            ReopensCargoUnit(nf, "MSKU7788990")
             nf.Close()
             Assert.Equal("01", CStr(saved("U_mod")))
             Assert.Equal(900D, CDec(saved("U_vNF")))

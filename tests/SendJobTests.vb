@@ -157,6 +157,7 @@ Public Class SendJobTests
         AddRow("@LORLEZA_CTE_INFNFE", docEntry, "U_chave=" & nfe43 & AccessKeyController.GetCheckDigit(nfe43))
         AddRow("@LORLEZA_CTE_INFQ", docEntry, "U_cUnid=01", "U_tpMed=PESO BRUTO", "U_qCarga=1500")
         AddRow("@LORLEZA_CTE_RODO", docEntry, "U_RNTRC=12345678")
+        AddRow("@LORLEZA_CTE_ICMS", docEntry, "U_CST=00", "U_vBC=1000", "U_pICMS=12", "U_vICMS=120")
         Dim ide = UserTableController.GetUserTable("@LORLEZA_CTE_IDE")
         Assert.True(ide.GetByKey(CStr(Scalar("SELECT ""Code"" FROM ""@LORLEZA_CTE_IDE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", CInt(docEntry)))))
         ide.UserFields.Fields.Item("U_tpDocNf").Value = "0"
@@ -581,8 +582,9 @@ Public Class SendJobTests
         DirectCast(f.Items.Item("txt4").Specific, SAPbouiCOM.EditText).Value = "Prestação de serviço de transporte"
         f.Items.Item("btnUP").Click()
         Assert.Equal("Registro atualizado com sucesso.", App().StatusBar.LastText)
-        ' The service rendered and the road data, as their sub-screens keep them.
+        ' The service rendered, the road data and the ICMS, as their sub-screens keep them.
         AddRow("@LORLEZA_CTE_INF_OS", CStr(doc.DocEntry), "U_DescServ=Transporte de passageiros", "U_qCarga=1")
+        AddRow("@LORLEZA_CTE_ICMS", CStr(doc.DocEntry), "U_CST=00", "U_vBC=1000", "U_pICMS=12", "U_vICMS=120")
         AddRow("@LORLEZA_CTE_RODO_OS", CStr(doc.DocEntry), "U_TAF=123456789012", "U_NroRegEst=1234567890")
         f.Items.Item("btnParNeg").Click()
         Dim parties = App().Forms.ActiveForm
@@ -735,6 +737,27 @@ Public Class SendJobTests
         Finally
             frm.SBOForm?.Close()
         End Try
+    End Sub
+
+    ' Job 30 (issue 30): a CT-e whose services/taxes screen was never filled has no ICMS in imp; it
+    ' is refused by the schema validation with its message, in 4.00 and 3.00; nothing goes to SEFAZ.
+    <Fact>
+    Public Sub Send_NoTaxes_RefusedBySchemaBeforeSending()
+        For Each version In {"2", "1"}
+            SetVersion(version)
+            Dim frm = EnteredCTe(If(version = "2", 8626, 8627))
+            Try
+                Dim docEntry = DocEntryOf(frm)
+                Sql("DELETE FROM ""@LORLEZA_CTE_ICMS"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", docEntry)
+                Send(frm)
+                Assert.StartsWith("Mensagem: ", App().MessageBoxTexts.Last())
+                Assert.Contains("'ICMS'", App().MessageBoxTexts.Last())
+                Assert.Equal(0, Events(docEntry).Rows.Count)
+            Finally
+                SetVersion("2")
+                frm.SBOForm?.Close()
+            End Try
+        Next
     End Sub
 
 End Class

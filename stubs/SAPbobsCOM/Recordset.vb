@@ -173,7 +173,8 @@ Public Class Field
         If value Is Nothing OrElse value Is DBNull.Value Then Return DBNull.Value
         If TypeOf value Is String AndAlso t IsNot GetType(String) AndAlso CStr(value).Trim() = "" Then Return DBNull.Value
         If t Is GetType(String) Then Return CStr(value)
-        If t Is GetType(DateTime) Then Return CDate(value)
+        ' A date of 1899-12-30 is the DI API's empty date: stored empty, as EmptyValue hands it out.
+        If t Is GetType(DateTime) Then Return If(CDate(value).Date = New DateTime(1899, 12, 30), DBNull.Value, CObj(CDate(value)))
         ' A time field (an integer column) set with a date and time keeps its HHMM, as the DI API does.
         If TypeOf value Is DateTime Then Return Convert.ChangeType(CDate(value).Hour * 100 + CDate(value).Minute, t)
         Return Convert.ChangeType(value, t, Globalization.CultureInfo.InvariantCulture)

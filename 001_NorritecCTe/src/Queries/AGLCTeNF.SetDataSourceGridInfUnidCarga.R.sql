@@ -1,1 +1,1 @@
-SELECT "U_tpUnidCarga", "U_idUnidCarga", "U_qtdRat", "U_CodeDoc", "U_ModDoc", "U_CodeUT", "Code" FROM "@LORLEZA_CTE_INFUNIDCARG" WHERE "U_CodeDoc" = '{0}' AND "U_ModDoc" = '{1}' AND COALESCE("U_CodeUT", '') = '' ORDER BY "Code"
+SELECT "U_tpUnidCarga", "U_idUnidCarga", "U_qtdRat", "U_CodeDoc", "U_ModDoc", "U_CodeUT", "Code" FROM "@LORLEZA_CTE_INFUNIDCARG" WHERE "U_CodeDoc" = '{0}' AND "U_ModDoc" = '{1}' AND "U_CodeUT" = '*' ORDER BY "Code"
