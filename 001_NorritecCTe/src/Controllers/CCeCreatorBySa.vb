@@ -337,6 +337,7 @@ Public Class CCeCreatorBySa
 
         End If
 
+        Try
         ' Atualizar a tabela de banco
         oRpt.VerifyDatabase()
 
@@ -352,8 +353,10 @@ Public Class CCeCreatorBySa
         End Try
 
 
+        Finally
         ' Libera relatório da memória
         oRpt.Dispose()
+        End Try
 
         ' Abre o arquivo como pedido pelo usuário
         If OpenPDF Then
@@ -466,7 +469,9 @@ Public Class CCeCreatorBySa
                 End If
             End If
 
-            GetRptCCe(enCTeVersion.Vs300).ExportToDisk(ExportFormatType.CrystalReport, wFileName)
+            Using wRpt As ReportDocument = CType(GetRptCCe(enCTeVersion.Vs300), ReportDocument)
+                wRpt.ExportToDisk(ExportFormatType.CrystalReport, wFileName)
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
