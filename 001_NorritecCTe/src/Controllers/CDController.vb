@@ -326,9 +326,12 @@ Namespace Controllers
 
         Public Shared Function DeCryptWithDate(Value As String) As String
             Dim PH As PasswordHelper = CDController.GetPH()
-            ' Everything after the first "|" is dropped, which removes the timestamp. A value that
-            ' itself contained "|" is cut at that pipe.
-            Return PH.DeCrypt(Value).Split("|"c)(0)
+            ' Everything after the last "|" is dropped, which removes the timestamp. A value that
+            ' itself contained "|" keeps its pipes.
+            Dim Str As String = PH.DeCrypt(Value)
+            Dim Pos As Integer = Str.LastIndexOf("|"c)
+            If Pos < 0 Then Return Str
+            Return Str.Substring(0, Pos)
         End Function
 
         Public Shared Function DeCryptRawValue(Value As String) As String
