@@ -28,7 +28,7 @@ Namespace Controllers
                 ' and SBOShutDown is not set.
                 If CurrentVersionInConfig <> IdealVersionToUse Then
                     If String.IsNullOrEmpty(VersionToForce) Then
-                        SBOApplication.MessageBox(String.Format("Foi detectada a versão '{0}' do Crystal Reports, porém o {1} utiliza a versão '{2}'. O {1} será configurado para utilizar a versão '{0}'. Após a configuração o {1} será reiniciado. Caso ocorram problemas na exibição de relatórios do add-on, entre em contato com o suporte.", IdealVersionToUse, My.Resources.AddonName, CrystalIdealVersion))
+                        SBOApplication.MessageBox(String.Format("Foi detectada a versão '{0}' do Crystal Reports, porém o {1} utiliza a versão '{2}'. O {1} será configurado para utilizar a versão '{0}'. Após a configuração o {1} será reiniciado. Caso ocorram problemas na exibição de relatórios do add-on, entre em contato com o suporte.", IdealVersionToUse, My.Resources.AddonName, CurrentVersionInConfig))
                     End If
 
                     '########## Correção no App.Config do Tag de Versão Atual ##################
@@ -74,7 +74,7 @@ Namespace Controllers
 
             If CurrentVersions.Count > 0 Then
                 If Not CurrentVersions.Contains(CrystalIdealVersion) Then
-                    IdealVersion = CurrentVersions.LastOrDefault(Function(x) IsNumeric(x))
+                    IdealVersion = CurrentVersions.LastOrDefault(Function(x) IsNumeric(x.Replace(".", "")))
                 End If
             End If
 
@@ -108,7 +108,7 @@ Namespace Controllers
                     ' are skipped silently.
                     Dim VersionStringReportVersion_Theorical = FileSplit(FileSplit.Length - 2).Split("_")(0)
 
-                    If IsNumeric(VersionStringReportVersion_Theorical) Then
+                    If IsNumeric(VersionStringReportVersion_Theorical.Replace(".", "")) Then
                         ' Compares the digits with the dots removed, not part by part. For
                         ' example, "13.0.3500.0" becomes 13035000 and "13.0.2000.0" becomes
                         ' 13020000.
@@ -125,7 +125,7 @@ Namespace Controllers
                     Dim FileSplit() As String = File.Split(IO.Path.DirectorySeparatorChar)
                     Dim VersionStringReportVersion_Theorical = FileSplit(FileSplit.Length - 2).Split("_")(0)
 
-                    If IsNumeric(VersionStringReportVersion_Theorical) Then
+                    If IsNumeric(VersionStringReportVersion_Theorical.Replace(".", "")) Then
                         If String.IsNullOrEmpty(InitialVersionToGet) OrElse Double.Parse(VersionStringReportVersion_Theorical.Replace(".", "")) >= Double.Parse(InitialVersionToGet.Replace(".", "")) Then
                             CrystalReportVersions.Add(VersionStringReportVersion_Theorical)
                         End If
@@ -152,15 +152,24 @@ Namespace Controllers
             For i As Integer = (versions.Count - 1) To 0 Step -1
 
                 Dim versionToConcat As String = String.Format("CrystalDecisions.CrystalReports.Engine, Version={0}, Culture=neutral, PublicKeyToken=692fbea5521e1304", versions(i))
+                Dim repDocument As Object = Nothing
                 Try
                     Dim crAssembly = System.Reflection.Assembly.Load(versionToConcat)
-                    Dim repDocument = crAssembly.CreateInstance("CrystalDecisions.CrystalReports.Engine.ReportDocument")
+                    repDocument = crAssembly.CreateInstance("CrystalDecisions.CrystalReports.Engine.ReportDocument")
                     repDocument.Load(rptPath)
                     repDocument.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, TempFileName)
 
                     Return versions(i)
                 Catch ex As Exception
 
+                Finally
+                    If repDocument IsNot Nothing Then
+                        Try
+                            repDocument.Close()
+                            repDocument.Dispose()
+                        Catch
+                        End Try
+                    End If
                 End Try
             Next
 
