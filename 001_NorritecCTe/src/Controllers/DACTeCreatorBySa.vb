@@ -419,7 +419,7 @@ Public Class DACTeCreatorBySa
         ' This runs only when an IMP_FEDERAL row exists and the config flag is set. It also needs
         ' a COMPL row, and each tax is appended only when its value is positive.
         If _DACTE.__LORLEZA_CTE_IMP_FEDERAL.Count > 0 Then
-            If _Config.ImpFedObs Then
+            If _Config.ImpFedObs AndAlso _DACTE.__LORLEZA_CTE_COMPL.Count > 0 Then
                 Dim Row As DACTe.__LORLEZA_CTE_IMP_FEDERALRow = _DACTE.__LORLEZA_CTE_IMP_FEDERAL.Rows(0)
                 Dim ObsRow As DACTe.__LORLEZA_CTE_COMPLRow = _DACTE.__LORLEZA_CTE_COMPL.Rows(0)
                 Dim Obs As String = ObsRow.U_xObs
@@ -548,6 +548,7 @@ Public Class DACTeCreatorBySa
             End If
         End If
 
+        Try
         Report.SetDataSource(_DACTE)
 
         ' Only the parameters named DocEntry and ObjType are filled. ObjType must be numeric, or
@@ -598,7 +599,9 @@ Public Class DACTeCreatorBySa
             Throw CRExMdl
         End Try
 
-        Report.Dispose()
+        Finally
+            Report.Dispose()
+        End Try
 
         If OpenPDF Then UIController.OpenFile(_PathPDFDACTe)
 
@@ -709,10 +712,15 @@ Public Class DACTeCreatorBySa
                 ' Only this exact name selects the OS template. Every other name gets the v300
                 ' template.
                 If FileName = "DACTeOS-R-CUS.rpt" Then
+                    Report.Dispose()
                     Report = New DACTeOS_R
                 End If
 
-                Report.ExportToDisk(ExportFormatType.CrystalReport, RptDirectory)
+                Try
+                    Report.ExportToDisk(ExportFormatType.CrystalReport, RptDirectory)
+                Finally
+                    Report.Dispose()
+                End Try
             End If
         Catch ex As Exception
             Throw ex
