@@ -57,8 +57,8 @@ Public Class FormCacheController
             ' Mid returns an empty string when the start lies past the end, so a short layout
             ' leaves U_Xml2 and U_Xml3 empty.
             Dim lXml1 = Mid(f.XmlBase64, 1, 256000)
-            Dim lXml2 = Mid(f.XmlBase64, 256001, 512000)
-            Dim lXml3 = Mid(f.XmlBase64, 512001, 768000)
+            Dim lXml2 = Mid(f.XmlBase64, 256001, 256000)
+            Dim lXml3 = Mid(f.XmlBase64, 512001, 256000)
 
             lUsertable.UserFields.Fields.Item("U_Xml").Value = lXml1
             lUsertable.UserFields.Fields.Item("U_Xml2").Value = If(String.IsNullOrEmpty(lXml2), "", lXml2)
