@@ -32,9 +32,9 @@ Public Class IBPTaxController
                     End If
 
                     Dim lContent As String = My.Computer.FileSystem.ReadAllText(ofd.SelectedFile, System.Text.Encoding.Default)
-                    ' vbNewLine is passed here as a single character, so lines are split on the
-                    ' carriage return only and the line feed stays at the start of the next line.
-                    Dim lLines As String() = lContent.Split(vbNewLine)
+                    ' Line endings are turned into line feeds first, so files using CR LF, LF only
+                    ' or CR only are all split into one element per line.
+                    Dim lLines As String() = lContent.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).Split(vbLf)
 
                     ' Fields are read by position later, so the header must list these columns in
                     ' this order.
@@ -65,7 +65,7 @@ Public Class IBPTaxController
                             System.Windows.Forms.Application.DoEvents()
                         End If
 
-                        ' Removes the line feed left over from splitting on the carriage return.
+                        ' Removes any line feed that could remain in the line.
                         Dim lFields As String() = lLines(i).Replace(vbLf, "").Split(";")
                         ' Lines with fewer than 11 fields, such as the empty line after a final
                         ' line break, are skipped.
