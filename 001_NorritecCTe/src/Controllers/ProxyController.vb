@@ -36,12 +36,16 @@ Namespace Controllers
             Dim sQuery = QueryController.GetQuery("Controllers.ProxyController.GetProxyModel.R")
             Dim Company = B1.Forms.Adapters.ApplicationAdapter.GetCompany()
             Dim rs As SAPbobsCOM.Recordset = Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
-            rs.DoQuery(sQuery)
-            If Not rs.EoF Then
-                Return New Models.ProxyModel(rs)
-            Else
-                Return Nothing
-            End If
+            Try
+                rs.DoQuery(sQuery)
+                If Not rs.EoF Then
+                    Return New Models.ProxyModel(rs)
+                Else
+                    Return Nothing
+                End If
+            Finally
+                If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+            End Try
         End Function
 
     End Class
