@@ -41,7 +41,11 @@ Public Class UIController
         End Try
     End Function
     Public Shared Function IsProxyConfigured() As Boolean
-        Return Not (ProxyController.GetProxyModel() Is Nothing)
+        Try
+            Return Not (ProxyController.GetProxyModel() Is Nothing)
+        Catch
+            Return False
+        End Try
     End Function
     ''' <summary>
     ''' Both conditions are required: a resolvable extension shared folder and a configured proxy.
