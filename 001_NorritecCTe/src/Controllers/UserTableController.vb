@@ -52,10 +52,14 @@ Public Class UserTableController
         Dim sQuery As String = String.Format(QueryController.GetQuery("Controllers.UserTableController.GetMaxCode.R"), TableName.Replace("@", ""))
         Dim oCompany As SAPbobsCOM.Company = ApplicationAdapter.GetCompany()
         Dim rs As SAPbobsCOM.Recordset = oCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
-        rs.DoQuery(sQuery)
-        If Not (rs.EoF) Then
-            Return rs.Fields.Item(0).Value
-        End If
+        Try
+            rs.DoQuery(sQuery)
+            If Not (rs.EoF) Then
+                Return rs.Fields.Item(0).Value
+            End If
+        Finally
+            If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+        End Try
         Return 0
     End Function
     Public Shared Function GetMaxCodeByDirectAccess(ByVal TableName As String) As Integer
@@ -99,8 +103,9 @@ Public Class UserTableController
     ''' Returns -1 when the field is not found or the query fails, because errors are swallowed.
     ''' </summary>
     Public Shared Function GetFieldID(ByRef c As SAPbobsCOM.Company, ByVal TableName As String, ByVal AliasID As String) As Integer
+        Dim rs As SAPbobsCOM.Recordset = Nothing
         Try
-            Dim rs As SAPbobsCOM.Recordset = c.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
+            rs = c.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
             Dim sSQL As String = String.Format(QueryController.GetQuery("Controllers.UserTableController.GetFieldID.R"), TableName, AliasID)
             rs.DoQuery(sSQL)
             If (Not rs.EoF) Then
@@ -108,6 +113,8 @@ Public Class UserTableController
             End If
         Catch
 
+        Finally
+            If rs IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
         End Try
         Return -1
     End Function
@@ -226,13 +233,14 @@ Public Class UserTableController
     ''' Query errors return False.
     ''' </summary>
     Public Shared Function CanAdd(ByVal UserTableName As String, Optional ByVal MinimumRegQty As Integer = -1) As Boolean
+        Dim rs As SAPbobsCOM.Recordset = Nothing
         Try
             Dim tn As String = UserTableName
             If Mid(tn, 1, 1) = "@" Then
                 tn = Mid(tn, 2)
             End If
             Dim sQuery As String = String.Format(QueryController.GetQuery("Controllers.UserTableController.CanAdd.R"), tn)
-            Dim rs As SAPbobsCOM.Recordset = ApplicationAdapter.GetCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
+            rs = ApplicationAdapter.GetCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
             rs.DoQuery(sQuery)
             If rs.EoF OrElse rs.Fields.Item(0).Value = 0 Then
                 Return True
@@ -243,6 +251,8 @@ Public Class UserTableController
             End If
         Catch e As Exception
 
+        Finally
+            If rs IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
         End Try
         Return False
     End Function
