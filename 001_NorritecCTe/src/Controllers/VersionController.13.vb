@@ -140,9 +140,9 @@ Partial Public Class VersionController
         ufAdd_cardCode.Type = SAPbobsCOM.BoFieldTypes.db_Alpha
         ' The size of 30 leaves room for a business partner code in full.
         ufAdd_cardCode.EditSize = 30
-        ' CardCode is the only mandatory field in these tables. Every issuer row must name a
-        ' business partner.
-        ufAdd_cardCode.Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+        ' Every issuer row must name a business partner. The field is not marked mandatory
+        ' because a mandatory user field needs a default value, and no partner code suits all rows.
+        ufAdd_cardCode.Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
         Helpers.UserFieldsMDHelper.AddIfNotExists(ufAdd_cardCode)
 
         Dim ufAdd_CNPJ As SAPbobsCOM.UserFieldsMD = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
