@@ -249,8 +249,9 @@ Namespace Controllers
         If _newUserField.GetByKey("@LORLEZA_CTE_PREVENT", cField) = True Then
           ' Resizing sets Size, while creation sets EditSize.
           _newUserField.Size = 60
-          _newUserField.Update()
+          If _newUserField.Update() <> 0 Then Throw New Exception(_Company.GetLastErrorDescription())
         End If
+        If System.Runtime.InteropServices.Marshal.IsComObject(_newUserField) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_newUserField)
       End If
 
       cField = UserTableController.GetFieldID(_Company, "@LORLEZA_CTE_PREVENT", "xDest")
@@ -261,7 +262,7 @@ Namespace Controllers
         _newUserField = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
         If _newUserField.GetByKey("@LORLEZA_CTE_PREVENT", cField) = True Then
           _newUserField.Size = 60
-          _newUserField.Update()
+          If _newUserField.Update() <> 0 Then Throw New Exception(_Company.GetLastErrorDescription())
         End If
       End If
     End Sub
@@ -278,7 +279,7 @@ Namespace Controllers
         _newUserField = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
         If _newUserField.GetByKey("@LORLEZA_CTE_IDDOCANTPAP", cField) = True Then
           _newUserField.Size = 30
-          _newUserField.Update()
+          If _newUserField.Update() <> 0 Then Throw New Exception(_Company.GetLastErrorDescription())
         End If
       End If
     End Sub
@@ -336,7 +337,7 @@ Namespace Controllers
         .Name = "uniAP"
         .Description = "Unidade de medida"
         .Type = SAPbobsCOM.BoFieldTypes.db_Numeric
-        .SubType = SAPbobsCOM.BoFldSubTypes.st_Quantity
+        .SubType = SAPbobsCOM.BoFldSubTypes.st_None
         .EditSize = 5
         .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
         UserFieldsMDHelper.AddIfNotExists(_newUserField)
