@@ -149,7 +149,9 @@ Partial Public Class VersionController
                 ' Only the size is changed. Type, description and other settings stay as loaded by
                 ' GetByKey.
                 userFieldsMD.EditSize = 60
-                userFieldsMD.Update()
+                If userFieldsMD.Update() <> 0 Then
+                    Throw New Exception(_Company.GetLastErrorDescription())
+                End If
             End If
         End If
 
@@ -161,7 +163,9 @@ Partial Public Class VersionController
             Dim userFieldsMD As SAPbobsCOM.UserFieldsMD = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
             If userFieldsMD.GetByKey("@LORLEZA_CTE_PREVENT", lorlezaCTEPREVENTID) Then
                 userFieldsMD.EditSize = 60
-                userFieldsMD.Update()
+                If userFieldsMD.Update() <> 0 Then
+                    Throw New Exception(_Company.GetLastErrorDescription())
+                End If
             End If
         End If
     End Sub
