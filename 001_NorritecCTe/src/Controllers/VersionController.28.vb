@@ -54,9 +54,10 @@ Partial Public Class VersionController
             .Description = "Server or IP"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            ' The server name or IP is the only required proxy setting. User, Password and Port
+            ' The server name or IP is the only proxy setting that must be filled in, though the
+            ' field is not marked mandatory because it has no default. User, Password and Port
             ' may stay empty.
-            .Mandatory = BoYesNoEnum.tYES
+            .Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMD)
         End With
 
@@ -108,7 +109,7 @@ Partial Public Class VersionController
         ' The table is created first, so the fields below have a table to attach to.
         UserTableController.AddUserTableMD(_Company, TableName, "Cache de formulários", BoUTBTableType.bott_NoObject)
 
-        ' Form name, parent namespace and version are all mandatory for every cached layout.
+        ' Form name, parent namespace and version are filled in for every cached layout.
         Dim oUserFieldsMD As SAPbobsCOM.UserFieldsMD = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
         With oUserFieldsMD
             .TableName = TableName
@@ -116,7 +117,7 @@ Partial Public Class VersionController
             .Description = "Nome"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = BoYesNoEnum.tYES
+            .Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMD)
         End With
 
@@ -127,7 +128,7 @@ Partial Public Class VersionController
             .Description = "Pai"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = BoYesNoEnum.tYES
+            .Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMD1)
         End With
 
@@ -138,7 +139,7 @@ Partial Public Class VersionController
             .Description = "Versão"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = BoYesNoEnum.tYES
+            .Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMD2)
         End With
 
@@ -147,9 +148,9 @@ Partial Public Class VersionController
             .TableName = TableName
             .Name = "Xml"
             .Description = "Xml"
-            ' Of the three memo fields, only Xml is required; Xml2 and Xml3 may be left empty.
+            ' Of the three memo fields, only Xml is always filled in; Xml2 and Xml3 may be left empty.
             .Type = SAPbobsCOM.BoFieldTypes.db_Memo
-            .Mandatory = BoYesNoEnum.tYES
+            .Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMD3)
         End With
 
