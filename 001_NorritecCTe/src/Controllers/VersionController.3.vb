@@ -151,6 +151,8 @@ Namespace Controllers
 
         Private Sub UpdatePassBDByFiscal()
 
+            Dim rs As SAPbobsCOM.Recordset = Nothing
+
             Try
 
                 ' Any failure in fetching or running this update is swallowed, so the caller gets
@@ -160,12 +162,16 @@ Namespace Controllers
                 ' Runs against the company from ApplicationAdapter, not the _Company field used to
                 ' create the fields.
                 Dim comp As SAPbobsCOM.Company = Adapters.ApplicationAdapter.GetCompany
-                Dim rs As SAPbobsCOM.Recordset = comp.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
+                rs = comp.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
 
                 rs.DoQuery(query)
 
             Catch
                 ' Nothing
+            Finally
+                If rs IsNot Nothing Then
+                    If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+                End If
             End Try
 
 
