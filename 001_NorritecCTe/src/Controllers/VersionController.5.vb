@@ -100,8 +100,9 @@ Namespace Controllers
             U_CardCode.Description = "Parceiro de negócio"
             U_CardCode.Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             U_CardCode.EditSize = 30
-            ' Every row must name a business partner.
-            U_CardCode.Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            ' Optional, because a mandatory field needs a default value and no single business
+            ' partner code suits every row.
+            U_CardCode.Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(U_CardCode)
 
             ' DocEntry and ObjType are declared the same way in all three tables. Change them
