@@ -196,7 +196,7 @@ Partial Public Class VersionController
 		Dim udo_lista9 As SAPbobsCOM.UserFieldsMD = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
 		udo_lista9.TableName = tableName
 		udo_lista9.Name = "DocEntry"
-		udo_lista9.Description = "Tipo NF"
+		udo_lista9.Description = "Numerador NF"
 		udo_lista9.Type = BoFieldTypes.db_Numeric
 		udo_lista9.EditSize = 10
 		udo_lista9.Mandatory = BoYesNoEnum.tNO
@@ -205,7 +205,7 @@ Partial Public Class VersionController
 		Dim udo_lista16 As SAPbobsCOM.UserFieldsMD = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
 		udo_lista16.TableName = tableName
 		udo_lista16.Name = "ObjType"
-		udo_lista16.Description = "Numerador NF"
+		udo_lista16.Description = "Tipo NF"
 		udo_lista16.Type = BoFieldTypes.db_Alpha
 		udo_lista16.EditSize = 40
 		udo_lista16.Mandatory = BoYesNoEnum.tNO
