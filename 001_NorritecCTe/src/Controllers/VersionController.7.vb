@@ -210,8 +210,8 @@ Partial Public Class VersionController
         oUserFieldsMD.Description = "Parceiro de negócio"
         oUserFieldsMD.Type = BoFieldTypes.db_Alpha
         oUserFieldsMD.EditSize = 30
-        ' Mandatory with no default, so every row must carry a business partner code.
-        oUserFieldsMD.Mandatory = BoYesNoEnum.tYES
+        ' Optional, because a mandatory field needs a default and no business partner code fits as one.
+        oUserFieldsMD.Mandatory = BoYesNoEnum.tNO
         Helpers.UserFieldsMDHelper.AddIfNotExists(oUserFieldsMD)
 
         oUserFieldsMD = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
@@ -347,8 +347,8 @@ Partial Public Class VersionController
         oUserFieldsMD.Description = "Parceiro de negócio"
         oUserFieldsMD.Type = BoFieldTypes.db_Alpha
         oUserFieldsMD.EditSize = 30
-        ' Mandatory with no default, so every row must carry a business partner code.
-        oUserFieldsMD.Mandatory = BoYesNoEnum.tYES
+        ' Optional, because a mandatory field needs a default and no business partner code fits as one.
+        oUserFieldsMD.Mandatory = BoYesNoEnum.tNO
         Helpers.UserFieldsMDHelper.AddIfNotExists(oUserFieldsMD)
 
         oUserFieldsMD = _Company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oUserFields)
