@@ -11,6 +11,7 @@ Public Class XMLController
         ' The offset is taken for d itself, so daylight saving on that date counts. For an offset
         ' of -3 h, "-3" becomes "-03" and the minutes "00", so the string ends in "-03:00".
         Dim hours As String = timeZone.GetUtcOffset(d).Hours.ToString.Replace("-", "-0").PadLeft(2, "0")
+        If Not hours.StartsWith("-") Then hours = "+" & hours
         Dim mins As String = timeZone.GetUtcOffset(d).Minutes.ToString.PadLeft("2", "0")
         Return d.ToString("yyyy-MM-ddTHH:mm:ss") + hours + ":" + mins
     End Function
