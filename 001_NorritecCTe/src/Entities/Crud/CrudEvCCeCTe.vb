@@ -88,6 +88,7 @@ Public Class CrudEvCCeCTe
 		Dim QueryRetorno As String = String.Format(Controllers.QueryController.GetQuery("CrudEvCCeCTe.ValidaStatusCCE.R"), SafeCode)
 
 		Dim RsQueryRet As Recordset = SBOcompany.GetBusinessObject(BoObjectTypes.BoRecordset)
+		Try
 		RsQueryRet.DoQuery(QueryRetorno)
 		' If no row is returned, nothing has been recorded for this code, so editing is allowed.
 		If Not RsQueryRet.EoF Then
@@ -100,6 +101,9 @@ Public Class CrudEvCCeCTe
 			End If
 
 		End If
+		Finally
+			If System.Runtime.InteropServices.Marshal.IsComObject(RsQueryRet) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RsQueryRet)
+		End Try
 
 	End Sub
 
