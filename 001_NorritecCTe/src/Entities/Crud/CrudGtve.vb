@@ -23,6 +23,7 @@ Namespace Entities.CRUD
             Dim Row As Integer
             Dim Value As String
             Dim ValueMod As String
+            Dim TypeNum As Double
             If DBUSer.Size = 0 Then
                 Throw New Exception("Nenhum registro informado para 'Informações da GTV-e'.")
             Else
@@ -65,7 +66,7 @@ Namespace Entities.CRUD
                     Value = DBUSer.GetValue("U_xComp", Row).Trim
                     ' The name is required only when the type equals 6.0. The text is converted to
                     ' a number for this comparison, so "6" and "6.0" both make the name required.
-                    If String.IsNullOrEmpty(Value) And ValueMod = 6.0 Then
+                    If String.IsNullOrEmpty(Value) AndAlso Double.TryParse(ValueMod, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, TypeNum) AndAlso TypeNum = 6.0 Then
                         If DBUSer.Size > 1 Then
                             Throw New Exception(String.Format("Campo do cadastro de 'Informações da GTV-e', 'Nome do componente' na linha {0} deve ser preenchido.", Row + 1))
                         Else
