@@ -80,10 +80,6 @@ Namespace Entities.Crud.Interface
                 UserTable.Code = Code
                 UserTable.Name = Code
 
-                ' The code is written back to the screen so that saving the same form again
-                ' updates the row instead of adding it.
-                Me._DBUSer.SetValue("Code", 0, Code)
-
                 'Correspondência UserTable / DBUser
                 For iField As Int32 = 0 To Me._DBUSer.Fields.Count - 1
 
@@ -118,6 +114,10 @@ Namespace Entities.Crud.Interface
                     End If
 
                 End If
+
+                ' Once stored, the code is written back to the screen so that saving the same form
+                ' again updates the row instead of adding it.
+                Me._DBUSer.SetValue("Code", 0, Code)
 
             End If
 
@@ -376,6 +376,8 @@ Namespace Entities.Crud.Interface
 
             Dim RS As Recordset = Me._SBOCompany.GetBusinessObject(BoObjectTypes.BoRecordset)
 
+            Try
+
             RS.DoQuery(str)
 
             If RS.EoF Then
@@ -400,6 +402,12 @@ Namespace Entities.Crud.Interface
                 Return RS.Fields.Item(0).Value
 
             End If
+
+            Finally
+
+                If System.Runtime.InteropServices.Marshal.IsComObject(RS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RS)
+
+            End Try
 
         End Function
 
