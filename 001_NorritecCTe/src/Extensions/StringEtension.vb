@@ -92,7 +92,12 @@ Public Module StringEtension
 			compressedStream.Position = 0
 
 			Using zipStream As GZipStream = New GZipStream(compressedStream, CompressionMode.Decompress)
-				zipStream.Read(xmlBytes, 0, xmlBytes.Length)
+				Dim totalRead As Integer = 0
+				Dim bytesRead As Integer
+				Do
+					bytesRead = zipStream.Read(xmlBytes, totalRead, xmlBytes.Length - totalRead)
+					totalRead += bytesRead
+				Loop While bytesRead > 0 AndAlso totalRead < xmlBytes.Length
 			End Using
 			' Decodes as UTF-16 to match Zip.
 			Return Encoding.Unicode.GetString(xmlBytes, 0, xmlBytes.Length)
