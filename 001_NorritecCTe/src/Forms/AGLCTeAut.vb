@@ -125,7 +125,7 @@ Partial Public Class AGLCTeAut
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The caption is the only state flag. "OK" closes without saving, and any other
                 ' caption saves.
