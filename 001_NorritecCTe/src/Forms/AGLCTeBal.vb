@@ -115,7 +115,7 @@ Partial Public Class AGLCTeBal
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption is the dialog's state: "OK" just closes, any other caption saves
                 ' first. Changing either caption text changes this branch.
                 If btnUP.SBOButton.Caption = "OK" Then
