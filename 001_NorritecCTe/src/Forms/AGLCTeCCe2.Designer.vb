@@ -247,7 +247,7 @@ Partial Class AGLCTeCCe2
         Me.txt4.TabOrder = 3
         Me.txt4.TextStyle = SAPbouiCOM.BoTextStyle.ts_REGULAR
         Me.txt4.ToPane = 1
-        Me.txt4.TypeDataSource = SAPbouiCOM.BoDataType.dt_DATE
+        Me.txt4.TypeDataSource = SAPbouiCOM.BoDataType.dt_LONG_NUMBER
         Me.txt4.Value = ""
         Me.txt4.WithEvents = False
         '
