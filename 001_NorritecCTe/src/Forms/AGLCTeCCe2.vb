@@ -274,7 +274,7 @@ Partial Public Class AGLCTeCCe2
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The caption is the change flag: "OK" closes without saving.
                 If btnUP.SBOButton.Caption = "OK" Then
