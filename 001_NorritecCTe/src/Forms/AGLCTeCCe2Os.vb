@@ -211,7 +211,7 @@ Partial Public Class AGLCTeCCe2Os
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption is the form's state. "OK" means nothing changed and just closes; any
                 ' other caption saves.
                 If Me.btnUP.SBOButton.Caption = "OK" Then
