@@ -614,8 +614,8 @@ Public Class AGLCTeCCeOs
             Try
 
                 Dim nroCCeCTe As String = _DsEvCCeCTe.GetValue("Code", 0).ToString.Trim 'Variável para guardar a chave da informação
-                ' pVal.Row is used directly as the DataTable row index.
-                Dim nroCodigo As String = _DtInfCorrecao.GetValue("Code", pVal.Row).ToString.Trim    'Variável para guardar o numero do código do registro
+                ' pVal.Row is a grid row, so it is mapped to the DataTable row index.
+                Dim nroCodigo As String = _DtInfCorrecao.GetValue("Code", _GridInfCorrecao.GetDataTableRowIndex(pVal.Row)).ToString.Trim    'Variável para guardar o numero do código do registro
                 Dim form = New AGLCTeCCe2Os
                 form.Show(Me, txt2.SBOEditText.Value, _Xml100, nroCCeCTe, nroCodigo)
 
