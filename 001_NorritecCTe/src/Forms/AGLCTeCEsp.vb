@@ -149,7 +149,7 @@ Public Class AGLCTeCEsp
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption acts as the dirty flag. "OK" means nothing was typed since opening
                 ' or the last save, so the form just closes without saving.
                 If btnUP.SBOButton.Caption = "OK" Then btnUP.SBOForm.Close() : Return
