@@ -248,7 +248,7 @@ Partial Public Class AGLCTeComp
     ''' <remarks></remarks>
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption is the only unsaved-changes flag. "OK" means nothing was edited
                 ' since opening or the last save, so the click just closes the form. These strings
                 ' must match the ones set in the event handler and after saving.
