@@ -126,7 +126,7 @@ Public Class AGLCTeCompOS
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The button caption doubles as the mode flag: only the exact text "OK" closes the
                 ' form, and any other caption saves first.
