@@ -198,7 +198,7 @@ Partial Public Class AGLCTeContOS
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption is the only record of unsaved edits. This literal must match the
                 ' designer caption and the reset below, or OK would save instead of closing.
                 If btnUP.SBOButton.Caption = "OK" Then
