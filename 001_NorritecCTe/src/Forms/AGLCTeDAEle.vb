@@ -145,7 +145,7 @@ Partial Public Class AGLCTeDAEle
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' An "OK" caption means nothing was edited, so the form just closes without
                 ' saving.
                 If btnUP.SBOButton.Caption = "OK" Then
