@@ -181,7 +181,7 @@ Public Class AGLCTeDAPap
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption doubles as the dirty flag. "OK" means nothing was edited, so the
                 ' form just closes; any other caption means save.
                 If Me.btnUP.SBOButton.Caption = "OK" Then
