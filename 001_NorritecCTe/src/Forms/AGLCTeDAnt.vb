@@ -213,8 +213,9 @@ Public Class AGLCTeDAnt
                 oEdit = SBOForm.Items.Item(oCFLEvento.ItemUID).Specific
                 oEdit.Value = oValueRetorno
             End If
-        Catch
+        Catch ex As Exception
             'nao blocar o programa
+            SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
         End Try
     End Sub
 
@@ -230,7 +231,7 @@ Public Class AGLCTeDAnt
 #Region "btnOK"
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The caption acts as the change flag: "OK" means nothing to save, so the button
                 ' just closes the form.
