@@ -160,7 +160,7 @@ Partial Public Class AGLCTeDVag
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
 
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption decides the action, so these strings must match the ones set in the
                 ' key handler and after saving.
                 If Me.btnUP.SBOButton.Caption = "OK" Then
