@@ -254,7 +254,7 @@ Partial Public Class AGLCTeDetCont : Inherits B1.Forms.Adapters.FormAdapter
 
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' A caption of "OK" means nothing has changed since the load or the last save.
                 If btnUP.SBOButton.Caption = "OK" Then
