@@ -184,7 +184,7 @@ Public Class AGLCTeDocRefOs
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' "OK" means nothing was edited, so the button just closes the form.
                 If btnUP.SBOButton.Caption = "OK" Then
                     btnUP.SBOForm.Close()
