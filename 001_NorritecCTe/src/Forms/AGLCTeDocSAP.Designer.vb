@@ -727,7 +727,7 @@ Partial Class AGLCTeDocSAP
         lblFilial.FontSize = -1
         lblFilial.FromPane = 0
         lblFilial.Image = Nothing
-        lblFilial.LinkTo = "dllFilial"
+        lblFilial.LinkTo = "ddlFilial"
         lblFilial.Location = New Point(6, 12)
         lblFilial.Name = "lblFilial"
         lblFilial.RightJustified = False
