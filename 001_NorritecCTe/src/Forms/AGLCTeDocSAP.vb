@@ -376,6 +376,10 @@ Public Class AGLCTeDocSAP
     End Sub
 
     Private Sub btnImp_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnImp.et_CLICK
+        ' Only the after-action click is handled.
+        If pVal.BeforeAction Then
+            Exit Sub
+        End If
         Try
             If _Grid.Rows.SelectedRows.Count = 0 Then
                 Throw New Exception("Nenhuma linha selecionada.")
@@ -566,12 +570,12 @@ Public Class AGLCTeDocSAP
     Private Function Get_CTE_INFNFE_Code(DocEntry As Integer,
                                          ObjType As String,
                                          DescrXCampo As String) As String
+        Dim RS As SAPbobsCOM.Recordset = Nothing
         Try
             Dim sQry As String
             ' Single quotes in the text values are doubled before being placed into the SQL text.
             ' DocEntry is an Integer and is inserted as is.
             sQry = String.Format(QueryController.GetQuery("LORLEZAFrmCTe.Get_CTE_INFNFE_Code.R"), DocEntry, Replace(ObjType, "'", "''"), Replace(DescrXCampo, "'", "''"))
-            Dim RS As SAPbobsCOM.Recordset
             RS = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
             RS.DoQuery(sQry)
             ' An empty result means no existing row. Callers rely on "" failing GetByKey.
@@ -582,6 +586,10 @@ Public Class AGLCTeDocSAP
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If RS IsNot Nothing Then
+                If System.Runtime.InteropServices.Marshal.IsComObject(RS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RS)
+            End If
         End Try
     End Function
 
@@ -590,10 +598,10 @@ Public Class AGLCTeDocSAP
                                         Modelo As String,
                                         Serie As String,
                                         NumDoc As String) As String
+        Dim RS As SAPbobsCOM.Recordset = Nothing
         Try
             Dim sQry As String
             sQry = String.Format(QueryController.GetQuery("LORLEZAFrmCTe.Get_CTE_INFNF_Code.R"), DocEntry, Replace(ObjType, "'", "''"), Replace(Modelo, "'", "''"), Replace(Serie, "'", "''"), Replace(NumDoc, "'", "''"))
-            Dim RS As SAPbobsCOM.Recordset
             RS = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
             RS.DoQuery(sQry)
             If RS.EoF Then
@@ -603,6 +611,10 @@ Public Class AGLCTeDocSAP
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If RS IsNot Nothing Then
+                If System.Runtime.InteropServices.Marshal.IsComObject(RS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RS)
+            End If
         End Try
     End Function
 
@@ -610,10 +622,10 @@ Public Class AGLCTeDocSAP
                                             ObjType As String,
                                             TipoDoc As String,
                                             NumDoc As String) As String
+        Dim RS As SAPbobsCOM.Recordset = Nothing
         Try
             Dim sQry As String
             sQry = String.Format(QueryController.GetQuery("LORLEZAFrmCTe.Get_CTE_INFOutros_Code.R"), DocEntry, Replace(ObjType, "'", "''"), Replace(TipoDoc, "'", "''"), Replace(NumDoc, "'", "''"))
-            Dim RS As SAPbobsCOM.Recordset
             RS = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
             RS.DoQuery(sQry)
             If RS.EoF Then
@@ -623,6 +635,10 @@ Public Class AGLCTeDocSAP
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If RS IsNot Nothing Then
+                If System.Runtime.InteropServices.Marshal.IsComObject(RS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RS)
+            End If
         End Try
     End Function
     Private Sub DisposeFRM()
