@@ -27,6 +27,9 @@ Public Class AGLCTeDup
             If Not pVal.CharPressed = 9 Then
                 btnSave.SBOButton.Caption = "Atualizar"
             End If
+        ElseIf FormUID = SBOForm.UniqueID AndAlso pVal.BeforeAction AndAlso pVal.EventType = BoEventTypes.et_FORM_UNLOAD Then
+            ' Dropping _Application detaches the handler so the closed form stops receiving events.
+            _Application = Nothing
         End If
     End Sub
 
@@ -35,6 +38,7 @@ Public Class AGLCTeDup
             ' The form is shown before the fields are set. A non-numeric DocEntry fails the
             ' Integer conversion, shows the message and leaves the later fields unset.
             MyBase.Show()
+            _Application = SBOApplication
             _Parent = Parent
             _DocEntry = DocEntry
             _ObjType = ObjType
@@ -48,7 +52,9 @@ Public Class AGLCTeDup
     End Sub
 
     Private Sub btnSave_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnSave.et_CLICK
-        Save()
+        If pVal.ActionSuccess Then
+            Save()
+        End If
     End Sub
 
     Private Sub Save()
