@@ -74,7 +74,7 @@ Public Class AGLCTeExt
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption holds the dialog's state: "OK" means nothing to save and closes,
                 ' anything else saves.
                 If btnUP.SBOButton.Caption = "OK" Then
