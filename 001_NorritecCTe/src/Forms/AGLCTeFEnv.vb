@@ -93,7 +93,7 @@ Public Class AGLCTeFEnv
 
             End If
         Catch ex As Exception
-
+            SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Long, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
         End Try
 
     End Sub
@@ -209,7 +209,7 @@ Public Class AGLCTeFEnv
     End Sub
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 If btnUP.SBOButton.Caption = "OK" Then
                     btnUP.SBOForm.Close()
                 Else
