@@ -130,7 +130,10 @@ Public Class AGLCTeFrMDut
         If _DsDuto Is Nothing Then _DsDuto = Me.SBOForm.DataSources.DBDataSources.Add("@LORLEZA_CTE_DUTO")
         ' This relies on LoadDataSourceIde running first, because _ConditionsDoc is only built
         ' there. When the document has no identification row, the pipeline source is not queried.
-        If _DsIde.Size = 0 Then Exit Sub
+        If _DsIde.Size = 0 Then
+            _DsDuto.Clear()
+            Exit Sub
+        End If
 
         _DsDuto.Query(_ConditionsDoc)
 
