@@ -182,7 +182,7 @@ Public Class AGLCTeFrAutori
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 btnUP.SBOForm.Close()
             End If
         Catch ex As Exception
@@ -269,11 +269,13 @@ Public Class AGLCTeFrAutori
 
         End If
 
-        ' The query result must supply the columns U_CNPJ, U_CPF and Code, or these lookups throw.
-        _GridAutXMl.Columns.Item("U_CNPJ").TitleObject.Caption = "CNPJ"
-        _GridAutXMl.Columns.Item("U_CPF").TitleObject.Caption = "CPF"
-        ' Code stays hidden but is read on double-click to open that entry.
-        _GridAutXMl.Columns.Item("Code").Visible = False
+        ' When a query has run, its result must supply the columns U_CNPJ, U_CPF and Code, or these lookups throw.
+        If _DtAutXMl.Columns.Count > 0 Then
+            _GridAutXMl.Columns.Item("U_CNPJ").TitleObject.Caption = "CNPJ"
+            _GridAutXMl.Columns.Item("U_CPF").TitleObject.Caption = "CPF"
+            ' Code stays hidden but is read on double-click to open that entry.
+            _GridAutXMl.Columns.Item("Code").Visible = False
+        End If
 
         ' All columns are read-only, so entries change only through the AGLCTeAut form.
         For index As Integer = 0 To _GridAutXMl.Columns.Count - 1
