@@ -265,9 +265,10 @@ Partial Public Class AGLCTeFrEntRet
             _DsPrevEnt = Me.SBOForm.DataSources.DBDataSources.Add("@LORLEZA_CTE_PREVENT")
         End If
 
-        ' With no header row for this document, the forecast query is skipped and no default row
-        ' is created.
+        ' With no header row for this document, the forecast source is emptied, the query is
+        ' skipped and no default row is created.
         If _DsIde.Size = 0 Then
+            _DsPrevEnt.Clear()
             Exit Sub
         End If
 
