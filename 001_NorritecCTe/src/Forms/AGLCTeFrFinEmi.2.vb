@@ -101,6 +101,10 @@ Namespace Forms
                 SetDataSources()
                 AddValidValuesCombos(True)
                 LoadGrids()
+
+                ValidateTpDoc()
+
+                SBOForm.Items.Item("tabF9").Visible = Not String.IsNullOrEmpty(_DsIde.GetValue("U_chCteAnu", 0).Trim)
             Catch ex As Exception
                 SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Short, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
             Finally
@@ -297,9 +301,10 @@ Namespace Forms
                 _DsInfCteSub = SBOForm.DataSources.DBDataSources.Add("@LORLEZA_CTE_INFCTESUB")
             End If
 
-            ' With no identification row for the document, the substitution source is left
-            ' unqueried and no default row is created.
+            ' With no identification row for the document, the substitution source is queried
+            ' for the current document only, and no default row is created.
             If _DsIde.Size = 0 Then
+                _DsInfCteSub.Query(_ConditionsDoc)
                 Exit Sub
             End If
 
@@ -454,6 +459,7 @@ Namespace Forms
 #End Region
 
         Private Function Get_CTE_INFNFE_Code(ByVal DocEntry As Integer, ByVal ObjType As String, ByVal DescrXCampo As String) As String
+            Dim RsCons As SAPbobsCOM.Recordset = Nothing
             Try
                 Dim Query As String
 
@@ -461,7 +467,6 @@ Namespace Forms
                 ' "", and single quotes are doubled for the SQL literal, e.g. a'b becomes a''b.
                 Query = String.Format(QueryController.GetQuery("LORLEZAFrmCTe.Get_CTE_INFNFE_Code.R"), DocEntry, If(ObjType, "").Replace("'", "''"), If(DescrXCampo, "").Replace("'", "''"))
 
-                Dim RsCons As SAPbobsCOM.Recordset
                 RsCons = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
                 RsCons.DoQuery(Query)
 
@@ -474,6 +479,10 @@ Namespace Forms
                 Return CStr(RsCons.Fields.Item(0).Value)
             Catch ex As Exception
                 Throw ex
+            Finally
+                If RsCons IsNot Nothing Then
+                    If System.Runtime.InteropServices.Marshal.IsComObject(RsCons) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RsCons)
+                End If
             End Try
         End Function
 
