@@ -67,6 +67,10 @@ Partial Public Class AGLCTeFrFinEmi
                     End If
                 Else
                     'After Action
+                    If pVal.EventType = BoEventTypes.et_CHOOSE_FROM_LIST Then
+                        ChooseFromList(FormUID, pVal, BubbleEvent)
+                    End If
+
                     If pVal.EventType = BoEventTypes.et_ITEM_PRESSED Then
 
                         If pVal.ItemUID = "tabF1" Then
@@ -91,10 +95,6 @@ Partial Public Class AGLCTeFrFinEmi
                                     SBOForm.Items.Item("tabF9") _
                                               .Click(BoCellClickType.ct_Regular)
                             End Select
-                        End If
-
-                        If pVal.EventType = BoEventTypes.et_CHOOSE_FROM_LIST Then
-                            ChooseFromList(FormUID, pVal, BubbleEvent)
                         End If
 
                         If pVal.ItemUID = ckAltTom.UniqueID Then
@@ -294,12 +294,14 @@ Partial Public Class AGLCTeFrFinEmi
 
                     SBOForm.Freeze(True)
 
-                    ' The data sources are reloaded from the database after saving, so the screen
-                    ' shows what was stored.
-                    LoadDataSources()
-                    SetDataSources()
-
-                    SBOForm.Freeze(False)
+                    Try
+                        ' The data sources are reloaded from the database after saving, so the screen
+                        ' shows what was stored.
+                        LoadDataSources()
+                        SetDataSources()
+                    Finally
+                        SBOForm.Freeze(False)
+                    End Try
 
                     _FrmCte.Reload(_Doc, _DocFormType)
 
@@ -415,7 +417,7 @@ Partial Public Class AGLCTeFrFinEmi
                     ' The temp file name combines the user name, stripped of special characters,
                     ' with a timestamp to the second. Files read within the same second share one
                     ' path, and WriteAllText with append False replaces the previous content
-                    ' before each read.
+                    ' before each read. The file is deleted once it has been read.
                     xmlPath = String.Format("{0}\{1}-{2}-nfe.xml",
                                             My.Computer.FileSystem.SpecialDirectories.Temp,
                                             StringHelper.RemoveSpecialChars(SBOCompany.UserName, Nothing),
@@ -429,7 +431,11 @@ Partial Public Class AGLCTeFrFinEmi
                         Dim ds As New DataSet
                         ' ReadXml infers one table per repeated element name, which is why
                         ' "infNFe" and "prod" can be looked up as tables.
-                        ds.ReadXml(xmlPath)
+                        Try
+                            ds.ReadXml(xmlPath)
+                        Finally
+                            My.Computer.FileSystem.DeleteFile(xmlPath)
+                        End Try
 
                         ' The infNFe Id attribute is the three-character prefix followed by the
                         ' 44-digit access key, so Mid from position 4 for 44 characters keeps only
@@ -441,6 +447,7 @@ Partial Public Class AGLCTeFrFinEmi
 
                         ' A file whose key GetCodeChNfe finds is skipped without any message.
                         If String.IsNullOrEmpty(chave) Then
+                            codCfop = ""
                             If ds.Tables.Contains("prod") Then
                                 ' Only the first product row is read, and its CFOP is cut to the
                                 ' first four characters.
@@ -503,6 +510,10 @@ Partial Public Class AGLCTeFrFinEmi
 
         If Not exists Then
             If udt.Add <> 0 Then
+                Throw New Exception(SBOCompany.GetLastErrorDescription)
+            End If
+        Else
+            If udt.Update <> 0 Then
                 Throw New Exception(SBOCompany.GetLastErrorDescription)
             End If
         End If
