@@ -43,15 +43,19 @@ Namespace Forms
                         ' The default bill-to address wins and ends the loop. Without it, the last
                         ' bill-to address in the list is used. With no bill-to address at all,
                         ' objAddress stays Nothing and the address fields are blanked.
+                        Dim billToLine As Integer = -1
                         For i As Integer = 0 To _BPmaster.Addresses.Count - 1
                             _BPmaster.Addresses.SetCurrentLine(i)
                             If _BPmaster.BilltoDefault = _BPmaster.Addresses.AddressName And _BPmaster.Addresses.AddressType = SAPbobsCOM.BoAddressType.bo_BillTo Then
                                 objAddress = _BPmaster.Addresses
+                                billToLine = i
                                 Exit For
                             ElseIf _BPmaster.Addresses.AddressType = SAPbobsCOM.BoAddressType.bo_BillTo Then
                                 objAddress = _BPmaster.Addresses
+                                billToLine = i
                             End If
                         Next
+                        If billToLine >= 0 Then _BPmaster.Addresses.SetCurrentLine(billToLine)
 
                         If objAddress Is Nothing Then
                             SetValueBP(dsEnd, "U_xLgr", "")
@@ -80,8 +84,10 @@ Namespace Forms
                                 SetValueBP(dsEnd, "U_xPais", "Brasil")
                                 SetValueBP(dsEnd, "U_UF", objAddress.State)
                                 ' If County is not numeric or the lookup fails, the error is
-                                ' swallowed. U_cMun and U_xMun then keep whatever values they
-                                ' already held, since they are not cleared here.
+                                ' swallowed. U_cMun and U_xMun are cleared first, so they are
+                                ' then left empty.
+                                SetValueBP(dsEnd, "U_cMun", "")
+                                SetValueBP(dsEnd, "U_xMun", "")
                                 Try
                                     Dim oCounty As IBGECountyModel
                                     oCounty = IBGECountyController.GetIBGECounty(CType(objAddress.County, Integer))
@@ -93,8 +99,9 @@ Namespace Forms
                                 '-- Endereço Fora do Brasil
                             Else
                                 ' Foreign addresses get a fixed UF and municipality. U_cPais and
-                                ' U_xPais are not set in this branch, so they keep their earlier
-                                ' values.
+                                ' U_xPais are cleared in this branch.
+                                SetValueBP(dsEnd, "U_cPais", "")
+                                SetValueBP(dsEnd, "U_xPais", "")
                                 SetValueBP(dsEnd, "U_UF", "EX")
                                 SetValueBP(dsEnd, "U_cMun", "9999999")
                                 SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
@@ -237,6 +244,7 @@ Namespace Forms
             Else
                 Value = ""
             End If
+            If System.Runtime.InteropServices.Marshal.IsComObject(objRs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objRs)
             Return Value
         End Function
 
