@@ -115,6 +115,8 @@ Namespace Forms
                 sQuery = String.Format(Controllers.QueryController.GetQuery("LORLEZAFrmCTe.btnICargaDocNFE.R"), _Doc.DocEntry, _Doc.DocObjectCodeEx)
             ElseIf tpDoc = "1" Then
                 sQuery = String.Format(Controllers.QueryController.GetQuery("LORLEZAFrmCTe.btnICargaDocNF.R"), _Doc.DocEntry, _Doc.DocObjectCodeEx)
+            Else
+                Throw New Exception("Tipo de documento inválido.")
             End If
             Dim Rs As SAPbobsCOM.Recordset = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
 
@@ -243,7 +245,8 @@ Namespace Forms
             If Vlr > 0 Then
                 Try
                     FillPeso("01", "Peso declarado", Vlr, _Doc.DocEntry, _Doc.DocObjectCodeEx)
-                Catch
+                Catch ex As Exception
+                    Throw
                 End Try
             End If
 
@@ -292,12 +295,16 @@ Namespace Forms
             While Not Rs.EoF
                 ' ReadXml is given a file path, so the XML is first written to the temp folder.
                 ' The name has a one-second timestamp, so rows read in the same second reuse one
-                ' file. Each write replaces it just before it is read.
+                ' name. Each row writes the file just before it is read and deletes it afterwards.
                 Dim XMLNota As String = String.Format("{0}\{1}-{2}-nfe.xml", My.Computer.FileSystem.SpecialDirectories.Temp, Helpers.StringHelper.RemoveSpecialChars(SBOCompany.UserName, Nothing), Now.ToString("yyyy-MM-ddTHHmmss"))
                 Dim sXML = CType(Rs.Fields.Item("U_XML").Value, String)
                 My.Computer.FileSystem.WriteAllText(XMLNota, sXML, False)
                 Dim xDs = New System.Data.DataSet()
-                xDs.ReadXml(XMLNota)
+                Try
+                    xDs.ReadXml(XMLNota)
+                Finally
+                    My.Computer.FileSystem.DeleteFile(XMLNota)
+                End Try
                 If xDs.Tables.Contains("ICMSTot") Then
                     ' The XML holds dot decimals. Swapping "." for "," makes Double.Parse read
                     ' "150.75" as 150.75 under a comma-decimal culture. Only the first ICMSTot row
@@ -338,12 +345,12 @@ Namespace Forms
                             AddUnidCte(unidaMedida, xRow("esp"), vlvol)
                         End If
 
-                        ' Per volume row, gross weight wins over net weight when both columns
-                        ' exist.
-                        If xDs.Tables("vol").Columns.Contains("pesoB") Then
+                        ' Per volume row, gross weight wins over net weight when both values
+                        ' are present.
+                        If xDs.Tables("vol").Columns.Contains("pesoB") AndAlso Not String.IsNullOrEmpty(xRow("pesoB").ToString()) Then
                             Vlr = Vlr + Double.Parse(xRow("pesoB").ToString().Replace(".", ","))
 
-                        ElseIf xDs.Tables("vol").Columns.Contains("pesoL") Then
+                        ElseIf xDs.Tables("vol").Columns.Contains("pesoL") AndAlso Not String.IsNullOrEmpty(xRow("pesoL").ToString()) Then
                             Vlr = Vlr + Double.Parse(xRow("pesoL").ToString().Replace(".", ","))
 
                         End If
@@ -391,7 +398,8 @@ Namespace Forms
             If Vlr > 0 Then
                 Try
                     FillPeso("01", "Peso declarado", Vlr, _Doc.DocEntry, _Doc.DocObjectCodeEx)
-                Catch
+                Catch ex As Exception
+                    Throw
                 End Try
             End If
 
