@@ -64,6 +64,7 @@ Namespace Forms
                             haveRet = True
                         End If
                     End If
+                    If Marshal.IsComObject(rs) Then Marshal.ReleaseComObject(rs)
                     If Not haveRet Then
                         Dim tableName As String = "LORLEZA_CTE_UN_DE_PARA"
 
@@ -239,7 +240,7 @@ Namespace Forms
 
         ''' <summary>
         ''' The grid item is created only on the first call. Captions, visibility and editability
-        ''' are applied again on every load, after the table has been refilled.
+        ''' are applied again on every load that returns columns, after the table has been refilled.
         ''' </summary>
         Private Sub CreateGridInfNFe()
             Dim ItemUp As SAPbouiCOM.Item
@@ -258,6 +259,10 @@ Namespace Forms
 
                 _GridInfNFe = _ItemGridInfNFe.Specific
                 _GridInfNFe.DataTable = _DtInfNFe
+            End If
+
+            If _DtInfNFe.Columns.Count = 0 Then
+                Return
             End If
 
             ' Column ids must match the names the query returns; a missing one makes Columns.Item
@@ -351,6 +356,10 @@ Namespace Forms
 
                 _GridInfNf = _ItemGridInfNf.Specific
                 _GridInfNf.DataTable = _DtInfNf
+            End If
+
+            If _DtInfNf.Columns.Count = 0 Then
+                Return
             End If
 
             _GridInfNf.Columns.Item("U_nRoma").TitleObject.Caption = "Número do Romaneio da NF"
