@@ -181,7 +181,10 @@ Public Class AGLCTeFrMAer
         End If
 
         'Somente carregar dados IDE se existir registros
-        If _DsIde.Size = 0 Then Exit Sub
+        If _DsIde.Size = 0 Then
+            _DsAereo.Clear()
+            Exit Sub
+        End If
 
         ' This reads the cached field directly, so LoadDataSourceIde must already have called
         ' GetConditionsDoc.
