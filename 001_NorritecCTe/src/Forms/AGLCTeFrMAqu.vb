@@ -150,8 +150,11 @@ Public Class AGLCTeFrMAqu
 
     Private Sub LoadDataSourceAquav()
         If _DsAquav Is Nothing Then _DsAquav = SBOForm.DataSources.DBDataSources.Add("@LORLEZA_CTE_AQUAV")
-        ' Without an Ide record the Aquav data source is not queried and no blank row is added.
-        If _DsIde.Size = 0 Then Exit Sub
+        ' Without an Ide record the Aquav source is emptied, not queried, and gets no blank row.
+        If _DsIde.Size = 0 Then
+            _DsAquav.Clear()
+            Exit Sub
+        End If
         ' This query uses the cached _ConditionsDoc field, which LoadDataSourceIde builds through
         ' GetConditionsDoc. LoadDataSourceIde must therefore run first.
         _DsAquav.Query(_ConditionsDoc)
@@ -356,14 +359,15 @@ Public Class AGLCTeFrMAqu
             If Not oCFLEvento.SelectedObjects Is Nothing Then
                 Dim oDataTable As SAPbouiCOM.DataTable = oCFLEvento.SelectedObjects
                 ' The first column of the first selected row is written into the item that opened
-                ' the list. Any error is swallowed.
+                ' the list. Any error is shown in the status bar.
                 Dim valorSelecionado1 As String = CStr(oDataTable.GetValue(0, 0))
                 Dim oTextBox As SAPbouiCOM.EditText
 
                 oTextBox = CType(SBOForm.Items.Item(oCFLEvento.ItemUID).Specific, SAPbouiCOM.EditText)
                 oTextBox.Value = valorSelecionado1
             End If
-        Catch
+        Catch ex As Exception
+            SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
         End Try
     End Sub
 
