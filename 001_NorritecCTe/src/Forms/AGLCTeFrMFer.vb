@@ -163,8 +163,11 @@ Namespace Forms
                 Me._DsFerrov = SBOForm.DataSources.DBDataSources.Add("@LORLEZA_CTE_FERROV")
             End If
 
-            ' With no IDE row for the document, the rail table is neither queried nor seeded.
-            If (Me._DsIde.Size = 0) Then Return
+            ' With no IDE row for the document, the rail table is emptied and neither queried nor seeded.
+            If (Me._DsIde.Size = 0) Then
+                Me._DsFerrov.Clear()
+                Return
+            End If
 
             Me._DsFerrov.Query(Me._ConditionsDoc)
 
@@ -435,6 +438,9 @@ Namespace Forms
                 Me._GridFerroEnv = Me._ItemGridFerroEnv.Specific
                 Me._GridFerroEnv.DataTable = Me._DtFerroEnv
             End If
+
+            ' With no IDE row the cleared DataTable has no columns, so the grid stays empty.
+            If (Me._DsIde.Size = 0) Then Return
 
             'Header
             Me._GridFerroEnv.Columns.Item("U_CNPJ").TitleObject.Caption = "Número do CNPJ"
