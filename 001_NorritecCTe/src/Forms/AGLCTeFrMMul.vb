@@ -169,9 +169,10 @@ Public Class AGLCTeFrMMul
             _DsMultimodal = SBOForm.DataSources.DBDataSources.Add("@LORLEZA_CTE_MULTIMODAL")
         End If
 
-        ' With no IDE row for the document, the multimodal source is neither queried nor seeded,
-        ' and the fields stay bound to whatever it already holds.
+        ' With no IDE row for the document, the multimodal source is emptied and is neither
+        ' queried nor seeded.
         If _DsIde.Size = 0 Then
+            _DsMultimodal.Clear()
             Exit Sub
         End If
 
