@@ -553,13 +553,17 @@ Public Class AGLCTeFrObsCCe
 #Region "Carrega Form Observações Cont"
     Private Sub LoadFrmObsCont(ByRef pVal As SAPbouiCOM.ItemEvent)
         If pVal.ItemUID = _ItemGridObsC.UniqueID Then
-            Dim Code As String
+            Try
+                Dim Code As String
 
-            ' Code is hidden in the grid but read here to tell the child form which entry to open.
-            Code = _DtObsC.GetValue("Code", pVal.Row).ToString.Trim
+                ' Code is hidden in the grid but read here to tell the child form which entry to open.
+                Code = _DtObsC.GetValue("Code", pVal.Row).ToString.Trim
 
-            Dim Form As New AGLCTeObsCont
-            Form.Show(Me, _Doc.DocEntry, CInt(_Doc.DocObjectCodeEx), Code)
+                Dim Form As New AGLCTeObsCont
+                Form.Show(Me, _Doc.DocEntry, CInt(_Doc.DocObjectCodeEx), Code)
+            Catch ex As Exception
+                MyBase.SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Long, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
+            End Try
         End If
     End Sub
 #End Region
@@ -629,12 +633,16 @@ Public Class AGLCTeFrObsCCe
 #Region "Carrega Form Observações Fisco"
     Private Sub LoadFrmObsFisco(ByRef pVal As SAPbouiCOM.ItemEvent)
         If pVal.ItemUID = _ItemGridObsFisco.UniqueID Then
-            Dim Code As String
+            Try
+                Dim Code As String
 
-            Code = _DtObsFisco.GetValue("Code", pVal.Row).ToString.Trim
+                Code = _DtObsFisco.GetValue("Code", pVal.Row).ToString.Trim
 
-            Dim Form As New AGLCTeObsFisco
-            Form.Show(Me, _Doc.DocEntry, CInt(_Doc.DocObjectCodeEx), Code)
+                Dim Form As New AGLCTeObsFisco
+                Form.Show(Me, _Doc.DocEntry, CInt(_Doc.DocObjectCodeEx), Code)
+            Catch ex As Exception
+                MyBase.SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Long, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
+            End Try
         End If
     End Sub
 #End Region
