@@ -312,7 +312,10 @@ Partial Public Class AGLCTeFrPNs
             _DsToma4 = SBOForm.DataSources.DBDataSources.Add("@" & "LORLEZA_CTE_TOMA4")
         End If
         ' Without an Ide row for the document, the payer tables are neither queried nor seeded.
-        If _DsIde.Size = 0 Then Return
+        If _DsIde.Size = 0 Then
+            _DsToma4.Clear()
+            Return
+        End If
         ' Reads the field, not GetConditionsDoc, so it depends on LoadDataSourceIde having run
         ' first in the same load.
         _DsToma4.Query(_ConditionsDoc)
@@ -360,7 +363,10 @@ Partial Public Class AGLCTeFrPNs
         If _DsEnderToma Is Nothing Then
             _DsEnderToma = SBOForm.DataSources.DBDataSources.Add("@" & "LORLEZA_CTE_ENDERTOMA")
         End If
-        If _DsIde.Size = 0 Then Return
+        If _DsIde.Size = 0 Then
+            _DsEnderToma.Clear()
+            Return
+        End If
         _DsEnderToma.Query(_ConditionsDoc)
         ' Seeded like the Toma4 row, keyed to the document, but without a U_toma value.
         If _DsEnderToma.Size = 0 Then
