@@ -62,16 +62,21 @@ Partial Public Class AGLCTeFrPNs
                 SetValueBP(dsEnd, "U_cPais", "1058")
                 SetValueBP(dsEnd, "U_xPais", "Brasil")
                 SetValueBP(dsEnd, "U_UF", Doc.AddressExtension.ShipToState)
-                ' If the lookup throws, U_cMun and U_xMun keep their previous values and the load
-                ' continues.
+                ' If the lookup throws, U_cMun and U_xMun are cleared, the error is shown on the
+                ' status bar and the load continues.
                 Try
                     Dim county As IBGECountyModel = IBGECountyController.GetIBGECounty(Doc.AddressExtension.ShipToCounty)
                     SetValueBP(dsEnd, "U_cMun", county.CountyCode)
                     SetValueBP(dsEnd, "U_xMun", county.CountyName)
-                Catch
+                Catch exMun As Exception
+                    SetValueBP(dsEnd, "U_cMun", "")
+                    SetValueBP(dsEnd, "U_xMun", "")
+                    SBOApplication.SetStatusBarMessage(exMun.Message, BoMessageTime.bmt_Medium, True)
                 End Try
             Else
-                ' This branch does not write U_cPais or U_xPais.
+                ' This branch clears U_cPais and U_xPais.
+                SetValueBP(dsEnd, "U_cPais", "")
+                SetValueBP(dsEnd, "U_xPais", "")
                 SetValueBP(dsEnd, "U_UF", "EX")
                 SetValueBP(dsEnd, "U_cMun", "9999999")
                 SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
@@ -107,8 +112,8 @@ Partial Public Class AGLCTeFrPNs
                 If BP.GetByKey(CardCode) Then
                     btnUP.SBOButton.Caption = "Atualizar"
                     SetValueBP(ds, "U_CNPJ", StringHelper.RemoveSpecialChars(BP.FiscalTaxID.TaxId0))
-                    ' U_CPF is written only when TaxId0 is empty; otherwise it keeps its current
-                    ' value.
+                    ' U_CPF is cleared, then filled from TaxId4 only when TaxId0 is empty.
+                    SetValueBP(ds, "U_CPF", "")
                     If String.IsNullOrEmpty(BP.FiscalTaxID.TaxId0) Then
                         SetValueBP(ds, "U_CPF", StringHelper.RemoveSpecialChars(BP.FiscalTaxID.TaxId4))
                     End If
@@ -120,6 +125,7 @@ Partial Public Class AGLCTeFrPNs
 
 
                     Dim ad As BPAddresses = Nothing
+                    Dim adLine As Integer = -1
 
                     For i As Integer = 0 To BP.Addresses.Count - 1
                         BP.Addresses.SetCurrentLine(i)
@@ -140,12 +146,15 @@ Partial Public Class AGLCTeFrPNs
                         If adress = BP.Addresses.AddressName _
                             AndAlso BP.Addresses.AddressType = adType Then
                             ad = BP.Addresses
+                            adLine = i
                             Exit For
                         ElseIf BP.Addresses.AddressType = adType Then
                             ad = BP.Addresses
+                            adLine = i
                         End If
 
                     Next
+                    If ad IsNot Nothing Then ad.SetCurrentLine(adLine)
 
                     ' With no address of that type, all ten address fields are blanked so nothing
                     ' from an earlier load remains.
@@ -176,9 +185,14 @@ Partial Public Class AGLCTeFrPNs
                                 Dim county As IBGECountyModel = IBGECountyController.GetIBGECounty(ad.County)
                                 SetValueBP(dsEnd, "U_cMun", county.CountyCode)
                                 SetValueBP(dsEnd, "U_xMun", county.CountyName)
-                            Catch
+                            Catch exMun As Exception
+                                SetValueBP(dsEnd, "U_cMun", "")
+                                SetValueBP(dsEnd, "U_xMun", "")
+                                SBOApplication.SetStatusBarMessage(exMun.Message, BoMessageTime.bmt_Medium, True)
                             End Try
                         Else
+                            SetValueBP(dsEnd, "U_cPais", "")
+                            SetValueBP(dsEnd, "U_xPais", "")
                             SetValueBP(dsEnd, "U_UF", "EX")
                             SetValueBP(dsEnd, "U_cMun", "9999999")
                             SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
