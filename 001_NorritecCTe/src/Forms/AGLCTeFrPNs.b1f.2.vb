@@ -133,7 +133,8 @@ Partial Public Class AGLCTeFrPNs
                 oTxt.Value = CodParceiro
             End If
 
-        Catch
+        Catch ex As Exception
+            SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
         End Try
     End Sub
 
@@ -289,12 +290,15 @@ Partial Public Class AGLCTeFrPNs
 
             'Código IBGE             'Nome Cidade
             Try
-                ' If column 8 is not numeric or the lookup fails, the exception is swallowed, and
-                ' the IBGE and city fields keep their earlier values.
+                ' If column 8 is not numeric or the lookup fails, the error is shown, and
+                ' the IBGE and city fields are cleared.
                 Dim Municipio As Models.IBGECountyModel = Controllers.IBGECountyController.GetIBGECounty(CInt(_ZoomEndereco.GetSelectedItem(8)))
                 txtIBGEZoomEn.Value = Municipio.CountyCode
                 txtCidadeZoomEn.Value = Municipio.CountyName
-            Catch
+            Catch ex As Exception
+                txtIBGEZoomEn.Value = ""
+                txtCidadeZoomEn.Value = ""
+                SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
             End Try
 
         Else
