@@ -340,7 +340,7 @@ Public Class AGLCTeFrSerImp
 
                                 Dim drsFCP As DataRow() = DtTaxes.Select("[Tipo de Imposto]='ICMS-FCP'")
 
-                                If drsFCP.Length = 1 Then
+                                If drsFCP.Length = 1 AndAlso drs.Length = 1 Then
 
                                     ' For example, an ICMS rate of 18 plus an FCP rate of 2 is
                                     ' stored as 20.0000.
@@ -547,13 +547,17 @@ Public Class AGLCTeFrSerImp
 
             Dim Rs As Recordset = SBOCompany.GetBusinessObject(BoObjectTypes.BoRecordset)
 
-            Rs.DoQuery(sql)
+            Try
+                Rs.DoQuery(sql)
 
-            If Rs.EoF Then
-                Return ""
-            End If
+                If Rs.EoF Then
+                    Return ""
+                End If
 
-            Return Rs.Fields.Item(0).Value
+                Return Rs.Fields.Item(0).Value
+            Finally
+                If System.Runtime.InteropServices.Marshal.IsComObject(Rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rs)
+            End Try
         Catch ex As Exception
             Throw ex
         End Try
@@ -993,6 +997,8 @@ Public Class AGLCTeFrSerImp
         txtVFCP.Value = FormatNumber(_ZoomImpUFDest.GetSelectedItem(8), 2).Replace(".", "").Replace(",", ".")
         txtVPUFD.Value = FormatNumber(_ZoomImpUFDest.GetSelectedItem(9), 2).Replace(".", "").Replace(",", ".")
         txtVPUFR.Value = FormatNumber(_ZoomImpUFDest.GetSelectedItem(10), 2).Replace(".", "").Replace(",", ".")
+
+        btnUP.SBOButton.Caption = "Atualizar"
 
         _ZoomImpUFDest.SBOForm.Close()
 
