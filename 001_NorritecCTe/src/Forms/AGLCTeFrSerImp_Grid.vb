@@ -12,10 +12,12 @@ Partial Public Class AGLCTeFrSerImp
     ''' </summary>
     Public Sub LoadGridComp(Optional MudaEstadoFrm As Boolean = False)
         SetDataSourceGridComp()
-        CreateGridComp()
-        ' The total is always recalculated from the stored components, replacing any value in the
-        ' field. With "." grouping and "," decimal, 1234.5 becomes "1234.50".
-        _DsIde.SetValue("U_vTPrest", 0, GetvTPrest.ToString("n").Replace(".", "").Replace(",", "."))
+        If _DsIde.Size > 0 Then
+            CreateGridComp()
+            ' The total is always recalculated from the stored components, replacing any value in the
+            ' field. With "." grouping and "," decimal, 1234.5 becomes "1234.50".
+            _DsIde.SetValue("U_vTPrest", 0, GetvTPrest.ToString("n").Replace(".", "").Replace(",", "."))
+        End If
 
         If MudaEstadoFrm Then
             btnUP.SBOButton.Caption = "Atualizar"
@@ -121,12 +123,16 @@ Partial Public Class AGLCTeFrSerImp
 
         Dim sql As String = String.Format(Controllers.QueryController.GetQuery("LORLEZAFrmCTe.GetvTPrest.R"), _Doc.DocEntry, _Doc.DocObjectCodeEx)
         Dim Rs As SAPbobsCOM.Recordset = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
-        Rs.DoQuery(sql)
-        If Not Rs.EoF Then
-            Return Rs.Fields.Item(0).Value
-        Else
-            Return 0.0
-        End If
+        Try
+            Rs.DoQuery(sql)
+            If Not Rs.EoF Then
+                Return Rs.Fields.Item(0).Value
+            Else
+                Return 0.0
+            End If
+        Finally
+            If System.Runtime.InteropServices.Marshal.IsComObject(Rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rs)
+        End Try
 
     End Function
 
