@@ -209,7 +209,7 @@ Partial Class AGLCTeGtveOs
         Me.txtVCom.FontSize = -1
         Me.txtVCom.FromPane = 0
         Me.txtVCom.LenDataSource = 20
-        Me.txtVCom.LinkTo = "lbl3"
+        Me.txtVCom.LinkTo = "lblVCom"
         Me.txtVCom.Location = New System.Drawing.Point(185, 50)
         Me.txtVCom.Multiline = True
         Me.txtVCom.Name = "txtVCom"
