@@ -169,7 +169,7 @@ Public Class AGLCTeGtveOs
 #Region "Botões"
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption is the only dirty flag. "OK" means nothing changed and the click
                 ' just closes the form.
                 If btnUP.SBOButton.Caption = "OK" Then
