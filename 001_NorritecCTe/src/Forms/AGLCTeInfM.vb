@@ -163,7 +163,7 @@ Public Class AGLCTeInfM
 
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption doubles as the dialog's state: "OK" means nothing was edited and the
                 ' click just closes, any other caption means save. Changing either caption text
                 ' changes this branch.
