@@ -198,7 +198,7 @@ Public Class AGLCTeInfq
         Try
 
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' "OK" means nothing was edited, so the form just closes.
                 If btnUP.SBOButton.Caption = "OK" Then
