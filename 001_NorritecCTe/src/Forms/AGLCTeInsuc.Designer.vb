@@ -290,7 +290,7 @@ Partial Class AGLCTeInsuc
         Me.lblLongi.FontSize = -1
         Me.lblLongi.FromPane = 0
         Me.lblLongi.Image = Nothing
-        Me.lblLongi.LinkTo = "txtLong"
+        Me.lblLongi.LinkTo = "txtLongi"
         Me.lblLongi.Location = New System.Drawing.Point(292, 220)
         Me.lblLongi.Name = "lblLongi"
         Me.lblLongi.RightJustified = False
