@@ -463,7 +463,12 @@ Public Class AGLCTeInsuc
             Catch ex As Exception
                 Me.SBOApplication.SetStatusBarMessage(ex.Message)
             Finally
-                btnEnv.Enabled = True
+                Try
+                    ValidateStatus()
+                    btnEnv.Enabled = True
+                Catch
+                    btnEnv.Enabled = False
+                End Try
             End Try
         End If
     End Sub
@@ -600,7 +605,7 @@ Public Class AGLCTeInsuc
     End Sub
 
     Private Sub LoadFrmChaveNFe(ByRef pVal As ItemEvent)
-        If pVal.ItemUID = _ItemGridChaveNFe.UniqueID Then
+        If pVal.ItemUID = _ItemGridChaveNFe.UniqueID AndAlso pVal.Row >= 0 Then
             ' The Code of the double-clicked row opens that key for editing.
             Dim LnCode As String = _DtInsucNFe.GetValue("Code", pVal.Row).ToString().Trim()
 
