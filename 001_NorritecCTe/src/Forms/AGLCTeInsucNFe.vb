@@ -139,7 +139,7 @@ Partial Public Class AGLCTeInsucNFe
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 If btnUP.SBOButton.Caption = "OK" Then
 
