@@ -171,7 +171,7 @@ Partial Public Class AGLCTeLUT
 #Region " Método ok "
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If Not pVal.Action_Success Then
+            If Not pVal.ActionSuccess Then
                 Exit Sub
             End If
 
