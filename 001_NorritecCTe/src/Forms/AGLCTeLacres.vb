@@ -123,7 +123,7 @@ Public Class AGLCTeLacres
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' Unchanged record: OK just closes without writing.
                 If btnUP.SBOButton.Caption = "OK" Then
