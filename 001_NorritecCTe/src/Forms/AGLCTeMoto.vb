@@ -178,8 +178,8 @@ Public Class AGLCTeMoto
                 End Select
 
             End If
-        Catch
-
+        Catch ex As Exception
+            Me.SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
         End Try
 
     End Sub
@@ -190,7 +190,7 @@ Public Class AGLCTeMoto
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
             'Parece que este evento ocorre devido à clicks esparsos.
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 If btnUP.SBOButton.Caption = "OK" Then
                     btnUP.SBOForm.Close()
                 Else
