@@ -127,7 +127,7 @@ Public Class AGLCTeNFF
 #Region "Área Botões Adicionar , Remover e Cancelar"
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If Not pVal.Action_Success Then Exit Sub
+            If Not pVal.ActionSuccess Then Exit Sub
             ' An untouched form just closes; an edited one is saved, reloaded and rebound.
             If Not btnUP.SBOButton.Caption = "OK" Then
                 SaveInfNFF()
