@@ -196,7 +196,7 @@ Public Class AGLCTeNFe
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption acts as the change flag: "OK" only closes, and any other caption
                 ' saves. Key presses, combo selections, XML import and XML removal set it to
                 ' "Atualizar".
@@ -270,6 +270,7 @@ Public Class AGLCTeNFe
                         My.Computer.FileSystem.WriteAllText(FileXml, Xml, False)
                         Dim ds = New DataSet
                         ds.ReadXml(FileXml)
+                        My.Computer.FileSystem.DeleteFile(FileXml)
                         ' Mid is 1-based, so this skips the first three characters of the infNFe
                         ' Id attribute and keeps the next 44, which is the width of txt300. For an
                         ' Id of "NFe" followed by 44 digits, the result is the 44 digits.
