@@ -124,7 +124,7 @@ Public Class AGLCTeNFes
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption text is the only state flag, so both captions must match the strings
                 ' set elsewhere exactly.
                 If btnUP.SBOButton.Caption = "OK" Then
