@@ -143,7 +143,7 @@ Partial Public Class AGLCTeNFs
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If Not pVal.Action_Success Then Exit Sub
+            If Not pVal.ActionSuccess Then Exit Sub
 
             ' The caption is the only dirty flag. "OK" means there is nothing to save.
             If btnUP.SBOButton.Caption = "OK" Then
