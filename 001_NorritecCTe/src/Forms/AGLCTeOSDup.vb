@@ -40,6 +40,10 @@ Public Class AGLCTeOSDup
                             Me.btnSave.SBOButton.Caption = "Atualizar"
                         End If
                     End If
+                    If pVal.EventType = BoEventTypes.et_FORM_UNLOAD Then
+                        ' Dropping _Application detaches the handler so the closed form stops receiving events.
+                        _Application = Nothing
+                    End If
                 End If
 
             End If
@@ -50,6 +54,7 @@ Public Class AGLCTeOSDup
     Public Sub Show(Parent As LORLEZAFrmCTeOSIde, DocEntry As String, ObjType As Integer, Config As ConfigCTeModel, VerCte As String)
         Try
             MyBase.Show()
+            _Application = Me.SBOApplication
             _Parent = Parent
             ' A non-numeric DocEntry throws here and is shown in a message box.
             _DocEntry = DocEntry
@@ -65,7 +70,7 @@ Public Class AGLCTeOSDup
     End Sub
 
     Private Sub btnSave_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnSave.et_CLICK
-        Save()
+        If pVal.ActionSuccess Then Save()
     End Sub
 
     Private Sub Save()
