@@ -178,7 +178,7 @@ Namespace Forms
 
         Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
             Try
-                If pVal.Action_Success = False Then Exit Sub
+                If pVal.ActionSuccess = False Then Exit Sub
 
                 ' The caption holds the form state: "OK" means nothing was edited, so the form
                 ' just closes; anything else saves first.
