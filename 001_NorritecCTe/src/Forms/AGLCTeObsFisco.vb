@@ -147,7 +147,7 @@ Public Class AGLCTeObsFisco
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' No edits since opening or the last save, so OK just closes.
                 If btnUP.SBOButton.Caption = "OK" Then
