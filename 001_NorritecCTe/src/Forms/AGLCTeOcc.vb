@@ -182,7 +182,8 @@ Public Class AGLCTeOcc : Inherits B1.Forms.Adapters.FormAdapter
                 oEdit = MyBase.SBOForm.Items.Item(oCFLEvento.ItemUID).Specific
                 oEdit.Value = oValue
             End If
-        Catch
+        Catch ex As Exception
+            MyBase.SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
         End Try
     End Sub
 
@@ -193,7 +194,7 @@ Public Class AGLCTeOcc : Inherits B1.Forms.Adapters.FormAdapter
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The caption works as the unsaved-changes flag: "OK" means nothing was edited, so
                 ' the form closes without saving.
                 If btnUP.SBOButton.Caption = "OK" Then
