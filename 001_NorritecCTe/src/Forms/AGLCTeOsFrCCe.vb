@@ -459,6 +459,7 @@ Partial Public Class AGLCTeOsFrCCe
             _GridEvCCeCTe = _ItemGridEvCCeCTe.Specific
             _GridEvCCeCTe.DataTable = _DtEvCCeCTe
         End If
+        If _DtEvCCeCTe.Columns.Count = 0 Then Return
         _GridEvCCeCTe.Columns.Item("U_tpAmb").TitleObject.Caption = "Ambiente"
         _GridEvCCeCTe.Columns.Item("U_chCTe").TitleObject.Caption = "Chave Acesso CT-e OS"
         _GridEvCCeCTe.Columns.Item("U_nSeqEvento").TitleObject.Caption = "Nº do evento"
@@ -503,9 +504,9 @@ Partial Public Class AGLCTeOsFrCCe
                 Dim sAmbiente As String = _DsIde.GetValue("U_tpAmb", 0).ToString.Trim
                 Dim sChaveAcesso As String = _DsIde.GetValue("U_chCte", 0).ToString.Trim
                 Dim sVersao As String = IIf(String.IsNullOrEmpty(_DsIde.GetValue("U_verCte", 0)), "1", _DsIde.GetValue("U_verCte", 0).Trim)
-                ' pVal.Row is used directly as the data table row. The hidden Code column is read
+                ' pVal.Row is mapped to the data table row. The hidden Code column is read
                 ' here to open that letter.
-                Dim sCodeEvento As String = _DtEvCCeCTe.GetValue("Code", pVal.Row).ToString.Trim
+                Dim sCodeEvento As String = _DtEvCCeCTe.GetValue("Code", _GridEvCCeCTe.GetDataTableRowIndex(pVal.Row)).ToString.Trim
                 Dim frm As New AGLCTeCCeOs
                 frm.Show(Me, _Doc.DocEntry, CInt(_Doc.DocObjectCodeEx), sAmbiente, sChaveAcesso, _Doc.BPL_IDAssignedToInvoice, sVersao, sCodeEvento)
             Catch ex As Exception
