@@ -369,7 +369,7 @@ Partial Public Class AGLCTeOsFrDadCom
     End Sub
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If (pVal.Action_Success) Then
+            If (pVal.ActionSuccess) Then
                 ' The button caption is the only dirty flag. "OK" just closes the form, and
                 ' anything else saves. Every place that sets the caption must use exactly these
                 ' strings.
@@ -513,7 +513,7 @@ Partial Public Class AGLCTeOsFrDadCom
 
     End Sub
     Private Sub LoadFrmPercu(ByRef pVal As SAPbouiCOM.ItemEvent)
-        If (pVal.ItemUID = _ItemGridPercu.UniqueID) Then
+        If (pVal.ItemUID = _ItemGridPercu.UniqueID AndAlso pVal.Row >= 0) Then
             ' Reads the hidden Code column of the clicked row. This column must stay in the query
             ' result even though it is not shown.
             Dim Codigo As String = _DtPercu.GetValue("Code", pVal.Row).ToString.Trim
