@@ -124,14 +124,18 @@ Namespace Forms
                 ' ObjType or label is treated as empty.
                 Dim vQuery As String = String.Format(Controllers.QueryController.GetQuery("LORLEZAFrmCTe.Get_CTE_OBSCONT_Code.R"), DocEntry, If(ObjType, "").Replace("'", "''"), If(DescrXCampo, "").Replace("'", "''"))
                 Dim vRs As SAPbobsCOM.Recordset = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
-                vRs.DoQuery(vQuery)
-                ' No matching row gives an empty code, which SaveObsICMSUFDest treats through
-                ' GetByKey as the Add-or-Update decision.
-                If vRs.EoF Then
-                    Return ""
-                Else
-                    Return vRs.Fields.Item(0).Value
-                End If
+                Try
+                    vRs.DoQuery(vQuery)
+                    ' No matching row gives an empty code, which SaveObsICMSUFDest treats through
+                    ' GetByKey as the Add-or-Update decision.
+                    If vRs.EoF Then
+                        Return ""
+                    Else
+                        Return vRs.Fields.Item(0).Value
+                    End If
+                Finally
+                    If System.Runtime.InteropServices.Marshal.IsComObject(vRs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(vRs)
+                End Try
             Catch ex As Exception
                 Throw ex
             End Try
