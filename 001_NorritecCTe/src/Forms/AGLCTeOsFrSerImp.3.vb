@@ -95,6 +95,9 @@ Partial Public Class AGLCTeOsFrSerImp
         txtVFCP.Value = FormatNumber(_ZoomImpUFDest.GetSelectedItem(8), 2).Replace(".", "").Replace(",", ".") 'vFCPUFDEST
         txtVPUFD.Value = FormatNumber(_ZoomImpUFDest.GetSelectedItem(9), 2).Replace(".", "").Replace(",", ".") 'vICMSUFDEST
         txtVPUFR.Value = FormatNumber(_ZoomImpUFDest.GetSelectedItem(10), 2).Replace(".", "").Replace(",", ".") 'vFCPUFRemet
+
+        btnUP.SBOButton.Caption = "Atualizar"
+
         _ZoomImpUFDest.SBOForm.Close()
     End Sub
 
@@ -274,7 +277,8 @@ Partial Public Class AGLCTeOsFrSerImp
                     btnUP.SBOButton.Caption = "Atualizar"
 
                     SetValueBP(ds, "U_CNPJ", Helpers.StringHelper.RemoveSpecialChars(oBP.FiscalTaxID.TaxId0, Nothing))
-                    ' CPF is filled only when the CNPJ tax ID is empty.
+                    ' CPF is cleared, then filled only when the CNPJ tax ID is empty.
+                    SetValueBP(ds, "U_CPF", "")
                     If String.IsNullOrEmpty(oBP.FiscalTaxID.TaxId0) Then SetValueBP(ds, "U_CPF", Helpers.StringHelper.RemoveSpecialChars(oBP.FiscalTaxID.TaxId4, Nothing))
                     SetValueBP(ds, "U_IE", Helpers.StringHelper.RemoveSpecialChars(oBP.FiscalTaxID.TaxId1, Nothing).ToUpper())
                     SetValueBP(ds, "U_ISUF", Helpers.StringHelper.RemoveSpecialChars(oBP.FiscalTaxID.TaxId8, Nothing))
@@ -285,14 +289,20 @@ Partial Public Class AGLCTeOsFrSerImp
 
                     ' The preferred address is the bill-to address named as the default bill-to.
                     ' Failing that, the last bill-to address in the list is used.
+                    Dim billToLine As Integer = -1
                     For i As Integer = 0 To oBP.Addresses.Count - 1
                         oBP.Addresses.SetCurrentLine(i)
                         If oBP.BilltoDefault = oBP.Addresses.AddressName And oBP.Addresses.AddressType = SAPbobsCOM.BoAddressType.bo_BillTo Then
                             oAddress = oBP.Addresses
+                            billToLine = i
                             Exit For
                         End If
-                        If oBP.Addresses.AddressType = SAPbobsCOM.BoAddressType.bo_BillTo Then oAddress = oBP.Addresses
+                        If oBP.Addresses.AddressType = SAPbobsCOM.BoAddressType.bo_BillTo Then
+                            oAddress = oBP.Addresses
+                            billToLine = i
+                        End If
                     Next
+                    If billToLine >= 0 Then oBP.Addresses.SetCurrentLine(billToLine)
 
                     ' Without any bill-to address, all address fields are cleared so values from a
                     ' previously loaded partner do not remain.
@@ -319,17 +329,21 @@ Partial Public Class AGLCTeOsFrSerImp
                             SetValueBP(dsEnd, "U_cPais", "1058")
                             SetValueBP(dsEnd, "U_xPais", "Brasil")
                             SetValueBP(dsEnd, "U_UF", oAddress.State)
-                            ' A non-numeric or unknown county leaves the municipality fields as
-                            ' they were, and the rest of the load continues.
+                            ' A non-numeric or unknown county clears the municipality fields, and
+                            ' the rest of the load continues.
                             Try
                                 Dim oCounty As Models.IBGECountyModel = IBGECountyController.GetIBGECounty(CInt(oAddress.County))
                                 SetValueBP(dsEnd, "U_cMun", oCounty.CountyCode)
                                 SetValueBP(dsEnd, "U_xMun", oCounty.CountyName)
                             Catch
+                                SetValueBP(dsEnd, "U_cMun", "")
+                                SetValueBP(dsEnd, "U_xMun", "")
                             End Try
                         Else
                             ' Non-Brazilian addresses get fixed state, municipality code and name
-                            ' values. The country fields are not set here.
+                            ' values. The country fields are cleared here.
+                            SetValueBP(dsEnd, "U_cPais", "")
+                            SetValueBP(dsEnd, "U_xPais", "")
                             SetValueBP(dsEnd, "U_UF", "EX")
                             SetValueBP(dsEnd, "U_cMun", "9999999")
                             SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
