@@ -50,7 +50,9 @@ Namespace Forms
                     SetValueBP(dsEnd, "U_xPais", "Brasil")
                     SetValueBP(dsEnd, "U_UF", Doc.AddressExtension.ShipToState)
                     ' A county that is empty, not numeric, or not found raises an error that is
-                    ' ignored here. cMun and xMun then keep their earlier values.
+                    ' ignored here. cMun and xMun are cleared first, so they then stay empty.
+                    SetValueBP(dsEnd, "U_cMun", "")
+                    SetValueBP(dsEnd, "U_xMun", "")
                     Try
                         Dim IBGECounty As IBGECountyModel = IBGECountyController.GetIBGECounty(CInt(Doc.AddressExtension.ShipToCounty))
                         SetValueBP(dsEnd, "U_cMun", IBGECounty.CountyCode)
@@ -58,6 +60,8 @@ Namespace Forms
                     Catch
                     End Try
                 Else
+                    SetValueBP(dsEnd, "U_cPais", "")
+                    SetValueBP(dsEnd, "U_xPais", "")
                     SetValueBP(dsEnd, "U_UF", "EX")
                     SetValueBP(dsEnd, "U_cMun", "9999999")
                     SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
@@ -180,8 +184,8 @@ Namespace Forms
 
         Private Sub LoadFrmComp(ByRef pVal As ItemEvent)
             If pVal.ItemUID = _ItemGridComp.UniqueID Then
-                ' The event row is used directly as the data table row index.
-                Dim CodComp = _DtComp.GetValue("Code", pVal.Row).ToString.Trim
+                ' The event row is mapped to the data table row index, so sorting is respected.
+                Dim CodComp = _DtComp.GetValue("Code", _GridComp.GetDataTableRowIndex(pVal.Row)).ToString.Trim
                 Dim Form As New AGLCTeCompOS
                 Form.Show(Me, _Doc.DocEntry, _Doc.DocObjectCodeEx, CodComp)
             End If
@@ -266,11 +270,13 @@ Namespace Forms
         ''' </summary>
         Private Function GetServiceComponents() As List(Of ComponenteServico)
             Dim ComponentesCTe As New List(Of ComponenteServico)
+            Dim TotalImpostos As Double = 0
 
             ' SetCurrentLine moves the shared cursor of _Doc.Lines, which other reads of Lines
             ' depend on.
             For i = 0 To _Doc.Lines.Count - 1
                 _Doc.Lines.SetCurrentLine(i)
+                TotalImpostos += _Doc.Lines.TaxTotal
 
                 ' Tax-only lines add no line total, but their expenses are still read below.
                 If _Doc.Lines.TaxOnly = SAPbobsCOM.BoYesNoEnum.tNO Then
@@ -310,10 +316,10 @@ Namespace Forms
                 End If
             Next
 
-            If _Doc.Lines.TaxTotal > 0 Then
+            If TotalImpostos > 0 Then
                 Dim componente = New ComponenteServico
                 componente.Descricao = "Outros impostos"
-                componente.Valor = _Doc.Lines.TaxTotal
+                componente.Valor = TotalImpostos
 
                 ComponentesCTe.Add(componente)
             End If
