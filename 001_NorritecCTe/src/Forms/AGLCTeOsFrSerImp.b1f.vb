@@ -327,7 +327,7 @@ Namespace Forms
 
                                 If tmpUFOriCte = "RJ" And tmpUFDestCte = "RJ" Then
                                     Dim DrFCP() As DataRow = DtTaxes.Select("[Tipo de Imposto]='ICMS-FCP'")
-                                    If DrFCP.Length = 1 Then
+                                    If DrFCP.Length = 1 AndAlso DrICMS.Length = 1 Then
                                         ' When the service starts and ends in RJ and exactly one
                                         ' ICMS-FCP row exists, the FCP rate and amount are added
                                         ' to the ICMS ones. For example, rates 20 + 2 give
