@@ -339,7 +339,7 @@ Partial Class AGLCTeOut
         Me.txt5.TabOrder = 4
         Me.txt5.TextStyle = SAPbouiCOM.BoTextStyle.ts_PLAIN
         Me.txt5.ToPane = 1
-        Me.txt5.TypeDataSource = SAPbouiCOM.BoDataType.dt_PERCENT
+        Me.txt5.TypeDataSource = SAPbouiCOM.BoDataType.dt_SUM
         Me.txt5.Value = ""
         Me.txt5.WithEvents = False
         '
