@@ -226,7 +226,7 @@ Public Class AGLCTeOut
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' "OK" means nothing was typed since opening or the last save, so the click just
                 ' closes the form.
                 If btnUP.SBOButton.Caption = "OK" Then
