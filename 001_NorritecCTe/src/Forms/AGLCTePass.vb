@@ -141,7 +141,7 @@ Public Class AGLCTePass : Inherits B1.Forms.Adapters.FormAdapter
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 If btnUP.SBOButton.Caption = "OK" Then
                     btnUP.SBOForm.Close()
                 Else
