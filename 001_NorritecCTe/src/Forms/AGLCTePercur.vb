@@ -136,7 +136,7 @@ Public Class AGLCTePercur
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The button caption is the only edited-state flag: "OK" just closes, any other
                 ' caption saves.
