@@ -140,7 +140,7 @@ Public Class AGLCTePeri
     End Sub
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 If btnUP.SBOButton.Caption = "OK" Then
                     btnUP.SBOForm.Close()
                 Else
