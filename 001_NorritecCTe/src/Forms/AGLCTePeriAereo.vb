@@ -166,7 +166,7 @@ Partial Public Class AGLCTePeriAereo
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
 
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The caption doubles as the dirty flag. "OK" means nothing changed since load or
                 ' the last save, so the click only closes; any other caption means save. Changing
