@@ -208,7 +208,7 @@ Partial Public Class AGLCTeSeg
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The caption doubles as a dirty flag. "OK" means nothing was typed since loading
                 ' or saving, so the form just closes. The text must match the strings set in the
