@@ -300,15 +300,19 @@ Partial Public Class AGLCTeUC
                     End If
 
                     ' The file name joins the sanitised user name with a timestamp to the second,
-                    ' for example "user-2024-01-31T154502-nfe.xml". A second import by the same
-                    ' user within the same second overwrites the file, since append is False.
+                    ' for example "user-2024-01-31T154502-nfe.xml". The file is deleted once the
+                    ' XML has been read.
                     Dim strFilePath As String = String.Format("{0}\{1}-{2}-nfe.xml", My.Computer.FileSystem.SpecialDirectories.Temp, Helpers.StringHelper.RemoveSpecialChars(Me.SBOCompany.UserName, Nothing), Now.ToString("yyyy-MM-ddTHHmmss"))
                     My.Computer.FileSystem.WriteAllText(strFilePath, _XML, False)
                     Dim Ds As New DataSet
 
                     ' ReadXml infers one table per repeated element, so the seals appear as table
                     ' "lacres", and its column "nLacre" holds the seal number.
-                    Ds.ReadXml(strFilePath)
+                    Try
+                        Ds.ReadXml(strFilePath)
+                    Finally
+                        My.Computer.FileSystem.DeleteFile(strFilePath)
+                    End Try
 
                     If Not Ds.Tables.Contains("lacres") Then
                         Throw New Exception("Lacres não encontrados no XML.")
