@@ -260,7 +260,7 @@ Partial Public Class AGLCTeUT
 #Region "Header Buttons"
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The caption doubles as state. "OK" means nothing changed, so the button closes
                 ' the form. Any other caption means a save is pending. The ItemEvent handler sets
@@ -359,9 +359,13 @@ Partial Public Class AGLCTeUT
                     ' nothing external.
                     readerSettings.DtdProcessing = DtdProcessing.Ignore
                     readerSettings.XmlResolver = Nothing
-                    Using reader As XmlReader = XmlReader.Create(pathTempFile, readerSettings)
-                        ds.ReadXml(reader)
-                    End Using
+                    Try
+                        Using reader As XmlReader = XmlReader.Create(pathTempFile, readerSettings)
+                            ds.ReadXml(reader)
+                        End Using
+                    Finally
+                        My.Computer.FileSystem.DeleteFile(pathTempFile)
+                    End Try
                     ' ReadXml infers one table "lacres" (one row a seal) only when the XML holds
                     ' seals; its column "nLacre" is stored as the seal number.
                     If Not ds.Tables.Contains("lacres") Then
