@@ -123,7 +123,7 @@ Partial Class AGLCTeVPed
         Me.txt1.TabOrder = 0
         Me.txt1.TextStyle = SAPbouiCOM.BoTextStyle.ts_REGULAR
         Me.txt1.ToPane = 1
-        Me.txt1.TypeDataSource = SAPbouiCOM.BoDataType.dt_LONG_NUMBER
+        Me.txt1.TypeDataSource = SAPbouiCOM.BoDataType.dt_SHORT_TEXT
         Me.txt1.Value = ""
         Me.txt1.WithEvents = False
         '
@@ -175,7 +175,7 @@ Partial Class AGLCTeVPed
         Me.txt2.TabOrder = 1
         Me.txt2.TextStyle = SAPbouiCOM.BoTextStyle.ts_REGULAR
         Me.txt2.ToPane = 1
-        Me.txt2.TypeDataSource = SAPbouiCOM.BoDataType.dt_LONG_NUMBER
+        Me.txt2.TypeDataSource = SAPbouiCOM.BoDataType.dt_SHORT_TEXT
         Me.txt2.Value = ""
         Me.txt2.WithEvents = False
         '
@@ -227,7 +227,7 @@ Partial Class AGLCTeVPed
         Me.txt3.TabOrder = 2
         Me.txt3.TextStyle = SAPbouiCOM.BoTextStyle.ts_REGULAR
         Me.txt3.ToPane = 1
-        Me.txt3.TypeDataSource = SAPbouiCOM.BoDataType.dt_LONG_NUMBER
+        Me.txt3.TypeDataSource = SAPbouiCOM.BoDataType.dt_SHORT_TEXT
         Me.txt3.Value = ""
         Me.txt3.WithEvents = False
         '
