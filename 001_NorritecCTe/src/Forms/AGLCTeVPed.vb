@@ -198,7 +198,7 @@ Public Class AGLCTeVPed
 
     Private Sub btnUP_et_CLICK(ByVal FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If (pVal.Action_Success) Then
+            If (pVal.ActionSuccess) Then
                 ' The caption is the state flag: "OK" means there are no unsaved changes.
                 If (btnUP.SBOButton.Caption = "OK") Then
                     btnUP.SBOForm.Close()
