@@ -144,7 +144,7 @@ Partial Public Class AGLCTeVec
 
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' "OK" means nothing has been typed since opening or the last save, so the button
                 ' only closes the form.
