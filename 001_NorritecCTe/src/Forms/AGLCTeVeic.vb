@@ -231,7 +231,7 @@ Public Class AGLCTeVeic
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 If Me.btnUP.SBOButton.Caption = "OK" Then
                     Me.btnUP.SBOForm.Close()
                 Else
