@@ -59,6 +59,7 @@ Public Class LORLEZAAbrirTab
             Call SetDataSourceGrid()
             Call CreateGrid()
         Catch ex As Exception
+            Me.SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
         Finally
             Me.SBOForm.Freeze(False)
         End Try
@@ -104,8 +105,8 @@ Public Class LORLEZAAbrirTab
             _Grid.DataTable = _Dt
         End If
 
-        ' Both queries must return a column named NmTbl, or this throws and LoadGrid drops the
-        ' error silently.
+        ' Both queries must return a column named NmTbl, or this throws and LoadGrid reports the
+        ' error in the status bar.
         _Grid.Columns.Item("NmTbl").TitleObject.Caption = "Nome da Tabela"
 
         _Grid.Columns.Item(0).Width = 5
