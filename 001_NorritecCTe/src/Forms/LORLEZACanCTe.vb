@@ -277,7 +277,7 @@ Partial Public Class LORLEZACanCTe
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
 
                 ' The button caption doubles as the dirty flag. "OK" means nothing has changed, so
                 ' the click only closes the form. Any other caption means it saves first. Changing
