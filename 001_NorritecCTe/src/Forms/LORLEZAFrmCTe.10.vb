@@ -176,7 +176,8 @@ Partial Public Class LORLEZAFrmCTe
                 txt.Value = value
 
             End If
-        Catch
+        Catch ex As Exception
+            SBOApplication.StatusBar.SetText(ex.Message, BoMessageTime.bmt_Medium, BoStatusBarMessageType.smt_Warning)
         End Try
     End Sub
 
