@@ -145,6 +145,7 @@ Partial Public Class LORLEZAFrmCTe
 
         Dim bp As BusinessPartners
         Dim enders As BPAddresses = Nothing
+        Dim enderLine As Integer = -1
 
         Try
 
@@ -158,8 +159,8 @@ Partial Public Class LORLEZAFrmCTe
 
                     SetValueBP(ds, "U_CNPJ", Helpers.StringHelper.RemoveSpecialChars(bp.FiscalTaxID.TaxId0, Nothing))
 
-                    ' U_CPF is written only when TaxId0 is empty; otherwise its current value is
-                    ' left as it is.
+                    ' U_CPF is cleared first and filled only when TaxId0 is empty.
+                    SetValueBP(ds, "U_CPF", "")
                     If (String.IsNullOrEmpty(bp.FiscalTaxID.TaxId0)) Then
                         SetValueBP(ds, "U_CPF", Helpers.StringHelper.RemoveSpecialChars(bp.FiscalTaxID.TaxId4, Nothing))
                     End If
@@ -180,9 +181,11 @@ Partial Public Class LORLEZAFrmCTe
                         ' below.
                         If bp.BilltoDefault = bp.Addresses.AddressName And bp.Addresses.AddressType = 1 Then
                             enders = bp.Addresses
+                            enderLine = i
                             Exit For
                         ElseIf bp.Addresses.AddressType = 1 Then
                             enders = bp.Addresses
+                            enderLine = i
                         End If
                     Next
 
@@ -198,6 +201,7 @@ Partial Public Class LORLEZAFrmCTe
                         SetValueBP(dsEnd, "U_cMun", "")
                         SetValueBP(dsEnd, "U_xMun", "")
                     Else
+                        enders.SetCurrentLine(enderLine)
                         ' Type and street are joined by one space, e.g. "Rua" and "Sete" give "Rua
                         ' Sete". An empty type leaves a leading space.
                         SetValueBP(dsEnd, "U_xLgr", String.Format("{0} {1}", enders.TypeOfAddress, enders.Street))
@@ -213,17 +217,21 @@ Partial Public Class LORLEZAFrmCTe
                             SetValueBP(dsEnd, "U_UF", enders.State)
 
                             Try
-                                ' If the county lookup throws, U_cMun and U_xMun keep whatever
-                                ' values they already had.
+                                ' If the county lookup throws, U_cMun and U_xMun are cleared and
+                                ' the message goes to the status bar.
                                 Dim county = Controllers.IBGECountyController.GetIBGECounty(enders.County)
                                 SetValueBP(dsEnd, "U_cMun", county.CountyCode)
                                 SetValueBP(dsEnd, "U_xMun", county.CountyName)
-                            Catch
+                            Catch exMun As Exception
+                                SetValueBP(dsEnd, "U_cMun", "")
+                                SetValueBP(dsEnd, "U_xMun", "")
+                                SBOApplication.SetStatusBarMessage(exMun.Message, BoMessageTime.bmt_Short, True)
                             End Try
                         Else
                             ' Non-BR addresses get fixed placeholders for UF and municipality.
-                            ' U_cPais and U_xPais are not written in this branch and keep their
-                            ' previous values.
+                            ' U_cPais and U_xPais are cleared in this branch.
+                            SetValueBP(dsEnd, "U_cPais", "")
+                            SetValueBP(dsEnd, "U_xPais", "")
                             SetValueBP(dsEnd, "U_UF", "EX")
                             SetValueBP(dsEnd, "U_cMun", "9999999")
                             SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
@@ -293,9 +301,14 @@ Partial Public Class LORLEZAFrmCTe
                         Dim county = Controllers.IBGECountyController.GetIBGECounty(Doc.AddressExtension.ShipToCounty)
                         SetValueBP(dsEnd, "U_cMun", county.CountyCode)
                         SetValueBP(dsEnd, "U_xMun", county.CountyName)
-                    Catch
+                    Catch exMun As Exception
+                        SetValueBP(dsEnd, "U_cMun", "")
+                        SetValueBP(dsEnd, "U_xMun", "")
+                        SBOApplication.SetStatusBarMessage(exMun.Message, BoMessageTime.bmt_Short, True)
                     End Try
                 Else
+                    SetValueBP(dsEnd, "U_cPais", "")
+                    SetValueBP(dsEnd, "U_xPais", "")
                     SetValueBP(dsEnd, "U_UF", "EX")
                     SetValueBP(dsEnd, "U_cMun", "9999999")
                     SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
