@@ -421,7 +421,9 @@ Namespace Forms
             rs.DoQuery(query)
 
             ' Any returned row counts as existing.
-            Return Not rs.EoF
+            Dim exists As Boolean = Not rs.EoF
+            If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+            Return exists
         End Function
 
         ''' <summary>
@@ -473,10 +475,15 @@ Namespace Forms
             Next
 
             'Impostos adicionais
-            If _Doc.Lines.TaxTotal > 0 Then
+            Dim taxTotal As Double = 0
+            For i As Integer = 0 To _Doc.Lines.Count - 1
+                _Doc.Lines.SetCurrentLine(i)
+                taxTotal += _Doc.Lines.TaxTotal
+            Next
+            If taxTotal > 0 Then
                 Dim comp = New ComponenteServico()
                 comp.Descricao = "Outros impostos"
-                comp.Valor = _Doc.Lines.TaxTotal
+                comp.Valor = taxTotal
                 components.Add(comp)
             End If
 
