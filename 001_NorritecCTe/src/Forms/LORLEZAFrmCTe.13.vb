@@ -43,6 +43,7 @@ Partial Public Class LORLEZAFrmCTe
             Using xmlReader As New System.Xml.XmlTextReader(xmlFile) With {.DtdProcessing = System.Xml.DtdProcessing.Ignore, .XmlResolver = Nothing}
                 dsXml.ReadXml(xmlReader)
             End Using
+            My.Computer.FileSystem.DeleteFile(xmlFile)
 
             If dsXml.Tables.Contains("prod") Then
 
@@ -74,16 +75,16 @@ Partial Public Class LORLEZAFrmCTe
                     If dsXml.Tables("vol").Columns.Contains("esp") Then
                         ' When there is no qVol column, each volume counts as 1.
                         Dim totQCom As Double = 1
-                        If dsXml.Tables("vol").Columns.Contains("qVol") Then
+                        If dsXml.Tables("vol").Columns.Contains("qVol") AndAlso Not String.IsNullOrEmpty(vol("qVol").ToString()) Then
                             totQCom = Double.Parse(vol("qVol").ToString().Replace(".", ","))
                         End If
                         AddUnidCte(lUnids, vol("esp"), totQCom)
                     End If
 
                     'Pesos
-                    If dsXml.Tables("vol").Columns.Contains("pesoB") Then
+                    If dsXml.Tables("vol").Columns.Contains("pesoB") AndAlso Not String.IsNullOrEmpty(vol("pesoB").ToString()) Then
                         qCarga += Double.Parse(vol("pesoB").ToString().Replace(".", ","))
-                    ElseIf dsXml.Tables("vol").Columns.Contains("pesoL") Then
+                    ElseIf dsXml.Tables("vol").Columns.Contains("pesoL") AndAlso Not String.IsNullOrEmpty(vol("pesoL").ToString()) Then
                         qCarga += Double.Parse(vol("pesoL").ToString().Replace(".", ","))
                     End If
 
@@ -144,7 +145,7 @@ Partial Public Class LORLEZAFrmCTe
                 FillPeso("01", "Peso base de cálculo", qCarga, _Doc.DocEntry, _Doc.DocObjectCodeEx)
 
             Catch ex As Exception
-
+                Throw
             End Try
         End If
 
