@@ -167,6 +167,7 @@ Namespace Forms
                 _GridInfOutros = _ItemGridInfOutros.Specific
                 _GridInfOutros.DataTable = _DtInfOutros
             End If
+            If _DtInfOutros.Columns.Count = 0 Then Return
 
 
             _GridInfOutros.Columns.Item("U_tpDoc").TitleObject.Caption = "Tipo de documento originário"
@@ -249,6 +250,7 @@ Namespace Forms
                 _GridEventos = _ItemGridEventos.Specific
                 _GridEventos.DataTable = _DtEventos
             End If
+            If _DtEventos.Columns.Count = 0 Then Return
 
 
             _GridEventos.Columns.Item("Code").Visible = False
@@ -444,6 +446,7 @@ Namespace Forms
                 _GridEvCCeCTe = _ItemGridEvCCeCTe.Specific
                 _GridEvCCeCTe.DataTable = _DtEvCCeCTe
             End If
+            If _DtEvCCeCTe.Columns.Count = 0 Then Return
 
             _GridEvCCeCTe.Columns.Item("U_tpAmb").TitleObject.Caption = "Ambiente"
             _GridEvCCeCTe.Columns.Item("U_chCTe").TitleObject.Caption = "Chave Acesso CT-e"
