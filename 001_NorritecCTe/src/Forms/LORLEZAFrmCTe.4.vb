@@ -353,6 +353,10 @@ Namespace Forms
                 ' Service components are added only when the record is new, together with the
                 ' other defaults.
                 AddServicesComponents()
+            Else
+                ' A saved record loads with both fields locked, as the form opens them.
+                txt15.SBOItem.Enabled = False
+                txt16.SBOItem.Enabled = False
             End If
         End Sub
 
