@@ -118,7 +118,7 @@ Partial Public Class LORLEZAFrmCTe
         ' Walks from the last entry down to 0 so each removal leaves the entries still to be
         ' visited where they were.
         For i = txt15.SBOComboBox.ValidValues.Count - 1 To 0 Step -1
-            txt15.SBOComboBox.ValidValues.Remove(i, BoSearchKey.psk_ByDescription)
+            txt15.SBOComboBox.ValidValues.Remove(i, BoSearchKey.psk_Index)
         Next
 
         txt15.SBOComboBox.ValidValues.Add("0", "CT-e com aplicativo do contribuinte")
