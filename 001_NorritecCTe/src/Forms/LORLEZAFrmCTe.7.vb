@@ -374,7 +374,7 @@ Namespace Forms
             ' visited stay valid. Clearing first lets this run again without adding the same
             ' values twice.
             For x As Integer = txt414.SBOComboBox.ValidValues.Count - 1 To 0 Step -1
-                txt414.SBOComboBox.ValidValues.Remove(x, BoSearchKey.psk_ByDescription)
+                txt414.SBOComboBox.ValidValues.Remove(x, BoSearchKey.psk_Index)
             Next
 
             txt414.SBOComboBox.ValidValues.Add("0", "Não informar")
