@@ -102,7 +102,7 @@ Partial Public Class LORLEZAFrmCTe
         Me.txtBCUFD.TabOrder = 10
         Me.txtBCUFD.TextStyle = CType(0, SAPbouiCOM.BoTextStyle)
         Me.txtBCUFD.ToPane = 1
-        Me.txtBCUFD.TypeDataSource = SAPbouiCOM.BoDataType.dt_PERCENT
+        Me.txtBCUFD.TypeDataSource = SAPbouiCOM.BoDataType.dt_SUM
         Me.txtBCUFD.Value = ""
         Me.txtBCUFD.WithEvents = False
         Me.btnZIMP2.AffectsFormMode = True
