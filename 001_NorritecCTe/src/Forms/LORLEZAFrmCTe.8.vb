@@ -209,13 +209,17 @@ Namespace Forms
                 Dim Sql As String = String.Format(QueryController.GetQuery("LORLEZAFrmCTe.Get_CTE_OBSCONT_Code.R"), DocEntry, If(ObjType, "").Replace("'", "''"), If(DescrXCampo, "").Replace("'", "''"))
 
                 Dim Rs As Recordset = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
-                Rs.DoQuery(Sql)
+                Try
+                    Rs.DoQuery(Sql)
 
-                ' No match returns "". GetByKey then finds nothing, and the caller adds a new
-                ' note.
-                If Rs.EoF Then Return ""
+                    ' No match returns "". GetByKey then finds nothing, and the caller adds a new
+                    ' note.
+                    If Rs.EoF Then Return ""
 
-                Return Rs.Fields.Item(0).Value
+                    Return Rs.Fields.Item(0).Value
+                Finally
+                    If System.Runtime.InteropServices.Marshal.IsComObject(Rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rs)
+                End Try
 
             Catch ex As Exception
 
