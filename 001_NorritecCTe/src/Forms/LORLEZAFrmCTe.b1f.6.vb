@@ -48,7 +48,9 @@ Namespace Forms
                 SBOForm.Items.Item("tabDut").TextStyle = 0
                 SBOForm.Items.Item("tabMul").TextStyle = 0
 
-                SBOForm.Items.Item(tabName).TextStyle = 1
+                If Not String.IsNullOrEmpty(tabName) Then
+                    SBOForm.Items.Item(tabName).TextStyle = 1
+                End If
             End If
         End Sub
 
