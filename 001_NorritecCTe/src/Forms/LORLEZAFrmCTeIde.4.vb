@@ -338,7 +338,7 @@ Namespace Forms
 
                         ' Version value "1" is the 3.00 entry, and tpCTe "3" is rejected for it,
                         ' as the message says.
-                        If _DsIde.GetValue("U_verCte", 0).Trim() = 1 And _DsIde.GetValue("U_tpCTe", 0).Trim() = "3" Then
+                        If verCTe = "1" And _DsIde.GetValue("U_tpCTe", 0).Trim() = "3" Then
                             Throw New System.Exception("Tipo CT-e Substituto deixa de existir na Versão 3.00.")
                         End If
 
