@@ -24,10 +24,12 @@ Namespace Forms
         ''' </summary>
         Private Function GetServiceComponents() As List(Of ComponenteServico)
             GetServiceComponents = New List(Of ComponenteServico)
+            Dim outrosImpostos As Double = 0
             For i As Integer = 0 To _Doc.Lines.Count - 1
                 ' SetCurrentLine moves the shared Lines cursor, and every later _Doc.Lines read
                 ' refers to that line. The loop leaves the cursor on the last line.
                 _Doc.Lines.SetCurrentLine(i)
+                outrosImpostos += _Doc.Lines.TaxTotal
                 If _Doc.Lines.TaxOnly = SAPbobsCOM.BoYesNoEnum.tNO Then
                     If _Doc.Lines.LineTotal > 0 Then
                         Dim cs As New ComponenteServico With {.Descricao = _Doc.Lines.ItemDescription, .Valor = _Doc.Lines.LineTotal}
@@ -49,8 +51,8 @@ Namespace Forms
                     GetServiceComponents.Add(cs)
                 End If
             Next
-            If _Doc.Lines.TaxTotal > 0 Then
-                Dim cs As New ComponenteServico With {.Descricao = "Outros impostos", .Valor = _Doc.Lines.TaxTotal}
+            If outrosImpostos > 0 Then
+                Dim cs As New ComponenteServico With {.Descricao = "Outros impostos", .Valor = outrosImpostos}
                 GetServiceComponents.Add(cs)
             End If
         End Function
@@ -221,8 +223,8 @@ Namespace Forms
                         Throw New Exception("Selecionar uma linha.")
                     End If
                     SBOApplication.SetStatusBarMessage("Gerando XML. Aguarde...", 20, False)
-                    ' The first selected row in row order is used as the DataTable row index.
-                    Dim Row As Integer = _GridEventos.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder)
+                    ' The first selected row in row order is mapped to its DataTable row index.
+                    Dim Row As Integer = _GridEventos.GetDataTableRowIndex(_GridEventos.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder))
                     Dim code As String = _DtEventos.GetValue("Code", Row).ToString.Trim
                     Dim tipo As String
                     ' Button 1 (Retorno) gives "R" and button 2 (Envio) gives "E". Cancelar leaves
