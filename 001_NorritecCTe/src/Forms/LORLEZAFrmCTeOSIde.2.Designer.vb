@@ -1581,7 +1581,7 @@ Partial Class LORLEZAFrmCTeOSIde
         Me.txtVer.FontSize = -1
         Me.txtVer.FromPane = 0
         Me.txtVer.LenDataSource = 1
-        Me.txtVer.LinkTo = "lbl22"
+        Me.txtVer.LinkTo = "lblVer"
         Me.txtVer.Location = New System.Drawing.Point(851, 47)
         Me.txtVer.Multiline = True
         Me.txtVer.Name = "txtVer"
