@@ -25,10 +25,12 @@ Partial Public Class LORLEZAFrmCTeOSIde
     ''' </summary>
     Private Function GetServiceComponents() As List(Of ComponenteServico)
         Dim l As New List(Of ComponenteServico)
+        Dim taxTotal As Double = 0
         For i = 0 To _Doc.Lines().Count - 1
             ' DI API collections are cursor based, so Lines() reads whichever row was last set
             ' here.
             _Doc.Lines.SetCurrentLine(i)
+            taxTotal += _Doc.Lines().TaxTotal
             If _Doc.Lines().TaxOnly = SAPbobsCOM.BoYesNoEnum.tNO Then
                 If _Doc.Lines().LineTotal > 0 Then
                     Dim srv As New ComponenteServico
@@ -62,10 +64,10 @@ Partial Public Class LORLEZAFrmCTeOSIde
             End If
         Next
 
-        If (_Doc.Lines().TaxTotal > 0) Then
+        If (taxTotal > 0) Then
             Dim srv As New ComponenteServico
             srv.Descricao = "Outros impostos"
-            srv.Valor = _Doc.Lines().TaxTotal
+            srv.Valor = taxTotal
             l.Add(srv)
         End If
 
@@ -321,7 +323,7 @@ Partial Public Class LORLEZAFrmCTeOSIde
 
             SBOApplication.SetStatusBarMessage("Gerando XML. Aguarde...", SAPbouiCOM.BoMessageTime.bmt_Medium, False)
             ' In ms_Auto mode only the first selected row, in row order, is exported.
-            Dim row As Integer = _GridEventos.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder)
+            Dim row As Integer = _GridEventos.GetDataTableRowIndex(_GridEventos.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder))
 
             Dim id = _DtEventos.GetValue("Code", row).ToString.Trim
             Dim ret As String
