@@ -305,7 +305,7 @@ Public Class LORLEZARestXML
             If _Docs.Count = 0 Then Throw New Exception("Nenhum documento encontrado para restauração.")
             Try
                 ' Progress bar errors are swallowed so they cannot stop the restore.
-                If _ProgressBar Is Nothing Then _ProgressBar = SBOApplication.StatusBar.CreateProgressBar(String.Empty, _Docs.Count - 1, False)
+                If _ProgressBar Is Nothing Then _ProgressBar = SBOApplication.StatusBar.CreateProgressBar(String.Empty, _Docs.Count, False)
                 _ProgressBar.Text = "Restaurando XML's"
                 _ProgressBar.Value = 0
                 System.Windows.Forms.Application.DoEvents()
@@ -327,8 +327,10 @@ Public Class LORLEZARestXML
             Dim ckDia As Boolean = Me.ckDia.SBOCheckBox.Checked
 
             For i As Integer = 0 To _Docs.Count - 1
-                _ProgressBar.Text = String.Format("Gerando XML {0} de {1}. Aguarde...", i + 1, _Docs.Count)
-                _ProgressBar.Value += 1
+                If _ProgressBar IsNot Nothing Then
+                    _ProgressBar.Text = String.Format("Gerando XML {0} de {1}. Aguarde...", i + 1, _Docs.Count)
+                    _ProgressBar.Value += 1
+                End If
                 System.Windows.Forms.Application.DoEvents()
 
                 Dim aPath = String.Empty
