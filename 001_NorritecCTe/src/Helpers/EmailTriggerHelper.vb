@@ -28,17 +28,17 @@ Namespace Helpers
 					Throw New Exception("Senha para o envio de e-mails é inválida. Veja as configurações.")
 				End If
 
-				Dim message As New MailMessage()
+				Using message As New MailMessage()
 				message.Subject = subject
 
 				If sendHTML Then
 					message.IsBodyHtml = True
-					message.Body = String.Format(body.Replace(vbCrLf, "<br>"), System.Text.Encoding.UTF8, "text/html")
+					message.Body = body.Replace(vbCrLf, "<br>")
 				End If
 
 				If Not sendHTML Then
-					message.IsBodyHtml = True
-					message.Body = String.Format(body, System.Text.Encoding.UTF8, "text/plain")
+					message.IsBodyHtml = False
+					message.Body = body
 				End If
 
 				Dim dirLocal As String = String.Format("{0}\AnexoEmailTMP", My.Application.Info.DirectoryPath)
@@ -91,18 +91,21 @@ Namespace Helpers
 				message.CC.Add(config.Email.Trim())
 
 				Try
-					Dim smtp As New SmtpClient(config.MailHost, config.MailPort)
+					Using smtp As New SmtpClient(config.MailHost, config.MailPort)
 					smtp.EnableSsl = config.UsaSslNoEmail <> "N"
 					smtp.Timeout *= 20
 					smtp.Credentials = New Net.NetworkCredential(config.Email.Split("@")(0).ToString(), GetSecureString(config.SenhaEmail))
 					smtp.Send(message)
+					End Using
 				Catch
-					Dim smtp As New SmtpClient(config.MailHost, config.MailPort)
+					Using smtp As New SmtpClient(config.MailHost, config.MailPort)
 					smtp.EnableSsl = config.UsaSslNoEmail <> "N"
 					smtp.Timeout *= 20
 					smtp.Credentials = New Net.NetworkCredential(config.Email, GetSecureString(config.SenhaEmail))
 					smtp.Send(message)
+					End Using
 				End Try
+				End Using
 
 			Catch ex As Exception
 				Throw ex
