@@ -29,7 +29,7 @@ Namespace Helpers
 		End Function
 
 		Public Function GetHash() As String
-			Return System.Text.Encoding.ASCII.GetString(_Checksum)
+			Return BitConverter.ToString(_Checksum).Replace("-", "")
 		End Function
 
 		Public Function IsValid(ByVal CompareFilePath As String) As Boolean
