@@ -68,6 +68,7 @@ Namespace Helpers
                 MyBase.SBOForm.Freeze(True)
                 CreateWebBrowser(Url)
             Catch ex As Exception
+                Throw
             Finally
                 ' Unfrozen in Finally, so the form is not left frozen when creation throws.
                 MyBase.SBOForm.Freeze(False)
