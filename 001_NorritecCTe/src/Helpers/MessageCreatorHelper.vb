@@ -52,13 +52,17 @@ Namespace Helpers
 
 			SQL = String.Format(QueryController.GetQuery("MessageCreatorHelper.MessageSent.R"), oCompany.UserSignature, Message.Replace("'", "''"))
 
-			rs.DoQuery(SQL)
+			Try
+				rs.DoQuery(SQL)
 
-			If rs.EoF Then
-				Return False
-			Else
-				Return True
-			End If
+				If rs.EoF Then
+					Return False
+				Else
+					Return True
+				End If
+			Finally
+				If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+			End Try
 		End Function
 		Public Sub SendMessage()
 			_MessageService.SendMessage(_Message)
