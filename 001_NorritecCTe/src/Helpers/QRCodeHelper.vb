@@ -9,8 +9,9 @@ Namespace Helpers
 		Public Shared Function GetBitmap(ByVal Content As String) As Byte()
 			If String.IsNullOrEmpty(Content) Then Return Nothing
 			Dim encoder As New QRCodeEncoder()
-			Dim bmp As Bitmap = encoder.Encode(Content)
-			Return GetBytes(bmp)
+			Using bmp As Bitmap = encoder.Encode(Content)
+				Return GetBytes(bmp)
+			End Using
 		End Function
 
 		Private Shared Function GetBytes(ByVal value As Bitmap) As Byte()
