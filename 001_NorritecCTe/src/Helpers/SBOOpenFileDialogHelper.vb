@@ -9,6 +9,7 @@ Public Class SBOOpenFileDialogHelper
     Private _SelectedFile As String
     Private _SelectedFiles As List(Of String)
     Private _Filter As String
+    Private _ThreadException As Exception
 
 
     Public Function ShowDialog() As DialogResult
@@ -46,8 +47,12 @@ Public Class SBOOpenFileDialogHelper
         ' OpenFileDialog needs a single-threaded apartment. Join blocks the caller until the
         ' dialog closes, so _DialogResult is set before it is returned.
         t.SetApartmentState(ApartmentState.STA)
+        _ThreadException = Nothing
         t.Start()
         t.Join()
+        If _ThreadException IsNot Nothing Then
+            Throw _ThreadException
+        End If
 
         Return _DialogResult
     End Function
@@ -68,9 +73,8 @@ Public Class SBOOpenFileDialogHelper
             End If
 
         Catch ex As Exception
-            ' An exception thrown here stays on the dialog thread. The Catch in ShowDialog never
-            ' receives it.
-            Throw ex
+            ' An exception here is kept and thrown again on the calling thread after Join.
+            _ThreadException = ex
         End Try
     End Sub
 
