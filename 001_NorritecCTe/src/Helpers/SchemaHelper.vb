@@ -27,7 +27,9 @@ Public Class SchemaHelper
             Dim settings As New XmlReaderSettings
             settings.ValidationType = ValidationType.Schema
             ' A non-empty NamespaceSchema must equal the XSD's target namespace, or Add throws.
-            settings.Schemas.Add(_NamespaceSchema, XmlReader.Create(_PathSchemaXSD))
+            Using schemaReader As XmlReader = XmlReader.Create(_PathSchemaXSD)
+                settings.Schemas.Add(_NamespaceSchema, schemaReader)
+            End Using
 
             ' For CTeOS documents the CTe wrapper's exact opening and closing tags are removed, so
             ' CTeOS becomes the root that gets validated.
