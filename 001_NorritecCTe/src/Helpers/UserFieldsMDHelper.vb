@@ -12,7 +12,7 @@ Public Module UserFieldsMDHelper
 
         ' Names starting with LORLEZA get an "@" prefix before the lookup. Other table names are
         ' looked up as given.
-        If Left(Table, 3) = "LORLEZA" Then
+        If Left(Table, 7) = "LORLEZA" Then
             Table = String.Format("@{0}", Table)
         End If
 
