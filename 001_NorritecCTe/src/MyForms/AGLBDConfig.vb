@@ -56,11 +56,14 @@ Public Class AGLBDConfig
         Try
             btnSave.Enabled = False
             Dim Ps As String = txtPass.Value
-            If String.IsNullOrEmpty(Ps) Then
+            If Ps = "****" Then
+                ' The placeholder was left untouched, so the stored password is kept.
+                Ps = Nothing
+            ElseIf String.IsNullOrEmpty(Ps) Then
                 ' An empty password is stored as this marker, encrypted like any other value.
                 Ps = "#NULO#"
             End If
-            Ps = New Norritec.CTe.Helpers.PasswordHelper(Norritec.CTe.Helpers.PasswordHelper.enKeyType.PassBD).Crypt(Ps)
+            If Ps IsNot Nothing Then Ps = New Norritec.CTe.Helpers.PasswordHelper(Norritec.CTe.Helpers.PasswordHelper.enKeyType.PassBD).Crypt(Ps)
             Me.SaveTB(Ps)
             txtPass.Value = "****"
             btnSave.Caption = "OK"
@@ -81,7 +84,7 @@ Public Class AGLBDConfig
         ' stays "Atualizar".
         If tb.GetByKey(1) Then
             tb.UserFields.Fields.Item("U_UserBD").Value = txtUsr.String
-            tb.UserFields.Fields.Item("U_PassBD").Value = Pass
+            If Pass IsNot Nothing Then tb.UserFields.Fields.Item("U_PassBD").Value = Pass
             If tb.Update <> 0 Then
                 Throw New Exception(SBOCompany.GetLastErrorDescription)
             End If
