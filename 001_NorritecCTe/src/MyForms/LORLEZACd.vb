@@ -60,6 +60,8 @@ Public Class LORLEZACd
     Private _GridCd As Grid
 
     Private Sub _Application_RightClickEvent(ByRef eventInfo As SAPbouiCOM.ContextMenuInfo, ByRef BubbleEvent As Boolean) Handles _Application.RightClickEvent
+        If SBOForm Is Nothing Then Exit Sub
+        If Not eventInfo.FormUID = SBOForm.UniqueID Then Exit Sub
         Me.AddRightClick("RcAddCd", "Adicionar linha", _ItemGridCd.UniqueID, eventInfo)
     End Sub
 
@@ -139,7 +141,7 @@ Public Class LORLEZACd
 
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
 
-        If pVal.Action_Success Then
+        If pVal.ActionSuccess Then
             btnUP.SBOForm.Close()
 
         End If
