@@ -201,7 +201,7 @@ Public Class LORLEZACdDet
     Private Sub btnUP_et_CLICK(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles btnUP.et_CLICK
         Try
 
-            If pVal.Action_Success Then
+            If pVal.ActionSuccess Then
                 ' The button caption acts as the dirty flag. "OK" closes the form, and any other
                 ' caption saves.
                 If btnUP.SBOButton.Caption = "OK" Then
@@ -269,6 +269,7 @@ Public Class LORLEZACdDet
 
         'Verify
         Dim oCertificate = GetCD()
+        Try
         oCertificate.Verify()
 
         Me._DsCd.SetValue("U_NS", 0, oCertificate.SerialNumber)
@@ -282,6 +283,9 @@ Public Class LORLEZACdDet
         If oCertificate.NotAfter <= Now Then
             Throw New Exception(String.Format("Certificado expirado em {0}.", oCertificate.NotAfter.ToString("dd/MM/yyyy")))
         End If
+        Finally
+            oCertificate.Reset()
+        End Try
 
     End Sub
 
