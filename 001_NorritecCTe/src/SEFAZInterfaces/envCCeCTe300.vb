@@ -103,8 +103,9 @@ Public Class envCCeCTe300
                     ' This layout carries only CNPJ; there is no CPF branch as in 4.00.
                     .CNPJ = StringHelper.RemoveSpecialChars(_Config.Issuer.CNPJ, Nothing)
                     ' With tpEvento 110110 and nSeqEvento 1, the Id is "ID110110", then the
-                    ' 44-character key, then "01": one padding zero here against two in 4.00.
-                    .Id = String.Format("ID{0}{1}0{2}", .tpEvento, .chCTe, .nSeqEvento)
+                    ' 44-character key, then "01": the sequence is padded to two digits here,
+                    ' unlike 4.00.
+                    .Id = String.Format("ID{0}{1}{2}", .tpEvento, .chCTe, CStr(.nSeqEvento).PadLeft(2, "0"c))
                     enviadorCTev300.ConvertEnum(.tpAmb, _RecordSet.Fields.Item("U_tpAmb").Value, Nothing, 1)
                     ' cOrgao comes from the first two characters of the access key, not from the
                     ' issuer configuration.
@@ -119,8 +120,9 @@ Public Class envCCeCTe300
                     End With
 
                     ' FusoHorario is in minutes: at 14:30, a value of -60 gives "1330".
-                    Dim _Data As Date = CDate(Now.AddMinutes(_Config.FusoHorario).ToString("yyyy-MM-dd"))
-                    Dim _Hora As String = Now.AddMinutes(_Config.FusoHorario).ToString("HHmm")
+                    Dim _Agora As Date = Now.AddMinutes(_Config.FusoHorario)
+                    Dim _Data As Date = CDate(_Agora.ToString("yyyy-MM-dd"))
+                    Dim _Hora As String = _Agora.ToString("HHmm")
                     .dhEvento = GetDatetimeValueWithTimeZone(_Data, _Hora, _Config.TimeZone)
 
 
