@@ -110,7 +110,7 @@ Public Class envCCeCTe400
                     End If
                     ' With tpEvento 110110 and nSeqEvento 1, the Id is "ID110110", then the
                     ' 44-character key, then "001".
-                    .Id = String.Format("ID{0}{1}00{2}", .tpEvento, .chCTe, .nSeqEvento)
+                    .Id = String.Format("ID{0}{1}{2}", .tpEvento, .chCTe, .nSeqEvento.ToString.PadLeft(3, "0"c))
                     enviadorCTev400.ConvertEnum(.tpAmb, _RecordSet.Fields.Item("U_tpAmb").Value, Nothing, 1)
                     ' cOrgao comes from the first two characters of the access key, not from the
                     ' issuer configuration.
@@ -126,14 +126,17 @@ Public Class envCCeCTe400
                     End With
 
                     ' FusoHorario is in minutes: at 14:30, a value of -60 gives "1330".
-                    Dim _Data As Date = CDate(Now.AddMinutes(_Config.FusoHorario).ToString("yyyy-MM-dd"))
-                    Dim _Hora As String = Now.AddMinutes(_Config.FusoHorario).ToString("HHmm")
+                    Dim _Agora As Date = Now.AddMinutes(_Config.FusoHorario)
+                    Dim _Data As Date = CDate(_Agora.ToString("yyyy-MM-dd"))
+                    Dim _Hora As String = _Agora.ToString("HHmm")
                     .dhEvento = GetDatetimeValueWithTimeZone(_Data, _Hora, _Config.TimeZone)
 
 
                 End With
             End With
         End If
+
+        If System.Runtime.InteropServices.Marshal.IsComObject(_RecordSet) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_RecordSet)
     End Sub
 
     Private Function GetDatetimeValueWithTimeZone(d As Date, h As String, t As TimeZoneInfo) As String
