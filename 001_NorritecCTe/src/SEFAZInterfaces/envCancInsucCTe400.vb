@@ -43,20 +43,26 @@ Public Class envCancInsucCTe400
 
         Dim sqlRet As String = ""
         Dim evCancIE As New Layouts.evCancIECTe.evCancIECTe
+        Dim nSeqEvento As String = "1"
         With evCancIE
             .descEvento = Layouts.evCancIECTe.evCancIECTeDescEvento.CancelamentodoInsucessodeEntregadoCTe
             'nProt
             'nProtIE
             sqlRet = String.Format(QueryController.GetQuery("evInsucCTe.New.R"), _DocEntry, _ObjType, _TpEvento)
             Dim RecordSet As SAPbobsCOM.Recordset = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
-            RecordSet.DoQuery(sqlRet)
+            Try
+                RecordSet.DoQuery(sqlRet)
 
-            ' If no row is found, nProt and nProtIE stay unset and the event is built without
-            ' them.
-            If Not RecordSet.EoF Then
-                .nProt = CStr(RecordSet.Fields.Item("U_nProt").Value)
-                .nProtIE = CStr(RecordSet.Fields.Item("U_nProtIE").Value)
-            End If
+                ' If no row is found, nProt and nProtIE stay unset and the event is built without
+                ' them, with sequence 1. Otherwise the sequence is that of the cancellation row.
+                If Not RecordSet.EoF Then
+                    .nProt = CStr(RecordSet.Fields.Item("U_nProt").Value)
+                    .nProtIE = CStr(RecordSet.Fields.Item("U_nProtIE").Value)
+                    nSeqEvento = CInt(RecordSet.Fields.Item("U_nSeqEvento").Value).ToString()
+                End If
+            Finally
+                If System.Runtime.InteropServices.Marshal.IsComObject(RecordSet) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RecordSet)
+            End Try
         End With
 
         Dim xml As String = XmlHelper.Serialize(evCancIE, System.Text.Encoding.UTF8)
@@ -70,7 +76,7 @@ Public Class envCancInsucCTe400
             .infEvento = New TEventoInfEvento With {
                 .tpEvento = "110191",
                 .chCTe = chCTe,
-                .nSeqEvento = "1"
+                .nSeqEvento = nSeqEvento
             }
         }
 
@@ -83,10 +89,9 @@ Public Class envCancInsucCTe400
                 .Item = StringHelper.RemoveSpecialChars(_Config.Issuer.CPF, Nothing)
             End If
 
-            ' The Id is "ID", then tpEvento, then the access key, then "00" and nSeqEvento. With
-            ' nSeqEvento "1" it ends in "001". The "00" only gives three digits while the sequence
-            ' is a single digit.
-            .Id = $"ID{.tpEvento}{.chCTe}00{.nSeqEvento}"
+            ' The Id is "ID", then tpEvento, then the access key, then nSeqEvento padded with zeros
+            ' to three digits. With nSeqEvento "1" it ends in "001".
+            .Id = $"ID{.tpEvento}{.chCTe}{.nSeqEvento.PadLeft(3, "0"c)}"
             enviadorCTev400.ConvertEnum(.tpAmb, tpAmb)
             ' cOrgao is taken from the first two digits of the access key. Two characters are
             ' checked so that "Item" plus the code is used.
@@ -99,9 +104,10 @@ Public Class envCancInsucCTe400
             }
 
             'dhEvento
-            Dim dDate As Date = CDate(Now.AddMinutes(_Config.FusoHorario).ToString("yyyy-MM-dd"))
+            Dim agora As Date = Now.AddMinutes(_Config.FusoHorario)
+            Dim dDate As Date = CDate(agora.ToString("yyyy-MM-dd"))
             ' Seconds are dropped, and FusoHorario is added as minutes to the local clock.
-            Dim dTime As String = Now.AddMinutes(_Config.FusoHorario).ToString("HHmm")
+            Dim dTime As String = agora.ToString("HHmm")
             .dhEvento = GetDatetimeValueWithTimeZone(dDate, dTime, _Config.TimeZone)
         End With
     End Sub
