@@ -59,6 +59,7 @@ Namespace SEFAZInterfaces
                     .dhHashTentativaEntrega = GetDatetimeValueWithTimeZone(_Recordset.Fields.Item("U_DtTentativaEntrega").Value, _Recordset.Fields.Item("U_HrTentativaEntrega").Value, _Config.TimeZone)
                     LoadInfNFe(infEve)
                 End If
+                If System.Runtime.InteropServices.Marshal.IsComObject(_Recordset) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_Recordset)
 
             End With
 
@@ -77,9 +78,9 @@ Namespace SEFAZInterfaces
 
                     .tpEvento = "110190"
                     .chCTe = chCTe
-                    ' The sequence is always 1. The nSeqEvent argument only filters the invoice
-                    ' query in LoadInfNFe.
-                    .nSeqEvento = "1"
+                    ' The sequence comes from the nSeqEvent argument, which also filters the invoice
+                    ' query in LoadInfNFe. It defaults to 1 when empty.
+                    .nSeqEvento = If(String.IsNullOrEmpty(_nSeqEvent), "1", CInt(_nSeqEvent).ToString())
 
                     If Not String.IsNullOrEmpty(_Config.Issuer.CNPJ) Then
                         .ItemElementName = Norritec.CTe.Layouts.EventoCTe.v400.ItemChoiceType.CNPJ
@@ -90,8 +91,8 @@ Namespace SEFAZInterfaces
                     End If
 
                     ' With a 44-character key this gives 55 characters, e.g. "ID" + "110190" + key
-                    ' + "001". The "00" plus the one-digit sequence forms a three-digit sequence.
-                    .Id = String.Format("ID{0}{1}00{2}", .tpEvento, .chCTe, .nSeqEvento)
+                    ' + "001". The sequence is padded with zeros to three digits.
+                    .Id = String.Format("ID{0}{1}{2}", .tpEvento, .chCTe, .nSeqEvento.PadLeft(3, "0"c))
 
                     enviadorCTev400.ConvertEnum(.tpAmb, tpAmb)
                     ' The first two characters of the access key give the state code, so two
@@ -104,12 +105,13 @@ Namespace SEFAZInterfaces
                         .Any = enviadorCTev400.GetXmlElement(xml)
                     End With
 
-                    Dim dhEvento As Date = Now
+                    Dim agora As Date = Now
+                    Dim dhEvento As Date = agora
                     ' Local time is shifted by FusoHorario minutes, split into a date and an HHmm
                     ' time, then rebuilt with the configured TimeZone.
                     dhEvento = dhEvento.AddMinutes(_Config.FusoHorario)
                     Dim dtEvento As Date = dhEvento.ToString("yyyy-MM-dd")
-                    dhEvento = Now
+                    dhEvento = agora
                     dhEvento = dhEvento.AddMinutes(_Config.FusoHorario)
                     Dim hrEvento As String = dhEvento.ToString("HHmm")
 
@@ -145,6 +147,7 @@ Namespace SEFAZInterfaces
                 ' infEntrega is assigned only when at least one invoice row exists.
                 infDoc.infEntrega = infCTeNFe.ToArray
             End If
+            If System.Runtime.InteropServices.Marshal.IsComObject(_Recordset) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_Recordset)
 
         End Sub
 
