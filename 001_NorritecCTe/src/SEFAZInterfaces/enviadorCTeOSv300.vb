@@ -1629,7 +1629,7 @@ Namespace SEFAZInterfaces
                 'Atualiza o LORLEZA_CTE_RETEVECTE
                 SaveEvent("CteRetRecepcao", TConsRecCT.versao, 1, RS.Fields.Item("U_tpAmb").Value, cStat, xMotivo, nProt, dhRecbto, XmlDoc.OuterXml, retorno.OuterXml, DocEntry, ObjType, c)
 
-                ' Only an authorized result builds the combined cteProc XML.
+                ' Only an authorized result builds the combined cteOSProc XML.
                 If cStat = "100" Then
 
                     SaveXmlProcCTe(DocEntry, ObjType, c)
@@ -1736,7 +1736,7 @@ Namespace SEFAZInterfaces
 
                         ' Saved as "CteRecepcao" with status 100, which SaveXmlProcCTe then picks
                         ' up.
-                        SaveEvent("CteRecepcao", ConsSit.verAplic, 1, RS.Fields.Item("U_tpAmb").Value, cStat, xMotivo, nProt, dhRecbto, xmlCabec.OuterXml, xml.OuterXml, DocEntry, ObjType, c)
+                        SaveEvent("CteRecepcao", CteProtVersion, 1, RS.Fields.Item("U_tpAmb").Value, cStat, xMotivo, nProt, dhRecbto, xmlCabec.OuterXml, xml.OuterXml, DocEntry, ObjType, c)
                         SaveXmlProcCTe(DocEntry, ObjType, c)
 
                     End If
@@ -1767,28 +1767,30 @@ Namespace SEFAZInterfaces
                         XmlRet = rs.Fields.Item("U_XmlRet").Value
                     ElseIf rs.Fields.Item("U_cStat").Value = 103 Then
                         XmlEnv = rs.Fields.Item("U_XmlEnv").Value
+                    ElseIf rs.Fields.Item("U_cStat").Value = 204 AndAlso String.IsNullOrEmpty(XmlEnv) Then
+                        XmlEnv = rs.Fields.Item("U_XmlEnv").Value
                     End If
 
                     rs.MoveNext()
 
                 Loop
 
-                ' This needs both a 100 row and a 103 row for the document. XmlEnv comes from the
-                ' 103 row, which holds the request stored by enviCTe, and XmlRet from the 100 row.
+                ' This needs a 100 row and a 103 or 204 row for the document. XmlEnv comes from the
+                ' 103 row, or else the 204 row, which holds the request stored by enviCTe, and XmlRet from the 100 row.
                 ' If several rows share a status, the last one in query order wins.
                 Dim docEnv = GetXmlDocument(XmlEnv)
                 Dim docRet = GetXmlDocument(XmlRet)
 
-                ' The first CTe element of the stored request and the first protCTe of the return
-                ' are wrapped together in one cteProc document.
-                Dim XmlProcCTe = $"<?xml version=""1.0"" encoding=""UTF-8""?><cteProc versao=""3.00"" xmlns=""http://www.portalfiscal.inf.br/cte"">{docEnv.GetElementsByTagName("CTe")(0).OuterXml}{docRet.GetElementsByTagName("protCTe")(0).OuterXml}</cteProc>"
+                ' The first CTeOS element of the stored request and the first protCTe of the return
+                ' are wrapped together in one cteOSProc document.
+                Dim XmlProcCTe = $"<?xml version=""1.0"" encoding=""UTF-8""?><cteOSProc versao=""3.00"" xmlns=""http://www.portalfiscal.inf.br/cte"">{docEnv.GetElementsByTagName("CTeOS")(0).OuterXml}{docRet.GetElementsByTagName("protCTe")(0).OuterXml}</cteOSProc>"
 
                 Dim udCte = UserTableController.GetUserTable("LORLEZA_CTE_RETEVECTE", c)
 
                 If udCte.GetByKey(Code) Then
 
                     ' The 100 row's U_XmlRet is replaced by the combined document, so later reads
-                    ' of that row get cteProc rather than the raw return.
+                    ' of that row get cteOSProc rather than the raw return.
                     udCte.UserFields.Fields.Item("U_XmlRet").Value = XmlProcCTe
 
                     If udCte.Update <> 0 Then
