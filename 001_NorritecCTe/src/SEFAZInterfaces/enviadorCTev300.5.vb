@@ -164,6 +164,9 @@ Partial Public Class enviadorCTev300
             End If
         End If
 
+        If System.Runtime.InteropServices.Marshal.IsComObject(_rsInfUC) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_rsInfUC)
+        _rsInfUC = Nothing
+
     End Sub
 
     Private Sub LoadLacUnidTransp(ByVal CodeUT As String, ByVal CodeUC As String, ByRef UT As TUnidadeTransp)
