@@ -142,7 +142,7 @@ Namespace SEFAZInterfaces
                         .seg = New Layouts.modalMultiModal.multimodalSeg
                         .seg.infSeg = New Layouts.modalMultiModal.multimodalSegInfSeg
                         .seg.infSeg.xSeg = xSeg
-                        .seg.infSeg.CNPJ = GetStringValue(rs.Fields.Item("U_CNPJ").Value)
+                        .seg.infSeg.CNPJ = GetStringValue(rs.Fields.Item("U_CNPJ").Value, True)
                         .seg.nApol = GetStringValue(rs.Fields.Item("U_nApol").Value)
                         .seg.nAver = GetStringValue(rs.Fields.Item("U_nAver").Value)
                     End If
