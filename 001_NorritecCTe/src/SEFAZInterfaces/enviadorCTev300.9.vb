@@ -23,7 +23,7 @@ Namespace SEFAZInterfaces
 Partial Public Class enviadorCTev300
     Public Shared Sub CheckCteRetRecepcao(DocEntry As Integer, ObjType As String, chCte As String, ByRef Config As ConfigCTeModel, ByRef c As SAPbobsCOM.Company, Optional CheckSefazReturn As Boolean = False)
 
-        System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
+        System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11
 
         Dim SQL_ConsReciCTe As String = String.Format(QueryController.GetQuery("enviCTe.CheckCteRetRecepcao.R"), DocEntry, ObjType)
         Dim Rst_ConsReciCTe As SAPbobsCOM.Recordset = c.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
@@ -109,7 +109,7 @@ Partial Public Class enviadorCTev300
 
     Public Shared Sub CheckCteRetRecepcaoDupRej204(DocEntry As Integer, ObjType As String, chCte As String, ByRef Config As ConfigCTeModel, ByRef c As SAPbobsCOM.Company)
 
-        System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
+        System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11
 
         Dim SQL_ConsCTe As String = String.Format(QueryController.GetQuery("enviCTe.CheckCteRetRecepcaoDup.R"), DocEntry, ObjType)
         Dim Rst_ConsCTe As SAPbobsCOM.Recordset = c.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
@@ -188,7 +188,7 @@ Partial Public Class enviadorCTev300
                 RetEvent_dhRecbto = DateTime.Parse(xDocProtCTe.GetElementsByTagName("dhRecbto")(0).InnerText)
                 RetEvent_nProt = xDocProtCTe.GetElementsByTagName("nProt")(0).InnerText
 
-                SaveEvent("CteRecepcao", RetConsNfe.verAplic, 1, Rst_ConsCTe.Fields.Item("U_tpAmb").Value, RetEvent_sStat, RetEvent_cMsg,
+                SaveEvent("CteRecepcao", strVersion, 1, Rst_ConsCTe.Fields.Item("U_tpAmb").Value, RetEvent_sStat, RetEvent_cMsg,
                           RetEvent_nProt, RetEvent_dhRecbto, ConsCTe.OuterXml, resCTe.OuterXml, DocEntry, ObjType, c)
                 SaveXmlProcCTe(DocEntry, ObjType, c)
             End If
