@@ -193,6 +193,7 @@ Namespace SEFAZInterfaces
             Dim rsIde As SAPbobsCOM.Recordset
 
             rsIde = _SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
+            Try
             rsIde.DoQuery(sql)
 
             If rsIde.EoF Then Throw New Exception("CT-e não Cadastrado. Rever informações antes do envio.")
@@ -299,6 +300,9 @@ Namespace SEFAZInterfaces
             End If
 
             LoadTipoCte(rsIde)
+            Finally
+                If System.Runtime.InteropServices.Marshal.IsComObject(rsIde) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rsIde)
+            End Try
 
         End Sub
 
