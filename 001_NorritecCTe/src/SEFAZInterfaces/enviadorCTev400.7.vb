@@ -474,6 +474,8 @@ Partial Public Class enviadorCTev400
 
         End If
 
+        If System.Runtime.InteropServices.Marshal.IsComObject(Rec) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rec)
+
     End Sub
 
     ''' <summary>
@@ -516,6 +518,8 @@ Partial Public Class enviadorCTev400
 
         End If
 
+        If System.Runtime.InteropServices.Marshal.IsComObject(Rec) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rec)
+
         ' The NFe query runs even when no NF rows were found, so a container can carry only NFes.
         sql = String.Format(Controllers.QueryController.GetQuery("enviCTe.LoadAqNFes.R"),
                             CodeDetCont)
@@ -544,6 +548,8 @@ Partial Public Class enviadorCTev400
             End While
 
         End If
+
+        If System.Runtime.InteropServices.Marshal.IsComObject(Rec1) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rec1)
 
         ' infDoc is attached only when at least one NF or NFe was found. With none, DetCont.infDoc
         ' stays Nothing and no empty element is written.
