@@ -160,7 +160,7 @@ Partial Public Class enviadorCTev400
                 .seg = New Layouts.modalMultiModal.multimodalSeg
                 .seg.infSeg = New Layouts.modalMultiModal.multimodalSegInfSeg
                 .seg.infSeg.xSeg = xSeg
-                .seg.infSeg.CNPJ = GetStringValue(recSet.Fields.Item("U_CNPJ").Value)
+                .seg.infSeg.CNPJ = GetStringValue(recSet.Fields.Item("U_CNPJ").Value, True)
                 .seg.nApol = GetStringValue(recSet.Fields.Item("U_nApol").Value)
                 .seg.nAver = GetStringValue(recSet.Fields.Item("U_nAver").Value)
             End If
