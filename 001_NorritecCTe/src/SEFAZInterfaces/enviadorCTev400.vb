@@ -131,6 +131,7 @@ Namespace SEFAZInterfaces
         Private Sub LoadIde()
             Dim sQueryFormat = QueryController.GetQuery("enviCTe.LoadIde.R")
             Dim rs As Recordset = _SBOCompany.GetBusinessObject(BoObjectTypes.BoRecordset)
+            Try
             rs.DoQuery(String.Format(sQueryFormat, _doc.DocEntry, _doc.DocObjectCodeEx))
             ' No identification row for this DocEntry and object code means the CT-e was never
             ' registered, so sending stops here.
@@ -227,6 +228,9 @@ Namespace SEFAZInterfaces
             End If
 
             LoadTipoCte(rs)
+            Finally
+                If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+            End Try
         End Sub
 
         ''' <summary>
