@@ -17,7 +17,7 @@ Namespace SEFAZInterfaces
         Public Sub New(ByVal DocEntry As Integer, ByVal ObjType As String, ByVal BaseEntry As Integer, ByVal BaseType As String, ByVal tpAmb As String,
                        ByVal cUF As Integer, ByVal ano As Int16, ByVal serie As String, ByVal nCT As Integer, ByVal xJust As String,
                        ByVal modelo As String, ByRef Config As ConfigCTeModel)
-            ServicePointManager.SecurityProtocol = SecurityProtocolType.Ssl3 Or SecurityProtocolType.Tls Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
+            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
             If tpAmb = "1" Then
                 If Not Config.ChaveAddOnValida Then Throw New Exception(String.Format("Licença chave do {0} inválida.", My.Resources.Resources.AddonName))
             End If
