@@ -608,16 +608,14 @@ Public Class HanaSessionAccess
 
         For Each param As Predicate.PredicateParameter In p
 
-            If virg Then
-                sb.Append(",")
-                sbValue.Append(",")
-            End If
-
             If param.Type = Maps.ColumnMap.ColumnType.AutoPrimaryKey Then
                 ' pega a ultima identity
                 lstIdentity = "SELECT CURRENT_IDENTITY_VALUE() into " & param.ParameterName & " FROM " & tableName & ";"
-                virg = False
             Else
+                If virg Then
+                    sb.Append(",")
+                    sbValue.Append(",")
+                End If
                 sb.Append(param.ParameterName)
                 sbValue.Append(" :")
                 sbValue.Append(param.ParameterName)
@@ -643,8 +641,6 @@ Public Class HanaSessionAccess
 
         For Each param As Predicate.PredicateParameter In p
 
-            If VirgUpdate Then sb.Append(",")
-
             If param.Type = Maps.ColumnMap.ColumnType.AutoPrimaryKey _
                 Or param.Type = Maps.ColumnMap.ColumnType.PrimaryKey Then
                 If VirgWhere Then sbWhere.Append(" AND ")
@@ -652,8 +648,8 @@ Public Class HanaSessionAccess
                 sbWhere.Append("= :")
                 sbWhere.Append(param.ParameterName)
                 VirgWhere = True
-                VirgUpdate = False
             Else
+                If VirgUpdate Then sb.Append(",")
                 sb.Append(param.ParameterName)
                 sb.Append("= :")
                 sb.Append(param.ParameterName)
