@@ -334,14 +334,14 @@ Namespace ADOSupport
 
             For Each param As Predicate.PredicateParameter In p
 
-                If setInsertColumn Then
+                If cols.Length > 0 AndAlso param.Type <> Maps.ColumnMap.ColumnType.AutoPrimaryKey Then
                     vals.Append(",")
                     cols.Append(",")
                 End If
 
                 If param.Type = Maps.ColumnMap.ColumnType.AutoPrimaryKey Then
                     ' Only the last auto key's SET is kept.
-                    setAutoIncrement = "SET @" + param.ParameterName + "=@@IDENTITY;"
+                    setAutoIncrement = "SET @" + param.ParameterName + "=SCOPE_IDENTITY();"
                     setInsertColumn = False
                 Else
                     cols.Append(param.ParameterName)
@@ -363,7 +363,7 @@ Namespace ADOSupport
 
             For Each param As Predicate.PredicateParameter In p
 
-                If setUpdateColumn Then
+                If updData.Length > 0 AndAlso param.Type <> Maps.ColumnMap.ColumnType.AutoPrimaryKey AndAlso param.Type <> Maps.ColumnMap.ColumnType.PrimaryKey Then
                     updData.Append(",")
                 End If
 
