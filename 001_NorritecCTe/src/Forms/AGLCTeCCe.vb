@@ -631,8 +631,8 @@ Partial Public Class AGLCTeCCe
     End Sub
 
     ''' <summary>
-    ''' Any click on the form passes through here. Only clicks on the grid open the line, using
-    ''' pVal.Row as the DataTable row index.
+    ''' Any click on the form passes through here. Only clicks on the grid open the line, mapping
+    ''' pVal.Row (a grid row) to the DataTable row index.
     ''' </summary>
     Private Sub LoadFrmInfCorrecao(ByRef pVal As ItemEvent)
         If pVal.ItemUID = Me._ItemGridInfCorrecao.UniqueID Then
@@ -640,7 +640,7 @@ Partial Public Class AGLCTeCCe
                 'GET KEY
                 Dim FatherKey As String = Me._DsEvCCeCTe.GetValue("Code", 0).ToString.Trim
                 'GET KEY ITEM
-                Dim ItemKey As String = Me._DtInfCorrecao.GetValue("Code", pVal.Row).ToString.Trim
+                Dim ItemKey As String = Me._DtInfCorrecao.GetValue("Code", Me._GridInfCorrecao.GetDataTableRowIndex(pVal.Row)).ToString.Trim
 
                 Dim FrmInfCorrecao As New AGLCTeCCe2
                 FrmInfCorrecao.Show(Me, txt2.SBOEditText.Value, _Xml100, FatherKey, _VerCte, ItemKey)

@@ -146,6 +146,7 @@ Public Class AGLCTeFrMRod
 
         'Verificando se existe CTe
         If _DsIde.Size = 0 Then
+            _DsRodo.Clear()
             Exit Sub
         End If
 

@@ -805,13 +805,15 @@ Namespace Forms
                 txtUFZoomEn.Value = _ZoomEndereco.GetSelectedItem(10)
                 Try
                     Dim Municipio As Models.IBGECountyModel
-                    ' If the county is not found, the exception is swallowed and the municipality
-                    ' code and name keep their previous values.
+                    ' If the county is not found, the error is shown and the municipality code
+                    ' and name are cleared.
                     Municipio = IBGECountyController.GetIBGECounty(_ZoomEndereco.GetSelectedItem(8))
                     txtIBGEZoomEn.Value = Municipio.CountyCode
                     txtCidadeZoomEn.Value = Municipio.CountyName
-                Catch
-                    'Não foi encontrado municipio  na tabela sap.
+                Catch ex As Exception
+                    txtIBGEZoomEn.Value = ""
+                    txtCidadeZoomEn.Value = ""
+                    SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
                 End Try
 
 
@@ -868,6 +870,7 @@ Namespace Forms
         Public Shared Sub LoadBP(CardCode As String, ByRef ds As SAPbouiCOM.DBDataSource, ByRef dsEnd As SAPbouiCOM.DBDataSource, ByRef SBOApplication As Object, ByRef SBOCompany As Object, ByRef btnUP As Object, config As ConfigCTeModel)
             Dim bp As SAPbobsCOM.BusinessPartners
             Dim oBPAddresses As SAPbobsCOM.BPAddresses = Nothing
+            Dim adLine As Integer = -1
             Try
                 If Not String.IsNullOrEmpty(CardCode) Then
                     bp = SBOCompany.GetBusinessObject(SAPbobsCOM.BoObjectTypes.oBusinessPartners)
@@ -876,9 +879,10 @@ Namespace Forms
                         ' The button switches to save mode only when the partner was found.
                         btnUP.SBOButton.Caption = "Atualizar"
 
-                        ' CNPJ comes from TaxId0. CPF is filled from TaxId4 only when TaxId0 is
-                        ' empty.
+                        ' CNPJ comes from TaxId0. CPF is cleared, then filled from TaxId4 only when
+                        ' TaxId0 is empty.
                         SetValueBP(ds, "U_CNPJ", StringHelper.RemoveSpecialChars(bp.FiscalTaxID.TaxId0, Nothing))
+                        SetValueBP(ds, "U_CPF", "")
                         If String.IsNullOrEmpty(bp.FiscalTaxID.TaxId0) Then
                             SetValueBP(ds, "U_CPF", StringHelper.RemoveSpecialChars(bp.FiscalTaxID.TaxId4, Nothing))
                         End If
@@ -910,11 +914,14 @@ Namespace Forms
                             If carCode = bp.Addresses.AddressName AndAlso _
                                 bp.Addresses.AddressType = adType Then
                                 oBPAddresses = bp.Addresses
+                                adLine = i
                                 Exit For
                             ElseIf bp.Addresses.AddressType = adType Then
                                 oBPAddresses = bp.Addresses
+                                adLine = i
                             End If
                         Next
+                        If oBPAddresses IsNot Nothing Then oBPAddresses.SetCurrentLine(adLine)
 
                         ' With no address of the configured type, every address field is cleared
                         ' instead of keeping the previous partner's data.
@@ -936,8 +943,8 @@ Namespace Forms
                             SetValueBP(dsEnd, "U_xBairro", oBPAddresses.Block)
                             SetValueBP(dsEnd, "U_CEP", StringHelper.RemoveSpecialChars(oBPAddresses.ZipCode, Nothing))
                             ' Same country rule as the address zoom. A Brazilian address gets code
-                            ' 1058 and "Brasil". A failed county lookup leaves the municipality
-                            ' fields unchanged.
+                            ' 1058 and "Brasil". A failed county lookup clears the municipality
+                            ' fields and shows the error.
                             If oBPAddresses.Country = "BR" Then
                                 SetValueBP(dsEnd, "U_cPais", "1058")
                                 SetValueBP(dsEnd, "U_xPais", "Brasil")
@@ -947,14 +954,17 @@ Namespace Forms
                                     Municipio = IBGECountyController.GetIBGECounty(oBPAddresses.County)
                                     SetValueBP(dsEnd, "U_cMun", Municipio.CountyCode)
                                     SetValueBP(dsEnd, "U_xMun", Municipio.CountyName)
-                                Catch
-                                    'Não foi encontrado municipio  na tabela sap.
+                                Catch exMun As Exception
+                                    SetValueBP(dsEnd, "U_cMun", "")
+                                    SetValueBP(dsEnd, "U_xMun", "")
+                                    SBOApplication.SetStatusBarMessage(exMun.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, True)
                                 End Try
 
 
                             Else
-                                ' Foreign address. The country fields are not touched on this
-                                ' path.
+                                ' Foreign address. The country fields are cleared on this path.
+                                SetValueBP(dsEnd, "U_cPais", "")
+                                SetValueBP(dsEnd, "U_xPais", "")
                                 SetValueBP(dsEnd, "U_UF", "EX")
                                 SetValueBP(dsEnd, "U_cMun", "9999999")
                                 SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
@@ -1016,12 +1026,16 @@ Namespace Forms
                         Municipio = IBGECountyController.GetIBGECounty(Doc.AddressExtension.ShipToCounty)
                         SetValueBP(dsEnd, "U_cMun", Municipio.CountyCode)
                         SetValueBP(dsEnd, "U_xMun", Municipio.CountyName)
-                    Catch
-                        'Não foi encontrado municipio  na tabela sap.
+                    Catch exMun As Exception
+                        SetValueBP(dsEnd, "U_cMun", "")
+                        SetValueBP(dsEnd, "U_xMun", "")
+                        SBOApplication.SetStatusBarMessage(exMun.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, True)
                     End Try
 
 
                 Else
+                    SetValueBP(dsEnd, "U_cPais", "")
+                    SetValueBP(dsEnd, "U_xPais", "")
                     SetValueBP(dsEnd, "U_UF", "EX")
                     SetValueBP(dsEnd, "U_cMun", "9999999")
                     SetValueBP(dsEnd, "U_xMun", "EXTERIOR")
@@ -1103,7 +1117,7 @@ Namespace Forms
 
         ''' <summary>
         ''' Loads the chosen partner into both data sources and then puts its code into the field
-        ''' that raised the event. Any error is swallowed.
+        ''' that raised the event. Any error is shown on the status bar.
         ''' </summary>
         Private Sub ChooseFromList(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean)
             Try
@@ -1126,7 +1140,8 @@ Namespace Forms
                     ' when LoadBP found nothing to load.
                     oTxt.Value = val
                 End If
-            Catch
+            Catch ex As Exception
+                SBOApplication.StatusBar.SetText(ex.Message, SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Error)
             End Try
         End Sub
 

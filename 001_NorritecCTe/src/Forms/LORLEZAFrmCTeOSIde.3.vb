@@ -221,7 +221,7 @@ Namespace Forms
                         End If
 
                         ' With version value 1, type "3" is rejected before anything is saved.
-                        If _DsIde.GetValue("U_verCte", 0).Trim = 1 And _DsIde.GetValue("U_tpCTe", 0).Trim = "3" Then
+                        If verCte = "1" And _DsIde.GetValue("U_tpCTe", 0).Trim = "3" Then
                             Throw New Exception("Tipo CT-e OS Substituto deixa de existir na Versão 3.00.")
                         End If
 
