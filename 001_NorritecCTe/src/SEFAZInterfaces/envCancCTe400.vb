@@ -91,10 +91,11 @@ Namespace SEFAZInterfaces
                     End With
 
                     'Data e Hora
-                    Dim dtb1 As Date = CDate(DateAndTime.Now.AddMinutes(Me._Config.FusoHorario).ToString("yyyy-MM-dd"))
+                    Dim agora As Date = DateAndTime.Now.AddMinutes(Me._Config.FusoHorario)
+                    Dim dtb1 As Date = CDate(agora.ToString("yyyy-MM-dd"))
                     ' Date and time are both shifted by FusoHorario minutes, and seconds are
                     ' dropped. At 14:37:52 with -60 the event time becomes 13:37:00.
-                    Dim dtb2 As String = DateAndTime.Now.AddMinutes(Me._Config.FusoHorario).ToString("HHmm")
+                    Dim dtb2 As String = agora.ToString("HHmm")
                     .dhEvento = GetDatetimeValueWithTimeZone(dtb1, dtb2,
                                      Me._Config.TimeZone)
                 End With
