@@ -199,6 +199,18 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
+    ' Job 19: the taxes of every line, not only the last, make the "Outros impostos" component.
+    <Fact>
+    Public Sub Identification_OtherTaxesComponentSumsEveryLine()
+        Dim doc = NewInvoice(524)
+        Sql("UPDATE ""INV1"" SET ""VatSum"" = 60 WHERE ""DocEntry"" = @p0", doc.DocEntry)
+        Sql("INSERT INTO ""INV1"" (""DocEntry"", ""LineNum"", ""ItemCode"", ""Dscription"", ""LineTotal"", ""VatSum"", ""CFOPCode"", ""CSTCode"") VALUES (@p0, 1, 'FRETE', 'Frete valor', 500, 40, '5353', '000')", doc.DocEntry)
+        Assert.True(doc.GetByKey(doc.DocEntry))
+        Dim frm = OpenIde(doc)
+        frm.SBOForm.Close()
+        Assert.Equal(100D, CDec(Scalar("SELECT ""U_vComp"" FROM ""@LORLEZA_CTE_COMP"" WHERE ""U_DocEntry"" = @p0 AND ""U_xNome"" = 'Outros impostos'", doc.DocEntry)))
+    End Sub
+
     ' Job 19: once SEFAZ has authorised the CT-e (last status 100), saving is refused and nothing changes.
     <Fact>
     Public Sub Identification_SaveRefusedAfterAuthorisation()
@@ -976,6 +988,19 @@ Public Class CTeEntryTests
             Assert.Equal(1000D, CDec(saved("U_vBCUFFim")))
             Assert.Equal(18D, CDec(saved("U_pICMSUFFim")))
             Assert.Equal(20D, CDec(saved("U_vFCPUFFim")))
+            ' A base typed by hand and saved, then replaced by the document's tax picked in the zoom:
+            ' OK saves the picked values.
+            Dim bc As SAPbouiCOM.EditText = ser.Items.Item("txtBCUFD").Specific
+            bc.Value = "90"
+            bc.Active = True
+            App().SendKeys("0")
+            ser.Items.Item("btnUP").Click()
+            Assert.Equal(900D, CDec(Row("@LORLEZA_CTE_ICMS_UFDEST", doc)("U_vBCUFFim")))
+            ser.Items.Item("btnZIMP2").Click()
+            Dim zoom = App().Forms.ActiveForm
+            DirectCast(zoom.Items.Item("_Grid").Specific, SAPbouiCOM.Grid).Columns.Item(0).Click(0, DoubleClick:=True)
+            ser.Items.Item("btnUP").Click()
+            Assert.Equal(1000D, CDec(Row("@LORLEZA_CTE_ICMS_UFDEST", doc)("U_vBCUFFim")))
             ser.Close()
         Finally
             frm.SBOForm?.Close()
@@ -1040,6 +1065,15 @@ Public Class CTeEntryTests
             Assert.Equal("Soja em graos", DirectCast(fin.Items.Item("txt351").Specific, SAPbouiCOM.EditText).Value.Trim())
             fin.Items.Item("btnUP").Click()
             Assert.Equal(1000D, CDec(Row("@LORLEZA_CTE_IDE", doc)("U_vCarga")))
+
+            ' Imported again with a second NF-e whose second volume states only the net weight: the
+            ' units already stored are kept and that weight is added to the others' gross weights.
+            AttachNFe(fin, "<nfeProc xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe Id=""NFe35260344555666000181550010000055561000055560"" versao=""4.00"">" &
+                      "<det nItem=""1""><prod><xProd>Soja em graos</xProd><CFOP>5102</CFOP><vProd>300.00</vProd></prod></det>" &
+                      "<transp><vol><qVol>2</qVol><esp>SACOCTE</esp><pesoB>200.000</pesoB></vol>" &
+                      "<vol><qVol>1</qVol><esp>SACOCTE</esp><pesoL>50.000</pesoL></vol></transp></infNFe></NFe></nfeProc>")
+            fin.Items.Item("btnICarga").Click()
+            Assert.Equal(750D, CDec(Scalar("SELECT ""U_qCarga"" FROM ""@LORLEZA_CTE_INFQ"" WHERE ""U_DocEntry"" = @p0 AND ""U_tpMed"" = 'Peso declarado'", doc.DocEntry)))
             fin.Close()
         Finally
             frm.SBOForm?.Close()

@@ -383,6 +383,17 @@ Public Class CTeOSEntryTests
         Assert.Equal("Registro atualizado com sucesso.", app.StatusBar.LastText)
         Assert.Equal("33444555000181", CStr(Scalar("SELECT ""U_CNPJ"" FROM ""@LORLEZA_CTE_TOMA4"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
         Assert.Equal("3550308", CStr(Scalar("SELECT ""U_cMun"" FROM ""@LORLEZA_CTE_ENDERTOMA"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", doc.DocEntry)))
+        ' A tomador whose county has no IBGE code must not keep the municipality of the partner chosen before.
+        Dim other As SAPbobsCOM.BusinessPartners = ApplicationAdapter.GetCompany().GetBusinessObject(SAPbobsCOM.BoObjectTypes.oBusinessPartners)
+        If Not other.GetByKey("C8003") Then
+            other.CardCode = "C8003"
+            other.CardName = "Cliente Tomador C8003"
+            Assert.Equal(0, other.Add())
+            SAPbobsCOM.CompanyDatabase.Execute("UPDATE ""OCRD"" SET ""BillToDef"" = 'COBRANCA' WHERE ""CardCode"" = 'C8003'; INSERT INTO ""CRD1"" (""CardCode"", ""Address"", ""AdresType"", ""AddrType"", ""Street"", ""StreetNo"", ""Block"", ""County"", ""State"", ""Country"") VALUES ('C8003', 'COBRANCA', 'B', 'Rua', 'das Flores', '200', 'Centro', '8099', 'SP', 'BR'); INSERT INTO ""CRD7"" (""CardCode"", ""Address"", ""AddrType"", ""TaxId0"") VALUES ('C8003', '', 'S', '44.555.666/0001-81')")
+        End If
+        parties.ChooseFromList("txtPNT", "C8003")
+        parties.Items.Item("btnUP").Click()
+        Assert.Equal("Campo do endereço do tomador 'Município (IBGE)' deve ser preenchido.", app.StatusBar.LastText)
         parties.Close()
         ide.Items.Item("btnParNeg").Click()
         Assert.Equal("Rua das Flores", Text(app.Forms.ActiveForm, "txt43").Value)

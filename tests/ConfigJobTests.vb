@@ -89,6 +89,12 @@ Public Class ConfigJobTests
             Assert.Equal("segredo", DirectAccessController.GetDBPassword())
             Assert.Equal(1, SelectOneThroughTheDirectSession())
 
+            ' Only the user retyped, the password left as its placeholder "****": the stored one stays.
+            CType(form.Items.Item("txtUsr").Specific, SAPbouiCOM.EditText).Value = ""
+            TypeInto(app, form, "txtUsr", "postgres")
+            form.Items.Item("btnSave").Click()
+            Assert.Equal("segredo", DirectAccessController.GetDBPassword())
+
             ' Empty password: the marker, which the session hands on as an empty password.
             Assert.Equal("OK", form.Items.Item("btnSave").Specific.Caption)
             CType(form.Items.Item("txtPass").Specific, SAPbouiCOM.EditText).Value = ""
@@ -213,6 +219,15 @@ Public Class ConfigJobTests
             app.ActivateMenuItem("MN_LORLEZA_CTE_IBPT")
             Assert.StartsWith("O arquivo selecionado não parece conter a estrutura correta.", app.StatusBar.LastText)
             Assert.Equal(1, Db("SELECT ""Code"" FROM ""@LORLEZA_IBPT"" WHERE ""U_UF"" = 'RJ'").Rows.Count)
+
+            ' A file with LF-only line endings is read line by line too.
+            Dim lfFile = WriteCsv("TabelaIBPTaxRJ24.1.A.csv")
+            IO.File.WriteAllText(lfFile, header & vbLf & "01012100;;0;Cavalos reprodutores;11.00;12.00;13.00;0.00;01/01/2024;30/06/2024;A1B2C3;24.1.A;IBPT" & vbLf, Text.Encoding.Default)
+            app.MessageBoxAnswers.Enqueue(1)
+            app.BrowserFiles.Enqueue(lfFile)
+            app.ActivateMenuItem("MN_LORLEZA_CTE_IBPT")
+            Assert.Equal("Registros atualizados com sucesso.", app.StatusBar.LastText)
+            Assert.Equal({"01012100"}, Db("SELECT ""U_NCM_NBS"" FROM ""@LORLEZA_IBPT"" WHERE ""U_UF"" = 'RJ'").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
         Finally
             Release(app)
         End Try

@@ -545,6 +545,8 @@ Public Class SendJobTests
         config.UserFields.Fields.Item("U_EMail").Value = "cte@transportesteste.com.br"
         config.UserFields.Fields.Item("U_UsaSslNoEmail").Value = "N"
         config.UserFields.Fields.Item("U_SenhaEmail").Value = New Norritec.CTe.Helpers.PasswordHelper(Norritec.CTe.Helpers.PasswordHelper.enKeyType.Nulo).Crypt("senha")
+        ' The complementary text of the settings, with braces, goes into the body as typed.
+        config.UserFields.Fields.Item("U_EmailDsCpl").Value = "Portal {cliente}"
         Assert.Equal(0, config.Update())
         Sql("DELETE FROM ""OCPR"" WHERE ""CntctCode"" IN (96101, 96102, 96103); INSERT INTO ""OCPR"" (""CntctCode"", ""CardCode"", ""Name"", ""E_MailL"", ""U_LORLEZA_CTe_RecebeCTe"") VALUES " &
             "(96101, 'SND-TOMA', 'Fiscal', 'fiscal@tomador.com.br', 'Y'), (96102, 'SND-TOMA', 'Compras', 'compras@tomador.com.br', 'N'), (96103, 'SND-DEST', 'Recebimento', 'recebe@destinatario.com.br', 'Y')")
@@ -564,8 +566,14 @@ Public Class SendJobTests
             Assert.Contains("cte@transportesteste.com.br", mail)
             Assert.DoesNotContain("compras@tomador.com.br", mail)
             Assert.Contains(String.Format("CteRecepcao-R-1-{0}-13-{1}.xml", DocEntryOf(frm), ev("Code")), mail)
+            ' The body: the plain-text part (base64).
+            Dim body = mail.Substring(mail.IndexOf("text/plain"))
+            body = body.Substring(body.IndexOf(vbCrLf & vbCrLf) + 4)
+            body = Text.Encoding.UTF8.GetString(Convert.FromBase64String(body.Substring(0, body.IndexOf(vbCrLf & vbCrLf)).Replace(vbCrLf, "")))
+            Assert.EndsWith(vbCrLf & vbCrLf & "Portal {cliente}", body)
             Assert.Equal("Y", CStr(Scalar("SELECT ""U_EnvPN"" FROM ""@LORLEZA_CTE_RETEVECTE"" WHERE ""Code"" = @p0", ev("Code"))))
         Finally
+            Sql("UPDATE ""@LORLEZA_CTE_CONFIG"" SET ""U_EmailDsCpl"" = NULL WHERE ""Code"" = '1'")
             frm.SBOForm?.Close()
         End Try
     End Sub

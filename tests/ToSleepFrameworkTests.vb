@@ -15,6 +15,17 @@ Public Class TsfPerson
     Public Property Name As String
 End Class
 
+<EntityMap(TableName:="tsf_person")>
+Public Class TsfPersonKeyLast
+    Inherits AbstractEntity
+
+    <ColumnMap(ColumnName:="name", DataType:=DbType.String, IsNullable:=False, CharacterMaxLength:=10)>
+    Public Property Name As String
+
+    <ColumnMap(ColumnName:="id", Type:=ColumnMap.ColumnType.PrimaryKey, DataType:=DbType.Int32, NumericPrecision:=9)>
+    Public Property Id As Integer
+End Class
+
 Public Class TsfRow
     Public Property Id As Integer
     Public Property Label As String
@@ -94,6 +105,15 @@ Public Class ToSleepFrameworkTests
             Assert.Equal("Davi", loaded.Name)
             Assert.True(loaded.Delete())
             Assert.Equal(StateEntity.RecordGhost, loaded.State)
+            ' An entity whose key column is declared last: the update still goes through.
+            Dim last As TsfPersonKeyLast = s.CreateEntity(GetType(TsfPersonKeyLast))
+            last.Id = 8
+            last.Name = "Eli"
+            Assert.True(last.Add())
+            last.Name = "Gil"
+            Assert.True(last.Update(), s.LastError)
+            s.Commit()
+            Assert.Equal("Gil", s.GetValue(P("SELECT name FROM tsf_person WHERE id = @id", "@id", 8)))
         Finally
             s.Close()
         End Try
