@@ -814,7 +814,7 @@ Public Class AGLCTeFrObsCCe
                 Dim tpAmb As String = _DsIde.GetValue("U_tpAmb", 0).ToString.Trim
                 Dim chCTe As String = _DsIde.GetValue("U_chCte", 0).ToString.Trim
                 Dim verCte As String = _DsIde.GetValue("U_verCte", 0).Trim
-                Dim Code As String = _DtEvCCeCTe.GetValue("Code", pVal.Row).ToString.Trim
+                Dim Code As String = _DtEvCCeCTe.GetValue("Code", _GridEvCCeCTe.GetDataTableRowIndex(pVal.Row)).ToString.Trim
 
                 Dim Form As New AGLCTeCCe
                 Form.Show(Me, _Doc.DocEntry, CInt(_Doc.DocObjectCodeEx), tpAmb, chCTe, _Doc.BPL_IDAssignedToInvoice, verCte, Code)

@@ -108,7 +108,7 @@ Partial Public Class AGLCTeFrSerImp
         Dim Code As String
 
         If pVal.ItemUID = _ItemGridComp.UniqueID Then
-            Code = _DtComp.GetValue("Code", pVal.Row).ToString.Trim
+            Code = _DtComp.GetValue("Code", _GridComp.GetDataTableRowIndex(pVal.Row)).ToString.Trim
 
 
             Dim AGLCTeComp As New AGLCTeComp

@@ -497,8 +497,8 @@ Partial Public Class LORLEZACanCTe
                 MyBase.SBOApplication.SetStatusBarMessage("Gerando XML. Aguarde...", SAPbouiCOM.BoMessageTime.bmt_Medium, False)
 
                 ' The grid allows at most one selected row, so item 0 is that row. Its index is
-                ' then used directly as the data-table row to read the hidden "Code" key.
-                Dim Row As Integer = _EventsGrid.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder)
+                ' then mapped to its data-table row to read the hidden "Code" key.
+                Dim Row As Integer = _EventsGrid.GetDataTableRowIndex(_EventsGrid.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder))
                 Dim Key As String = _DtEvents.GetValue("Code", Row).ToString.Trim
                 Dim Option_ As String
                 ' The return value is the 1-based index of the pressed button. "Cancelar" (3)
@@ -541,7 +541,7 @@ Partial Public Class LORLEZACanCTe
                 If MyBase.SBOApplication.MessageBox("Confirma o envio?", 1, "Sim", "Não") = 1 Then
                     MyBase.SBOApplication.SetStatusBarMessage("Gerando e-mail. Aguarde...", SAPbouiCOM.BoMessageTime.bmt_Medium, False)
 
-                    Dim Row As Integer = _EventsGrid.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder)
+                    Dim Row As Integer = _EventsGrid.GetDataTableRowIndex(_EventsGrid.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder))
                     Dim Key As String = _DtEvents.GetValue("Code", Row).ToString.Trim
                     If _VerCte = 2 Then
                         SEFAZInterfaces.enviadorCTev400.envCTeEmail(Key, _Config)

@@ -343,7 +343,7 @@ Namespace Forms
             ' Only events on this grid are handled. pVal.Row indexes the data table to read the
             ' hidden Code column.
             If pVal.ItemUID = _ItemGridComp.UniqueID Then
-                Dim Code As String = _DtComp.GetValue("Code", pVal.Row).ToString.Trim
+                Dim Code As String = _DtComp.GetValue("Code", _GridComp.GetDataTableRowIndex(pVal.Row)).ToString.Trim
                 Dim F As New AGLCTeComp
             End If
         End Sub

@@ -441,7 +441,7 @@ Namespace Forms
             Dim verCte As String = IIf(String.IsNullOrEmpty(_DsIde.GetValue("U_verCte", 0)), "1", _DsIde.GetValue("U_verCte", 0).Trim())
             ' Only the first selected row of the events grid is used, and its Code column is taken
             ' as the access key.
-            Dim index As Integer = _GridEventos.Rows.SelectedRows.Item(0, BoOrderType.ot_RowOrder)
+            Dim index As Integer = _GridEventos.GetDataTableRowIndex(_GridEventos.Rows.SelectedRows.Item(0, BoOrderType.ot_RowOrder))
             Dim AccessKey As String = _DtEventos.GetValue("Code", index).ToString().Trim()
 
             If verCte = 2 Then

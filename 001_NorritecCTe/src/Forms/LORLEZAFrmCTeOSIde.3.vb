@@ -383,7 +383,7 @@ Namespace Forms
 
             ' A row must be selected in the events grid. The first selected row supplies the Code
             ' that is sent.
-            Dim indexLinha As Integer = _GridEventos.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder)
+            Dim indexLinha As Integer = _GridEventos.GetDataTableRowIndex(_GridEventos.Rows.SelectedRows.Item(0, SAPbouiCOM.BoOrderType.ot_RowOrder))
             Dim Code As String = _DtEventos.GetValue("Code", indexLinha).ToString.Trim
 
             If verCte = 2 Then
