@@ -44,7 +44,7 @@ Namespace Controllers
                     Return Nothing
                 End If
             Finally
-                If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+                Helpers.ComObjectHelper.Release(rs)
             End Try
         End Function
 

@@ -58,7 +58,7 @@ Public Class UserTableController
                 Return rs.Fields.Item(0).Value
             End If
         Finally
-            If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+            Helpers.ComObjectHelper.Release(rs)
         End Try
         Return 0
     End Function
@@ -93,7 +93,7 @@ Public Class UserTableController
         Catch e As Exception
             Throw e
         Finally
-            If System.Runtime.InteropServices.Marshal.IsComObject(UserTables) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(UserTables)
+            Helpers.ComObjectHelper.Release(UserTables)
             UserTables = Nothing
             GC.Collect()
             GC.WaitForPendingFinalizers()
@@ -114,7 +114,7 @@ Public Class UserTableController
         Catch
 
         Finally
-            If rs IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+            Helpers.ComObjectHelper.Release(rs)
         End Try
         Return -1
     End Function
@@ -252,7 +252,7 @@ Public Class UserTableController
         Catch e As Exception
 
         Finally
-            If rs IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+            Helpers.ComObjectHelper.Release(rs)
         End Try
         Return False
     End Function

@@ -128,7 +128,7 @@ Namespace Controllers
                 ' Runs even when an exception is thrown, so the metadata COM object is always
                 ' released. The DI API expects metadata objects to be freed before another one is
                 ' created.
-                If System.Runtime.InteropServices.Marshal.IsComObject(UserTablesMD) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(UserTablesMD)
+                Helpers.ComObjectHelper.Release(UserTablesMD)
                 UserTablesMD = Nothing
                 GC.Collect()
                 GC.WaitForPendingFinalizers()

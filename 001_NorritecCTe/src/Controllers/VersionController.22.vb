@@ -251,7 +251,7 @@ Namespace Controllers
           _newUserField.Size = 60
           If _newUserField.Update() <> 0 Then Throw New Exception(_Company.GetLastErrorDescription())
         End If
-        If System.Runtime.InteropServices.Marshal.IsComObject(_newUserField) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_newUserField)
+        Helpers.ComObjectHelper.Release(_newUserField)
       End If
 
       cField = UserTableController.GetFieldID(_Company, "@LORLEZA_CTE_PREVENT", "xDest")

@@ -169,9 +169,7 @@ Namespace Controllers
             Catch
                 ' Nothing
             Finally
-                If rs IsNot Nothing Then
-                    If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
-                End If
+                Helpers.ComObjectHelper.Release(rs)
             End Try
 
 

@@ -587,9 +587,7 @@ Public Class AGLCTeDocSAP
         Catch ex As Exception
             Throw ex
         Finally
-            If RS IsNot Nothing Then
-                If System.Runtime.InteropServices.Marshal.IsComObject(RS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RS)
-            End If
+            Helpers.ComObjectHelper.Release(RS)
         End Try
     End Function
 
@@ -612,9 +610,7 @@ Public Class AGLCTeDocSAP
         Catch ex As Exception
             Throw ex
         Finally
-            If RS IsNot Nothing Then
-                If System.Runtime.InteropServices.Marshal.IsComObject(RS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RS)
-            End If
+            Helpers.ComObjectHelper.Release(RS)
         End Try
     End Function
 
@@ -636,9 +632,7 @@ Public Class AGLCTeDocSAP
         Catch ex As Exception
             Throw ex
         Finally
-            If RS IsNot Nothing Then
-                If System.Runtime.InteropServices.Marshal.IsComObject(RS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RS)
-            End If
+            Helpers.ComObjectHelper.Release(RS)
         End Try
     End Function
     Private Sub DisposeFRM()

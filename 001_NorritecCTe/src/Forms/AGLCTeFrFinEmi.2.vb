@@ -480,9 +480,7 @@ Namespace Forms
             Catch ex As Exception
                 Throw ex
             Finally
-                If RsCons IsNot Nothing Then
-                    If System.Runtime.InteropServices.Marshal.IsComObject(RsCons) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RsCons)
-                End If
+                Helpers.ComObjectHelper.Release(RsCons)
             End Try
         End Function
 

@@ -244,7 +244,7 @@ Namespace Forms
             Else
                 Value = ""
             End If
-            If System.Runtime.InteropServices.Marshal.IsComObject(objRs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objRs)
+            Helpers.ComObjectHelper.Release(objRs)
             Return Value
         End Function
 

@@ -64,7 +64,7 @@ Namespace Forms
                             haveRet = True
                         End If
                     End If
-                    If Marshal.IsComObject(rs) Then Marshal.ReleaseComObject(rs)
+                    Helpers.ComObjectHelper.Release(rs)
                     If Not haveRet Then
                         Dim tableName As String = "LORLEZA_CTE_UN_DE_PARA"
 

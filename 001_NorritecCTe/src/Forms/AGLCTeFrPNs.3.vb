@@ -54,7 +54,7 @@ Partial Public Class AGLCTeFrPNs
                     _DsRem.SetValue("U_fone", 0, GetPhone(Config.TelefonePN, BP.Phone1, BP.Phone2))
                     _DsRem.SetValue("U_email", 0, BP.EmailAddress)
                 End If
-                If System.Runtime.InteropServices.Marshal.IsComObject(BP) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(BP)
+                Helpers.ComObjectHelper.Release(BP)
                 BP = Nothing
                 If _Doc.AddressExtension IsNot Nothing Then
                     ' Joins address type and street with one space, so "Rua" and "Augusta" become

@@ -556,7 +556,7 @@ Public Class AGLCTeFrSerImp
 
                 Return Rs.Fields.Item(0).Value
             Finally
-                If System.Runtime.InteropServices.Marshal.IsComObject(Rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rs)
+                Helpers.ComObjectHelper.Release(Rs)
             End Try
         Catch ex As Exception
             Throw ex

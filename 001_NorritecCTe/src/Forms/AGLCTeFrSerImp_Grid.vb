@@ -131,7 +131,7 @@ Partial Public Class AGLCTeFrSerImp
                 Return 0.0
             End If
         Finally
-            If System.Runtime.InteropServices.Marshal.IsComObject(Rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rs)
+            Helpers.ComObjectHelper.Release(Rs)
         End Try
 
     End Function

@@ -134,7 +134,7 @@ Namespace Forms
                         Return vRs.Fields.Item(0).Value
                     End If
                 Finally
-                    If System.Runtime.InteropServices.Marshal.IsComObject(vRs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(vRs)
+                    Helpers.ComObjectHelper.Release(vRs)
                 End Try
             Catch ex As Exception
                 Throw ex

@@ -422,7 +422,7 @@ Namespace Forms
 
             ' Any returned row counts as existing.
             Dim exists As Boolean = Not rs.EoF
-            If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+            Helpers.ComObjectHelper.Release(rs)
             Return exists
         End Function
 

@@ -218,7 +218,7 @@ Namespace Forms
 
                     Return Rs.Fields.Item(0).Value
                 Finally
-                    If System.Runtime.InteropServices.Marshal.IsComObject(Rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rs)
+                    Helpers.ComObjectHelper.Release(Rs)
                 End Try
 
             Catch ex As Exception

@@ -61,7 +61,7 @@ Namespace Helpers
 					Return True
 				End If
 			Finally
-				If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+				Helpers.ComObjectHelper.Release(rs)
 			End Try
 		End Function
 		Public Sub SendMessage()

@@ -136,7 +136,7 @@ Public Class envCCeCTe400
             End With
         End If
 
-        If System.Runtime.InteropServices.Marshal.IsComObject(_RecordSet) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_RecordSet)
+        Helpers.ComObjectHelper.Release(_RecordSet)
     End Sub
 
     Private Function GetDatetimeValueWithTimeZone(d As Date, h As String, t As TimeZoneInfo) As String

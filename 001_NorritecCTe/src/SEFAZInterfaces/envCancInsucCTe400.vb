@@ -61,7 +61,7 @@ Public Class envCancInsucCTe400
                     nSeqEvento = CInt(RecordSet.Fields.Item("U_nSeqEvento").Value).ToString()
                 End If
             Finally
-                If System.Runtime.InteropServices.Marshal.IsComObject(RecordSet) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RecordSet)
+                Helpers.ComObjectHelper.Release(RecordSet)
             End Try
         End With
 

@@ -59,7 +59,7 @@ Namespace SEFAZInterfaces
                     .dhHashTentativaEntrega = GetDatetimeValueWithTimeZone(_Recordset.Fields.Item("U_DtTentativaEntrega").Value, _Recordset.Fields.Item("U_HrTentativaEntrega").Value, _Config.TimeZone)
                     LoadInfNFe(infEve)
                 End If
-                If System.Runtime.InteropServices.Marshal.IsComObject(_Recordset) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_Recordset)
+                Helpers.ComObjectHelper.Release(_Recordset)
 
             End With
 
@@ -105,14 +105,10 @@ Namespace SEFAZInterfaces
                         .Any = enviadorCTev400.GetXmlElement(xml)
                     End With
 
-                    Dim agora As Date = Now
-                    Dim dhEvento As Date = agora
                     ' Local time is shifted by FusoHorario minutes, split into a date and an HHmm
                     ' time, then rebuilt with the configured TimeZone.
-                    dhEvento = dhEvento.AddMinutes(_Config.FusoHorario)
+                    Dim dhEvento As Date = Now.AddMinutes(_Config.FusoHorario)
                     Dim dtEvento As Date = dhEvento.ToString("yyyy-MM-dd")
-                    dhEvento = agora
-                    dhEvento = dhEvento.AddMinutes(_Config.FusoHorario)
                     Dim hrEvento As String = dhEvento.ToString("HHmm")
 
                     .dhEvento = GetDatetimeValueWithTimeZone(dtEvento, hrEvento, _Config.TimeZone)
@@ -147,7 +143,7 @@ Namespace SEFAZInterfaces
                 ' infEntrega is assigned only when at least one invoice row exists.
                 infDoc.infEntrega = infCTeNFe.ToArray
             End If
-            If System.Runtime.InteropServices.Marshal.IsComObject(_Recordset) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_Recordset)
+            Helpers.ComObjectHelper.Release(_Recordset)
 
         End Sub
 

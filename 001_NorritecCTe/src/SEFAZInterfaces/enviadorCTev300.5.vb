@@ -164,8 +164,7 @@ Partial Public Class enviadorCTev300
             End If
         End If
 
-        If System.Runtime.InteropServices.Marshal.IsComObject(_rsInfUC) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_rsInfUC)
-        _rsInfUC = Nothing
+        Helpers.ComObjectHelper.Release(_rsInfUC)
 
     End Sub
 

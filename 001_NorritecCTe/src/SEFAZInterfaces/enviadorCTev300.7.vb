@@ -379,7 +379,7 @@ Namespace SEFAZInterfaces
 
                 DetCont.lacre = LacreList.ToArray
             End If
-            If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+            Helpers.ComObjectHelper.Release(rs)
         End Sub
 
         Private Sub LoadAqNFsNFes(ByRef DetCont As Layouts.ModalAquaviario.aquavDetCont, CodeDetCont As String)
@@ -431,8 +431,8 @@ Namespace SEFAZInterfaces
             If Not infDocdetCont.Items Is Nothing AndAlso infDocdetCont.Items.Length > 0 Then
                 DetCont.infDoc = infDocdetCont
             End If
-            If System.Runtime.InteropServices.Marshal.IsComObject(rs1) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs1)
-            If System.Runtime.InteropServices.Marshal.IsComObject(rs2) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs2)
+            Helpers.ComObjectHelper.Release(rs1)
+            Helpers.ComObjectHelper.Release(rs2)
         End Sub
 
     End Class

@@ -301,7 +301,7 @@ Namespace SEFAZInterfaces
 
             LoadTipoCte(rsIde)
             Finally
-                If System.Runtime.InteropServices.Marshal.IsComObject(rsIde) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rsIde)
+                Helpers.ComObjectHelper.Release(rsIde)
             End Try
 
         End Sub

@@ -474,7 +474,7 @@ Partial Public Class enviadorCTev400
 
         End If
 
-        If System.Runtime.InteropServices.Marshal.IsComObject(Rec) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rec)
+        Helpers.ComObjectHelper.Release(Rec)
 
     End Sub
 
@@ -518,7 +518,7 @@ Partial Public Class enviadorCTev400
 
         End If
 
-        If System.Runtime.InteropServices.Marshal.IsComObject(Rec) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rec)
+        Helpers.ComObjectHelper.Release(Rec)
 
         ' The NFe query runs even when no NF rows were found, so a container can carry only NFes.
         sql = String.Format(Controllers.QueryController.GetQuery("enviCTe.LoadAqNFes.R"),
@@ -549,7 +549,7 @@ Partial Public Class enviadorCTev400
 
         End If
 
-        If System.Runtime.InteropServices.Marshal.IsComObject(Rec1) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(Rec1)
+        Helpers.ComObjectHelper.Release(Rec1)
 
         ' infDoc is attached only when at least one NF or NFe was found. With none, DetCont.infDoc
         ' stays Nothing and no empty element is written.

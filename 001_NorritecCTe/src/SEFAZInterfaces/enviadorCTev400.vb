@@ -229,7 +229,7 @@ Namespace SEFAZInterfaces
 
             LoadTipoCte(rs)
             Finally
-                If System.Runtime.InteropServices.Marshal.IsComObject(rs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rs)
+                Helpers.ComObjectHelper.Release(rs)
             End Try
         End Sub
 

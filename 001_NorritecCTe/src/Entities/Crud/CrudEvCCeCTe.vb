@@ -102,7 +102,7 @@ Public Class CrudEvCCeCTe
 
 		End If
 		Finally
-			If System.Runtime.InteropServices.Marshal.IsComObject(RsQueryRet) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RsQueryRet)
+			Helpers.ComObjectHelper.Release(RsQueryRet)
 		End Try
 
 	End Sub

@@ -405,7 +405,7 @@ Namespace Entities.Crud.Interface
 
             Finally
 
-                If System.Runtime.InteropServices.Marshal.IsComObject(RS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(RS)
+                Helpers.ComObjectHelper.Release(RS)
 
             End Try
 
