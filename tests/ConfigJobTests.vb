@@ -243,21 +243,36 @@ Public Class ConfigJobTests
             Dim file = WriteCsv("TabelaIBPTaxMG24.1.A.csv", "codigo;ex;tipo;descricao;nacionalfederal;importadosfederal;estadual;municipal;vigenciainicio;vigenciafim;chave;versao;fonte",
                                 "01012100;;0;Cavalos reprodutores;13.45;15.45;18.00;0.00;01/01/2024;30/06/2024;A1B2C3;24.1.A;IBPT")
             app.MessageBoxAnswers.Enqueue(1)
+            ' As the user, on the dialog's own thread, once it shows with a field focused; again while it stays open,
+            ' and after a minute it is cancelled, so that a dialog not taking the path fails the test.
+            Dim picked = False
+            Dim limit = Now.AddMinutes(1)
             Dim user As New Threading.Thread(
                 Sub()
-                    Dim dialog As Windows.Forms.Form = Nothing
-                    Do While dialog Is Nothing
-                        Threading.Thread.Sleep(100)
-                        dialog = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(f) f.AcceptButton IsNot Nothing)
+                    Do Until picked
+                        Threading.Thread.Sleep(200)
+                        Try
+                            Dim dialog = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(f) f.AcceptButton IsNot Nothing AndAlso f.Visible)
+                            If dialog Is Nothing Then Continue Do
+                            dialog.BeginInvoke(Sub()
+                                                   If Now > limit Then
+                                                       dialog.Close()
+                                                   ElseIf dialog.ActiveControl IsNot Nothing Then
+                                                       dialog.ActiveControl.Text = file
+                                                       dialog.AcceptButton.PerformClick()
+                                                   End If
+                                               End Sub).AsyncWaitHandle.WaitOne(5000)
+                        Catch ex As InvalidOperationException
+                            ' The open forms or the dialog's window changed while they were read.
+                        End Try
                     Loop
-                    ' On the dialog's own thread.
-                    dialog.Invoke(Sub()
-                                      dialog.ActiveControl.Text = file
-                                      dialog.AcceptButton.PerformClick()
-                                  End Sub)
                 End Sub) With {.IsBackground = True}
             user.Start()
-            app.ActivateMenuItem("MN_LORLEZA_CTE_IBPT")
+            Try
+                app.ActivateMenuItem("MN_LORLEZA_CTE_IBPT")
+            Finally
+                picked = True
+            End Try
 
             Assert.Equal("Registros atualizados com sucesso.", app.StatusBar.LastText)
             Assert.Equal("01012100", Db("SELECT ""U_NCM_NBS"" FROM ""@LORLEZA_IBPT"" WHERE ""U_UF"" = 'MG'").Rows.Cast(Of DataRow)().Single()(0))
