@@ -45,12 +45,9 @@ Public Class EntityIterator
                             ' same column, each of them receives the value.
                             If .GetName(y).ToUpper() = m.ColumnName.ToUpper AndAlso _
                                .GetValue(y) IsNot DBNull.Value Then
-                                ' A failed assignment, such as a type mismatch, is ignored, and
-                                ' the property keeps its previous value.
-                                Try
-                                    myPA.SetValue(_currentItem, .GetValue(y), Nothing)
-                                Catch ex As Exception
-                                End Try
+                                ' A failed assignment, such as a type mismatch, is passed on to
+                                ' the caller.
+                                myPA.SetValue(_currentItem, .GetValue(y), Nothing)
 
                             End If
                         Next
