@@ -235,6 +235,7 @@ Public MustInherit Class AbstractEntity
     ''' </summary>
     Private Function GetCommandType() As System.Data.CommandType
         Dim Map As Maps.EntityMap = Maps.EntityMap.GetEntityMap(Me)
+        If Map Is Nothing Then Throw New Exception("Classe não mapeada com EntityMap")
 
         If Map.AutoGeneratorScriptCRUD Then
             Return System.Data.CommandType.Text
