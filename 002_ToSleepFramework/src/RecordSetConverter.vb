@@ -29,6 +29,7 @@ Public Class RecordSetConverter
         ' MoveNext.
         Dim objectFactory = GetObject(Of T)()
         Dim _listResult = New List(Of T)()
+        If _Recordset IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(_Recordset) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_Recordset)
         _Recordset = RecorsetFactoryHandler.Invoke()
         _Recordset.DoQuery(Query)
         If _Recordset.EoF = False Then
@@ -110,6 +111,7 @@ Public Class RecordSetConverter
         If _Disposed Then Return '01 Atention: the disposing code does not run twice
         If disposing Then 'fase 1: managed elements disposing code
             _MapList = Nothing
+            If _Recordset IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(_Recordset) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_Recordset)
             _Recordset = Nothing
         End If
         _Disposed = True
