@@ -145,14 +145,9 @@ Public MustInherit Class AbstractEntity
                             ' Names are matched ignoring case. DBNull columns are skipped, so the
                             ' property keeps whatever value it had before.
                             If dr.GetName(i).ToUpper = p.ColumnName.ToUpper AndAlso Not dr.GetValue(i) Is System.DBNull.Value Then
-                                ' A value the property type rejects is ignored and not counted, so
-                                ' a load where every assignment fails returns False.
-                                Try
-                                    field.SetValue(Me, dr.GetValue(i), Nothing)
-                                    rows += 1
-                                Catch
-
-                                End Try
+                                ' A value the property type rejects is passed on to the caller.
+                                field.SetValue(Me, dr.GetValue(i), Nothing)
+                                rows += 1
                             End If
                         Next
                     Next
