@@ -26,6 +26,22 @@ Public Class TsfPersonKeyLast
     Public Property Id As Integer
 End Class
 
+' The name column mapped to a property whose type does not take its values.
+<EntityMap(TableName:="tsf_person")>
+Public Class TsfPersonNameAsNumber
+    Inherits AbstractEntity
+
+    <ColumnMap(ColumnName:="id", Type:=ColumnMap.ColumnType.PrimaryKey, DataType:=DbType.Int32, NumericPrecision:=9)>
+    Public Property Id As Integer
+
+    <ColumnMap(ColumnName:="name", DataType:=DbType.Int32)>
+    Public Property Name As Integer
+End Class
+
+Public Class TsfUnmapped
+    Inherits AbstractEntity
+End Class
+
 Public Class TsfRow
     Public Property Id As Integer
     Public Property Label As String
@@ -114,6 +130,12 @@ Public Class ToSleepFrameworkTests
             Assert.True(last.Update(), s.LastError)
             s.Commit()
             Assert.Equal("Gil", s.GetValue(P("SELECT name FROM tsf_person WHERE id = @id", "@id", 8)))
+            ' A column value that its property rejects is passed on, not left out of the loaded entity.
+            Dim wrong As TsfPersonNameAsNumber = s.CreateEntity(GetType(TsfPersonNameAsNumber))
+            wrong.Id = 8
+            Assert.Throws(Of ArgumentException)(Function() wrong.LoadByKey())
+            ' A class without EntityMap is told apart from other faults.
+            Assert.Equal("Classe não mapeada com EntityMap", Assert.Throws(Of Exception)(Function() New TsfUnmapped().Add()).Message)
         Finally
             s.Close()
         End Try
@@ -167,6 +189,10 @@ Public Class ToSleepFrameworkTests
             Dim it = s.CreateEntityIterator(pr)
             Dim dt = DataTableConverter.GetDataTable(GetType(TsfPerson), it)
             Assert.Equal("Ivo", dt.Rows(0)("name"))
+            pr.ObjectType = GetType(TsfPersonNameAsNumber)
+            Using wrong = s.CreateEntityIterator(pr)
+                Assert.Throws(Of ArgumentException)(Function() wrong.Next())
+            End Using
         Finally
             s.Close()
         End Try
