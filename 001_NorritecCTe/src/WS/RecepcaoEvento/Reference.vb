@@ -1,4 +1,4 @@
-' SOAP 1.2 client of SEFAZ's CteRecepcaoEvento web service (its generated Reference.vb part was missing).
+' SOAP 1.2 client of SEFAZ's CteRecepcaoEvento web service.
 Imports System.ComponentModel
 Imports System.Web.Services
 Imports System.Web.Services.Protocols
