@@ -383,12 +383,12 @@ Partial Public Class AGLCTeOsFrDadCom
 
                     ' These statuses block the save. The exception is shown by the Catch below,
                     ' and neither table is written.
-                    If (stsAtual = CteStatus.CTepossuiautorização Or
-                                stsAtual = CteStatus.ConhecimentoEventoBrasileiro Or
-                                stsAtual = CteStatus.AutorizadoEvetnoests Or
-                                stsAtual = CteStatus.Encerrada_ECT Or
-                                stsAtual = CteStatus.ImpressoDACTEA Or
-                                stsAtual = CteStatus.ImpressoDACTE) Then
+                    If (stsAtual = CteStatus.Autorizado Or
+                                stsAtual = CteStatus.Cancelamento Or
+                                stsAtual = CteStatus.Inutilizacao Or
+                                stsAtual = CteStatus.RegistradoVinculadoAlerta Or
+                                stsAtual = CteStatus.RegistradoVinculado Or
+                                stsAtual = CteStatus.RegistradoNaoVinculado) Then
                         Throw New Exception("Status não permite atualização do CT-e OS.")
                     End If
 

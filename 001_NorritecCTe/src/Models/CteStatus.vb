@@ -3,10 +3,10 @@
 ''' six codes (100, 101, 102, 134, 135, 136) that the other CT-e forms compare as numbers.
 ''' </summary>
 Public Enum CteStatus
-    CTepossuiautorização = 100
-    ConhecimentoEventoBrasileiro = 101
-    AutorizadoEvetnoests = 102
-    Encerrada_ECT = 134
-    ImpressoDACTEA = 135
-    ImpressoDACTE = 136
+    Autorizado = 100
+    Cancelamento = 101
+    Inutilizacao = 102
+    RegistradoVinculadoAlerta = 134
+    RegistradoVinculado = 135
+    RegistradoNaoVinculado = 136
 End Enum
