@@ -3,7 +3,7 @@ Imports B1.Forms.Adapters
 Imports Norritec.CTe.Controllers
 
 ''' <summary>
-''' The company database the job tests start from: made anew once per test run (stubs/db/setup.sh
+''' The company database the tests start from: made anew once per test run (stubs/db/setup.sh
 ''' --reset), then set up by the add-on's own version steps. VersionController.Update asks the client
 ''' to restart (and ends the process) between its batches of steps, so the fixture runs the same
 ''' steps as Update does, in order, within this one process.

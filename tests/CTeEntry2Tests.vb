@@ -2,7 +2,7 @@ Imports Norritec.CTe.Forms
 Imports Xunit
 
 ''' <summary>
-''' Job 25, the modal screens' child forms that CTeEntryTests does not reach: the waterway barges
+''' The modal screens' child forms that CTeEntryTests does not reach: the waterway barges
 ''' (AGLCTeBal) and the container's seals and NF-es (AGLCTeLacres, AGLCTeNFes), and the air modal's
 ''' dangerous goods (AGLCTePeriAereo). Each is opened from its parent's grid context menu, as the user
 ''' does, on an A/R invoice of CTeEntryTests whose identification is saved with that modal.
@@ -127,7 +127,7 @@ Public Class CTeEntry2Tests
         End Try
     End Sub
 
-    ' Job 22, a forecast "in the period": choosing it shows the end date (hidden for a single date);
+    ' A forecast "in the period": choosing it shows the end date (hidden for a single date);
     ' without the end date the save is refused; both dates are saved, and a change made through the
     ' combo alone is saved too. A passage is reopened from its list with a double-click and removed
     ' (confirmed).

@@ -3,7 +3,7 @@ Imports Norritec.CTe.Forms
 Imports Xunit
 
 ''' <summary>
-''' Jobs 19-28: the CT-e (model 57) of an A/R invoice entered through the identification form as the
+''' The CT-e (model 57) of an A/R invoice entered through the identification form as the
 ''' document's "Gerenciar CT-e" button opens it, then through the sub-screens its buttons open.
 ''' The test's own data: the issuer (the single-branch company in São Paulo), the CT-e settings of
 ''' branch 1, business partners with addresses, and A/R invoices with model 57 made through the DI
@@ -34,7 +34,7 @@ Public Class CTeEntryTests
             "('CTE-DEST', 'ENTR', 'S', 'Rua do Ouvidor', '50', 'Centro', '20040030', 'Rio de Janeiro', '9002', 'RJ', 'BR')")
         Sql("INSERT INTO ""CRD7"" (""CardCode"", ""Address"", ""AddrType"", ""TaxId0"", ""TaxId1"") VALUES ('CTE-TOMA', '', 'S', '22.333.444/0001-55', '123456789012'), ('CTE-DEST', '', 'S', '44.555.666/0001-81', 'ISENTO')")
 
-        ' The freight item's NCM and its IBPT rates for SP, as the IBPT import (job 7) leaves them.
+        ' The freight item's NCM and its IBPT rates for SP, as the IBPT import leaves them.
         Sql("DELETE FROM ""ONCM"" WHERE ""AbsEntry"" = 9201; INSERT INTO ""ONCM"" (""AbsEntry"", ""NcmCode"") VALUES (9201, '99887766')")
         Sql("DELETE FROM ""OITM"" WHERE ""ItemCode"" = 'FRETE'; INSERT INTO ""OITM"" (""ItemCode"", ""ItemName"", ""NCMCode"") VALUES ('FRETE', 'Frete', 9201)")
         Dim ibpt = UserTableController.GetUserTable("@LORLEZA_IBPT")
@@ -47,7 +47,7 @@ Public Class CTeEntryTests
             ibpt.UserFields.Fields.Item("U_AliqEst").Value = 5
             Assert.Equal(0, ibpt.Add())
         End If
-        ' The database credentials as job 9 stores them (the direct-access queries need them).
+        ' The database credentials as AGLBDConfig stores them (the direct-access queries need them).
         Sql("UPDATE ""@LORLEZA_CTE_VS"" SET ""U_UserBD"" = 'postgres', ""U_PassBD"" = @p0 WHERE ""Code"" = '1'",
             New Norritec.CTe.Helpers.PasswordHelper(Norritec.CTe.Helpers.PasswordHelper.enKeyType.PassBD).Crypt("#NULO#"))
         ' The branch's CT-e settings, written as the settings form (AGLCTeConf.UpdateConfig) writes
@@ -142,7 +142,7 @@ Public Class CTeEntryTests
         Return frm
     End Function
 
-    ' Job 19: defaults from the document and the settings; saving writes IDE and COMPL with the
+    ' Defaults from the document and the settings; saving writes IDE and COMPL with the
     ' access key; the sub-screens stay locked until then.
     <Fact>
     Public Sub Identification_DefaultsFromDocumentAndSettings_SaveWritesIdeAndComplWithKey()
@@ -199,7 +199,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 19: the taxes of every line, not only the last, make the "Outros impostos" component.
+    ' The taxes of every line, not only the last, make the "Outros impostos" component.
     <Fact>
     Public Sub Identification_OtherTaxesComponentSumsEveryLine()
         Dim doc = NewInvoice(524)
@@ -211,7 +211,7 @@ Public Class CTeEntryTests
         Assert.Equal(100D, CDec(Scalar("SELECT ""U_vComp"" FROM ""@LORLEZA_CTE_COMP"" WHERE ""U_DocEntry"" = @p0 AND ""U_xNome"" = 'Outros impostos'", doc.DocEntry)))
     End Sub
 
-    ' Job 19: once SEFAZ has authorised the CT-e (last status 100), saving is refused and nothing changes.
+    ' Once SEFAZ has authorised the CT-e (last status 100), saving is refused and nothing changes.
     <Fact>
     Public Sub Identification_SaveRefusedAfterAuthorisation()
         Dim doc = NewInvoice(502)
@@ -239,7 +239,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 21: the parties. The sender comes from the document, the consignee from its business
+    ' The parties. The sender comes from the document, the consignee from its business
     ' partner picked in the Choose From List; saving writes REM, DEST and the end of the route in IDE,
     ' and the screen shows them again when reopened. A consignee without CNPJ/CPF is refused.
     <Fact>
@@ -281,7 +281,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 23: components and taxes. ICMS comes from the document's taxes (CST 00, one ICMS row); a
+    ' Components and taxes. ICMS comes from the document's taxes (CST 00, one ICMS row); a
     ' component added through the grid's context menu (AGLCTeComp) raises the total; a component
     ' without a name is refused; a double click on its row reopens it. Saving writes ICMS, COMP and
     ' IDE and the screen shows them again.
@@ -330,7 +330,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 25, road modal (the settings' default modal 01): the RNTRC comes from the issuer; an empty
+    ' Road modal (the settings' default modal 01): the RNTRC comes from the issuer; an empty
     ' RNTRC is refused; the saved RODO row is shown again when reopened.
     <Fact>
     Public Sub RoadModal_RntrcFromIssuer()
@@ -374,7 +374,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 27: who may download the XML. A line added through the grid's context menu (AGLCTeAut)
+    ' Who may download the XML. A line added through the grid's context menu (AGLCTeAut)
     ' with both CNPJ and CPF is refused; with the CNPJ alone it is saved and listed again.
     <Fact>
     Public Sub XmlAuthorisations_AddedThroughTheGrid()
@@ -422,7 +422,7 @@ Public Class CTeEntryTests
         Return line
     End Function
 
-    ' Job 26: observations. The general observation is saved in COMPL; taxpayer and fiscal
+    ' Observations. The general observation is saved in COMPL; taxpayer and fiscal
     ' observations added through the grids are saved in OBSCONT/OBSFISCO; one without the field
     ' name is refused; all are shown again when the screen is reopened.
     <Fact>
@@ -458,7 +458,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 24: transported documents and cargo. The cargo's predominant product is required for a
+    ' Transported documents and cargo. The cargo's predominant product is required for a
     ' normal CT-e; a cargo quantity (AGLCTeInfq, added through the grid's context menu) without its
     ' measure type is refused; both are saved (IDE, INFQ) and shown again when reopened.
     <Fact>
@@ -502,7 +502,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 20: route and complementary data. Without the end municipality the save is refused;
+    ' Route and complementary data. Without the end municipality the save is refused;
     ' with it, IDE and COMPL rows are saved and shown again when reopened.
     <Fact>
     Public Sub RouteAndComplementaryData()
@@ -534,7 +534,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 22: delivery forecast and passages. "On the date" without a date is refused, new or stored; the forecast
+    ' Delivery forecast and passages. "On the date" without a date is refused, new or stored; the forecast
     ' (PREVENT), the pick-up flag (IDE) and a passage (PASS, through AGLCTePass) are saved and shown again.
     <Fact>
     Public Sub DeliveryForecastAndPassages()
@@ -569,7 +569,7 @@ Public Class CTeEntryTests
             ent = App().Forms.ActiveForm
             Assert.Equal("20260315", Ds(ent, "@LORLEZA_CTE_PREVENT", "U_d1"))
             Assert.Equal("GRU", CStr(ent.DataSources.DataTables.Item("_DtPass").GetValue("U_xPass", 0)).Trim())
-            ' Stored "without a date", the forecast's date reads back empty, so "On the date" is refused again (issue 29).
+            ' Stored "without a date", the forecast's date reads back empty, so "On the date" is refused again.
             DirectCast(ent.Items.Item("txt61").Specific, SAPbouiCOM.EditText).Value = ""
             Dim period As SAPbouiCOM.ComboBox = ent.Items.Item("txt60").Specific
             period.Select("0", SAPbouiCOM.BoSearchKey.psk_ByValue)
@@ -586,7 +586,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 28: contingency data opens only for emission type 5 (FS-DA); its date, time and reason are
+    ' Contingency data opens only for emission type 5 (FS-DA); its date, time and reason are
     ' saved in IDE and shown again.
     <Fact>
     Public Sub ContingencyData_OnlyForFsda()
@@ -624,7 +624,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 25, railway modal: with modal 04 saved in the identification, the modal button opens the
+    ' Railway modal: with modal 04 saved in the identification, the modal button opens the
     ' railway screen; a missing rail flow is refused; FERROV is saved, and a railway involved
     ' (AGLCTeFEnv, added through the grid's context menu, filled from the business partner) is
     ' saved in FERROENV and listed again.
@@ -678,7 +678,7 @@ Public Class CTeEntryTests
         Return App().Forms.ActiveForm
     End Function
 
-    ' Job 25, pipeline and multimodal: each screen refuses its missing required field (start date,
+    ' Pipeline and multimodal: each screen refuses its missing required field (start date,
     ' COTM number) and saves its row (DUTO, MULTIMODAL) once filled.
     <Fact>
     Public Sub PipelineAndMultimodal()
@@ -713,7 +713,7 @@ Public Class CTeEntryTests
         subMain.GetProperty("_SBOApplication", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, app)
     End Sub
 
-    ' Job 24, NF-e of the cargo (AGLCTeNFe, added through the grid's context menu): the NF-e XML the
+    ' NF-e of the cargo (AGLCTeNFe, added through the grid's context menu): the NF-e XML the
     ' user uploads (browser client) is refused when its key differs from the key typed, and taken
     ' with its key when none is typed; the INFNFE row keeps the XML and is listed again. A double
     ' click reopens it; a transport unit and a cargo unit of it each take the XML's two seals.
@@ -771,7 +771,7 @@ Public Class CTeEntryTests
                 Assert.Equal("LAC-02", CStr(seals.GetValue("U_nLacre", 1)).Trim())
                 unit.Close()
             Next
-            ' The NF-e's own cargo unit (issue 28) is listed in its grid and reopens on double click.
+            ' The NF-e's own cargo unit is listed in its grid and reopens on double click.
             ReopensCargoUnit(nfe, "UNID-UC")
             nfe.Close()
             fin.Close()
@@ -782,7 +782,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 25, waterway modal: a ship without IRIN is refused; AQUAV is saved; a container (AGLCTeDetCont)
+    ' Waterway modal: a ship without IRIN is refused; AQUAV is saved; a container (AGLCTeDetCont)
     ' and one of its NFs (AGLCTeNFs), each added through its grid's context menu, are saved with the
     ' container's key and listed again.
     <Fact>
@@ -828,7 +828,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 25, air modal: without the forecast delivery date the save is refused; AEREO is saved; a
+    ' Air modal: without the forecast delivery date the save is refused; AEREO is saved; a
     ' handling code (AGLCTeInfM, added through the grid's context menu) is saved in INFMANU.
     <Fact>
     Public Sub AirModal_WithHandlingInformation()
@@ -877,7 +877,7 @@ Public Class CTeEntryTests
         Next
     End Sub
 
-    ' Job 24, paper NF (model 01/04, AGLCTeNF) with a transport unit and its seal, new vehicles
+    ' Paper NF (model 01/04, AGLCTeNF) with a transport unit and its seal, new vehicles
     ' (AGLCTeVec) and other documents (AGLCTeOut), each added through its grid's context menu: each
     ' refuses a missing required field; filled in, they are saved and listed again.
     <Fact>
@@ -963,7 +963,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 23, ICMS for the destination state: the document's "ICMS UF Dest" tax (with the values the
+    ' ICMS for the destination state: the document's "ICMS UF Dest" tax (with the values the
     ' tax add-on keeps in INV4's user fields) fills ICMS_UFDEST and writes the DIFAL text to OBSCONT;
     ' saving stores the ICMS_UFDEST row.
     <Fact>
@@ -1029,8 +1029,8 @@ Public Class CTeEntryTests
         nfe.Close()
     End Sub
 
-    ' Job 24, "Importar Qtdes": the quantities come from the attached NF-e XMLs. A packaging unit
-    ' without a mapping stops the import and gets an empty UN_DE_PARA row to fill (job 13); once it
+    ' "Importar Qtdes": the quantities come from the attached NF-e XMLs. A packaging unit
+    ' without a mapping stops the import and gets an empty UN_DE_PARA row to fill; once it
     ' is mapped, INFQ gets the mapped unit with its summed quantity and the declared weight, and the
     ' cargo value and predominant product come from the products.
     <Fact>
@@ -1080,7 +1080,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 24, previous transport documents: an issuer (AGLCTeDAnt) without CNPJ/CPF is refused;
+    ' Previous transport documents: an issuer (AGLCTeDAnt) without CNPJ/CPF is refused;
     ' picked from the business partners it is saved in EMIDOCANT, and one of its electronic
     ' documents (AGLCTeDAEle) in IDDOCANTELE with the issuer's key; both are listed again.
     <Fact>
@@ -1118,7 +1118,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 21, another party pays ("4 - Outros"): without its CNPJ/CPF the save is refused; picked
+    ' Another party pays ("4 - Outros"): without its CNPJ/CPF the save is refused; picked
     ' from the business partners, it is saved in TOMA4 with its address in ENDERTOMA.
     <Fact>
     Public Sub Parties_OtherPayerWithAddress()
@@ -1147,7 +1147,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 24, substitute CT-e (type 3 in the identification): the screen's substitution data needs
+    ' Substitute CT-e (type 3 in the identification): the screen's substitution data needs
     ' the key of the CT-e it replaces; with it, INFCTESUB is saved.
     <Fact>
     Public Sub SubstituteCTe_NeedsTheReplacedKey()
@@ -1172,7 +1172,7 @@ Public Class CTeEntryTests
         End Try
     End Sub
 
-    ' Job 24, "Importar Doc": the customer's A/R invoices with a paper NF model (01) are listed in
+    ' "Importar Doc": the customer's A/R invoices with a paper NF model (01) are listed in
     ' AGLCTeDocSAP by type and partner; the selected one becomes an INFNF row of the CT-e that points
     ' back at it. Of two NFs listed, "Remover" removes the selected one.
     <Fact>

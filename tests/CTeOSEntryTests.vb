@@ -2,7 +2,7 @@ Imports B1.Forms.Adapters
 Imports Xunit
 
 ''' <summary>
-''' Jobs 17, 18, 29 and 42: the "Gerenciar CT-e" button of the marketing documents, the third-party CT-e key,
+''' The "Gerenciar CT-e" button of the marketing documents, the third-party CT-e key,
 ''' the CT-e OS screens and the all-in-one CT-e editor, driven through the UI API as a user works in the client,
 ''' on the company database set up by the add-on's version steps.
 ''' </summary>

@@ -5,7 +5,7 @@ Imports Norritec.CTe.Helpers
 Imports Xunit
 
 ''' <summary>
-''' Jobs 7 and 9-16 (settings and master data), each from its menu through the add-on's own forms,
+''' Settings and master data, each from its menu through the add-on's own forms,
 ''' controllers and queries, on the company database set up by the add-on's version steps.
 ''' </summary>
 Public Class ConfigJobTests
@@ -19,7 +19,7 @@ Public Class ConfigJobTests
     ''' (its menu handler is connected) and the add-on's menus are loaded. Release undoes the connection.</summary>
     Private Shared Function Client() As SAPbouiCOM.Application
         Dim company = AddOnDatabase.Prepare()
-        ' The database credentials as job 9 stores them, which the direct-access jobs need.
+        ' The database credentials as AGLBDConfig stores them, which the direct-access queries need.
         SAPbobsCOM.CompanyDatabase.Execute("UPDATE ""@LORLEZA_CTE_VS"" SET ""U_UserBD"" = 'postgres', ""U_PassBD"" = @p0 WHERE ""Code"" = '1'",
                                            New PasswordHelper(PasswordHelper.enKeyType.PassBD).Crypt("#NULO#"))
         Dim app = ApplicationAdapter.GetApplication()
@@ -65,7 +65,7 @@ Public Class ConfigJobTests
         End Try
     End Function
 
-    ' Job 9: user and password typed and saved go to row 1 of @LORLEZA_CTE_VS, the password encrypted
+    ' User and password typed and saved go to row 1 of @LORLEZA_CTE_VS, the password encrypted
     ' with the PassBD key; DirectAccessController then opens its HANA session with them, and a user
     ' the database does not know is refused. An empty password is stored as "#NULO#".
     <Fact>
@@ -108,7 +108,7 @@ Public Class ConfigJobTests
         End Try
     End Sub
 
-    ' Job 11: the proxy typed and saved is one row (Code 00000001) that ProxyController reads back with
+    ' The proxy typed and saved is one row (Code 00000001) that ProxyController reads back with
     ' the password as typed (encrypted once); Remover deletes the row after the confirmation.
     <Fact>
     Public Sub Proxy_IsSavedReadBackAndRemoved()
@@ -145,7 +145,7 @@ Public Class ConfigJobTests
         End Try
     End Sub
 
-    ' Job 13: the menus open the client's own window of the user table, found by its caption under
+    ' The menus open the client's own window of the user table, found by its caption under
     ' Tools > User-Defined Windows.
     <Fact>
     Public Sub VehicleAndPortMenus_OpenTheUserTableWindows()
@@ -166,7 +166,7 @@ Public Class ConfigJobTests
         End Try
     End Sub
 
-    ' Job 16: in the browser client the address from the resources goes to the browser as a .url
+    ' In the browser client the address from the resources goes to the browser as a .url
     ' shortcut file named by the menu.
     <Fact>
     Public Sub ManualAndNews_GoToTheBrowserAsShortcutFiles()
@@ -185,7 +185,7 @@ Public Class ConfigJobTests
         End Try
     End Sub
 
-    ' Job 14: a CSV in the IBPT layout, uploaded in the browser client after the confirmation, replaces
+    ' A CSV in the IBPT layout, uploaded in the browser client after the confirmation, replaces
     ' that state's rows of @LORLEZA_IBPT (other states keep theirs); the rates then give the
     ' approximate taxes of an item by its NCM. The table's window opens at the end.
     <Fact>
@@ -233,7 +233,7 @@ Public Class ConfigJobTests
         End Try
     End Sub
 
-    ' Job 14 on the desktop client: the file dialog opens (without an owner, as user32 cannot be had
+    ' The IBPT import on the desktop client: the file dialog opens (without an owner, as user32 cannot be had
     ' here), the user types the CSV's path into its focused field and accepts, and the file is imported.
     <Fact>
     Public Sub IbptImport_OnTheDesktop_TakesTheFilePickedInTheDialog()
@@ -289,7 +289,7 @@ Public Class ConfigJobTests
         Return path
     End Function
 
-    ' Job 15: only a superuser opens the table browser; typing filters the add-on's tables by name and
+    ' Only a superuser opens the table browser; typing filters the add-on's tables by name and
     ' a double-click opens the table's window. Anyone else gets the handler's message.
     <Fact>
     Public Sub TableBrowser_SuperuserFiltersAndOpensOthersAreRefused()
@@ -316,7 +316,7 @@ Public Class ConfigJobTests
         End Try
     End Sub
 
-    ' Job 7: the branch's settings typed into the form and saved are one row of @LORLEZA_CTE_CONFIG
+    ' The branch's settings typed into the form and saved are one row of @LORLEZA_CTE_CONFIG
     ' (Code = the branch) that ConfigCTeController reads back, the e-mail password encrypted, a flag
     ' left alone at its field's default; production with a key that is not valid is refused; the
     ' logo chosen is copied under the company's bitmap folder; "test e-mail" sends with the saved
@@ -421,7 +421,7 @@ Public Class ConfigJobTests
         Return IO.Path.Combine(dir, "c.pfx")
     End Function
 
-    ' Job 10: a certificate file with its password and alias is registered from the list's context
+    ' A certificate file with its password and alias is registered from the list's context
     ' menu, the current (super)user authorised; CDController then hands that certificate to this user
     ' only. Saving needs a superuser. A double-click on the list opens it again, and it is deleted
     ' with its authorisations. The field help opens from the "?" buttons.
@@ -518,7 +518,7 @@ Public Class ConfigJobTests
         End Try
     End Sub
 
-    ' Job 12: the chooser lists the Crystal runtimes installed where the code looks (the Windows
+    ' The chooser lists the Crystal runtimes installed where the code looks (the Windows
     ' folder's assembly cache, here the stand-in's runtime placed there as its set-up does) and opens
     ' with it selected, as it exports the shipped RptTeste.rpt; the one chosen replaces the configured
     ' version in the add-on's .exe.config (setting and binding redirects), and the add-on is asked to

@@ -30,7 +30,7 @@ Public Class DiApiTests
         Return _company.GetBusinessObject(SAPbobsCOM.BoObjectTypes.BoRecordset)
     End Function
 
-    ' Job 47: RecordSetConverter turns the rows of a DI Recordset into entities.
+    ' RecordSetConverter turns the rows of a DI Recordset into entities.
     <Fact>
     Public Sub RecordSetConverter_MapsRecordsetRowsToEntities()
         RecordSetConverter.RecorsetFactoryHandler = AddressOf NewRecordset
@@ -77,7 +77,7 @@ Public Class DiApiTests
         Assert.True(rs.EoF)
     End Sub
 
-    ' Job 2: a version step adds a field only when it is missing, so a step run again never fails.
+    ' A version step adds a field only when it is missing, so a step run again never fails.
     ' The definition is the add-on's own (Create_Fields_OCRY).
     <Fact>
     Public Sub UserFieldsMDHelper_AddsAFieldOnlyWhenMissing()

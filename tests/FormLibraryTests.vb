@@ -3,7 +3,7 @@ Imports Norritec.CTe.Forms
 Imports Xunit
 
 ''' <summary>
-''' Job 27 through the form library: AGLCTeAut opened for a document as AGLCTeFrAutori opens it, a
+''' Who may download the XML, through the form library: AGLCTeAut opened for a document as AGLCTeFrAutori opens it, a
 ''' CNPJ typed into its field and OK clicked, all through the UI API as a user does.
 ''' </summary>
 Public Class FormLibraryTests

@@ -7,8 +7,8 @@ Imports Norritec.CTe.Extensions
 Imports Xunit
 
 ''' <summary>
-''' The add-on's own helpers that the CT-e jobs call: the access key (jobs 19, 30, 35), the hash of
-''' the delivery-failure event (job 37), the gzip of the 4.00 synchronous send, and the menu XML.
+''' The add-on's own helpers: the access key, the hash of
+''' the delivery-failure event, the gzip of the 4.00 synchronous send, and the menu XML.
 ''' </summary>
 Public Class OwnCodeTests
 
@@ -65,7 +65,7 @@ Public Class OwnCodeTests
 
     ' The menu XML as SubMain.LoadMenusFromXML reads it, with every id its MenuEvent handler knows
     ' under the root LORLEZA_MN_CTE in the Modules menu (43520). Loading it into the UI stand-in
-    ' through LoadBatchActions is tested with the start job.
+    ' through LoadBatchActions is tested with the add-on's start.
     <Fact>
     Public Sub MenuXml_HasEveryMenuTheHandlerKnows()
         Dim asm = GetType(AccessKeyController).Assembly

@@ -5,7 +5,7 @@ Imports UglyToad.PdfPig
 Imports Xunit
 
 ''' <summary>
-''' Jobs 8, 34, 38 (report templates, DACTe and CC-e print), 40 (control panel) and 41 (XML restore).
+''' Report templates, DACTe and CC-e print, the control panel and the XML restore.
 ''' The test's own data: the single-branch issuer (OADM, ADM1), the CT-e settings of branch 1 with the
 ''' DACTe folder, a partner, and A/R invoices with model 57 with the CT-e rows the entry forms save.
 ''' </summary>
@@ -152,7 +152,7 @@ Public Class PanelAndPrintTests
         End Using
     End Function
 
-    ' Job 34: the DACTe of an authorised CT-e saved in the add-on's tables.
+    ' The DACTe of an authorised CT-e saved in the add-on's tables.
     <Fact>
     Public Sub DACTe_PrintsKeyIssuerAndValue_AndMarksPrinted()
         Dim entry = NewCTe(701)
@@ -170,7 +170,7 @@ Public Class PanelAndPrintTests
         Assert.Equal("Y", CStr(Scalar("SELECT ""U_CteImp"" FROM ""@LORLEZA_CTE_IDE"" WHERE ""U_DocEntry"" = @p0", entry)))
     End Sub
 
-    ' Job 34 (FS-DA contingency): the DACTe carries the contingency key made from the sender's UF and
+    ' FS-DA contingency: the DACTe carries the contingency key made from the sender's UF and
     ' CNPJ, the value, the ICMS service type and the day, with its modulo-11 check digit.
     <Fact>
     Public Sub DACTe_InFsdaContingency_PrintsTheSecurityKey()
@@ -183,7 +183,7 @@ Public Class PanelAndPrintTests
         End Using
     End Sub
 
-    ' Jobs 8 and 34: a template exported and customised in the folder of the settings is the one printed.
+    ' A template exported and customised in the folder of the settings is the one printed.
     <Fact>
     Public Sub DACTe_UsesTheCustomisedTemplateOfTheSettings()
         Dim app = Client()
@@ -208,7 +208,7 @@ Public Class PanelAndPrintTests
         End Try
     End Sub
 
-    ' Job 34 (CT-e OS, model 67): the DACTe OS prints the route, the vehicle's CPF in place of a missing
+    ' CT-e OS (model 67): the DACTe OS prints the route, the vehicle's CPF in place of a missing
     ' CNPJ and, when the settings ask for it, the federal taxes above zero in the observation.
     <Fact>
     Public Sub DACTeOS_PrintsRouteVehicleAndFederalTaxes()
@@ -235,7 +235,7 @@ Public Class PanelAndPrintTests
         End Try
     End Sub
 
-    ' Job 38: the CC-e of an authorised CT-e, with its corrections, printed from the saved event rows.
+    ' The CC-e of an authorised CT-e, with its corrections, printed from the saved event rows.
     <Fact>
     Public Sub CCe_PrintsKeyIssuerAndCorrections()
         Dim entry = NewCTe(702)
@@ -258,7 +258,7 @@ Public Class PanelAndPrintTests
         End Using
     End Sub
 
-    ' Job 8: the settings form's export buttons write the report templates and the DataSets' schemas to
+    ' The settings form's export buttons write the report templates and the DataSets' schemas to
     ' the folder chosen (in the browser client the folder is a new temporary one, shown in the field).
     <Fact>
     Public Sub ExportTemplates_WritesRptAndXsdToTheChosenFolder()
@@ -285,7 +285,7 @@ Public Class PanelAndPrintTests
         End Try
     End Sub
 
-    ' Job 40: the panel's nine counts follow the CT-es in the database; from the list of authorised CT-es
+    ' The panel's nine counts follow the CT-es in the database; from the list of authorised CT-es
     ' without a printed DACTe, exporting the PDFs prints each row, collects a failing row's error in the
     ' log and goes on; "open document" opens the A/R invoice in SAP's own form in find mode; the
     ' e-mail of unsent events hands each row's event to the sender.
@@ -377,7 +377,7 @@ Public Class PanelAndPrintTests
         End Try
     End Sub
 
-    ' Job 41: for branch 1 and a date range, the XML restore refuses an empty range with its message,
+    ' For branch 1 and a date range, the XML restore refuses an empty range with its message,
     ' "juntar XML" rebuilds the missing cteProc record, then writes <key>-CTe.xml and <key>-CancCTe.xml
     ' into year/month/day folders (a CC-e is no cancellation file), logs a row that cannot be restored
     ' and goes on, and overwrites a file only when asked, with and without the folders. Once it is

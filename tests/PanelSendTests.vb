@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' Job 40 (batch send): from the control panel's list of CT-es waiting to be sent, the selected CT-e,
+''' Batch send: from the control panel's list of CT-es waiting to be sent, the selected CT-e,
 ''' entered through the identification form, goes through the add-on's sender to the SEFAZ stand-in.
 ''' </summary>
 Public Class PanelSendTests

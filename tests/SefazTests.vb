@@ -7,7 +7,7 @@ Imports Norritec.CTe.Helpers
 Imports Xunit
 
 ''' <summary>
-''' The SEFAZ side of the CT-e jobs, through the add-on's own web-service clients, Schemas/WS.xml,
+''' The SEFAZ side of the CT-e documents, through the add-on's own web-service clients, Schemas/WS.xml,
 ''' signer (ClientCDController) and readers (XmlHelper with the Layouts), against the SEFAZ stand-in
 ''' (stubs/SefazServer) started in process on the port WS.xml names.
 ''' </summary>

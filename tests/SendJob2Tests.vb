@@ -2,7 +2,7 @@ Imports Norritec.CTe.Forms
 Imports Xunit
 
 ''' <summary>
-''' Jobs 30, 33 and 39 beside SendJobTests (whose company, certificate, settings, SEFAZ stand-in and
+''' Beside SendJobTests (whose company, certificate, settings, SEFAZ stand-in and
 ''' CT-e / CT-e OS entry these tests use): the road modal of an interstate CT-e OS and the OS form's
 ''' status rule; the CT-e OS e-mail with its DACTe OS attached; the NF-e keys of a delivery failure.
 ''' </summary>
@@ -50,7 +50,7 @@ Public Class SendJob2Tests
         Return frm
     End Function
 
-    ' Job 30, CT-e OS 4.00: an interstate CT-e OS (SP to MG) goes with the road modal's TAF (the
+    ' CT-e OS 4.00: an interstate CT-e OS (SP to MG) goes with the road modal's TAF (the
     ' state registration is for a service within one state) and is authorised; the OS form's
     ' status rule then refuses a second send.
     <Fact>
@@ -94,7 +94,7 @@ Public Class SendJob2Tests
         Return CStr(GetType(SmtpServer.Program).GetField("_folder", flags).GetValue(Nothing))
     End Function
 
-    ' Job 33, CT-e OS with "send the PDF": "Enviar PN" on the authorisation mails the taker's marked
+    ' CT-e OS with "send the PDF": "Enviar PN" on the authorisation mails the taker's marked
     ' contact the XML and the DACTe OS the add-on prints for it, and marks the event as sent.
     <Fact>
     Public Sub EmailOS_WithPdfConfigured_AttachesTheDacte()
@@ -123,7 +123,7 @@ Public Class SendJob2Tests
         End Try
     End Sub
 
-    ' Jobs 38 and 33 on a CC-e just sent (job 37): "Visualizar" prints it at once, and "Enviar PN"
+    ' A CC-e just sent: "Visualizar" prints it at once, and "Enviar PN"
     ' mails the taker's marked contact the CC-e's own event, not another document's.
     <Fact>
     Public Sub CorrectionLetter_PrintedAndMailedRightAfterSend()
@@ -170,7 +170,7 @@ Public Class SendJob2Tests
         End Try
     End Sub
 
-    ' Job 39 with NF-e keys: the delivery-failure screen takes the NF-e keys of the CT-e's
+    ' Delivery failure with NF-e keys: the screen takes the NF-e keys of the CT-e's
     ' documents when it opens; the user corrects one through its grid (double-click, AGLCTeInsucNFe),
     ' and event 110190 goes with the corrected key in infEntrega, stored with 135. (The screen
     ' has no "Adicionar linha" menu of its own, so keys are only copied and edited.)

@@ -4,7 +4,7 @@ Imports Norritec.CTe.Forms
 Imports Xunit
 
 ''' <summary>
-''' Jobs 30-33, 35-37, 39: a CT-e entered through the identification form of an A/R invoice made
+''' A CT-e entered through the identification form of an A/R invoice made
 ''' through the DI stand-in, sent with the form's buttons through the add-on's senders to the SEFAZ
 ''' stand-in (in process on the port of Schemas/WS.xml), then its events: cancellation, voiding,
 ''' correction letter, delivery failure, duplicity review, XML and e-mail.
@@ -224,7 +224,7 @@ Public Class SendJobTests
         Return SAPbobsCOM.CompanyDatabase.Query("SELECT * FROM ""@LORLEZA_CTE_RETEVECTE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = @p1 ORDER BY ""Code""", docEntry, objType).Rows.Cast(Of DataRow).ToArray()
     End Function
 
-    ' Job 30: the send button builds, signs and validates the CT-e 4.00 and sends it through
+    ' The send button builds, signs and validates the CT-e 4.00 and sends it through
     ' CTeRecepcaoSincV4; 100 with its protocol, the sent XML and the cteProc are stored; a second
     ' press is refused by the status rule.
     <Fact>
@@ -257,7 +257,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 30: a CT-e whose number no longer matches its access key is rejected by SEFAZ (502);
+    ' A CT-e whose number no longer matches its access key is rejected by SEFAZ (502);
     ' the rejection is stored with the sent XML and no protocol.
     <Fact>
     Public Sub Send_RuleBroken_StoredAsRejected()
@@ -276,7 +276,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 35: the cancellation form of a credit memo on an authorised CT-e takes the key and the
+    ' The cancellation form of a credit memo on an authorised CT-e takes the key and the
     ' protocol of the authorisation; without a justification it refuses; with one, event 110111
     ' goes to SEFAZ and 135 with the procEventoCTe is stored for both documents.
     <Fact>
@@ -314,7 +314,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 36: a credit memo on an invoice whose CT-e was entered but never authorised opens as
+    ' A credit memo on an invoice whose CT-e was entered but never authorised opens as
     ' a voiding (inutilização); the code records status 102 on both documents and sends nothing
     ' to SEFAZ.
     <Fact>
@@ -342,7 +342,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 31: the answer to the first send was lost (the row is gone), so sending again meets
+    ' The answer to the first send was lost (the row is gone), so sending again meets
     ' SEFAZ's duplicity (204); the duplicity review consults the key, finds the authorisation and
     ' stores it with the cteProc, after which sending is refused.
     <Fact>
@@ -370,7 +370,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 37: the correction letter of an authorised CT-e, added from the observations screen's
+    ' The correction letter of an authorised CT-e, added from the observations screen's
     ' CC-e grid; a correction is picked from the authorised XML (group "ide", field natOp) and
     ' given a new value, and one of the second infQ item; sending gives event 110110 with
     ' sequence 1 and that item as 02, stored with 135.
@@ -437,7 +437,7 @@ Public Class SendJobTests
         Return If(f.UniqueID = obs.UniqueID, Nothing, f)
     End Function
 
-    ' Job 39: a delivery failure of an authorised CT-e (attempt date, time, number, reason and
+    ' A delivery failure of an authorised CT-e (attempt date, time, number, reason and
     ' place) goes as event 110190 and is stored with 135 and its protocol; opened again, the screen
     ' offers its cancellation, which goes as event 110191, also 135.
     <Fact>
@@ -476,7 +476,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 39: refused for a CT-e that is not authorised.
+    ' A delivery failure is refused for a CT-e that is not authorised.
     <Fact>
     Public Sub DeliveryFailure_RefusedWhenNotAuthorised()
         Dim frm = EnteredCTe(8609)
@@ -493,7 +493,7 @@ Public Class SendJobTests
         DirectCast(frm.SBOForm.Items.Item("_GridEvent").Specific, SAPbouiCOM.Grid).Columns.Item(0).Click(0)
     End Sub
 
-    ' Job 32: "Visualizar XML" on the authorisation (Retorno) writes the cteProc under the
+    ' "Visualizar XML" on the authorisation (Retorno) writes the cteProc under the
     ' configured folder's LORLEZA-XML with the name the code gives a CteRecepcao event (the
     ' model-57 form calls the 4.00 routine for both versions) and hands it to the (browser) client.
     <Fact>
@@ -527,7 +527,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 33: "Enviar PN" mails the authorised XML to the contacts of the document's partners
+    ' "Enviar PN" mails the authorised XML to the contacts of the document's partners
     ' marked to receive CT-e (the taker's and the consignee's; not the unmarked one), with the
     ' configured sender in copy, and marks the event as sent.
     <Fact>
@@ -602,7 +602,7 @@ Public Class SendJobTests
         Return frm
     End Function
 
-    ' Job 31, CT-e OS: after a duplicity (204) the OS duplicity review consults the key and stores
+    ' CT-e OS: after a duplicity (204) the OS duplicity review consults the key and stores
     ' the authorisation.
     <Fact>
     Public Sub DuplicityReviewOS_FindsAndStoresTheAuthorisation()
@@ -630,7 +630,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 37, CT-e OS: the OS screens' CC-e (btnCCe, then the grid's "Adicionar linha"): a
+    ' CT-e OS: the OS screens' CC-e (btnCCe, then the grid's "Adicionar linha"): a
     ' correction picked from the authorised CT-e OS goes as event 110110, stored with 135.
     <Fact>
     Public Sub CorrectionLetterOS_FromAuthorisedXml_Stored135()
@@ -676,7 +676,7 @@ Public Class SendJobTests
         Assert.Equal(0, config.Update())
     End Sub
 
-    ' Job 30, version 3.00: the batch goes through CteRecepcao (103 with the receipt), then the
+    ' Version 3.00: the batch goes through CteRecepcao (103 with the receipt), then the
     ' receipt is consulted through CteRetRecepcao, which stores 100 with the cteProc; its XML and
     ' its cancellation (envCancCTe300) follow.
     <Fact>
@@ -694,11 +694,11 @@ Public Class SendJobTests
             Assert.Equal("CteRetRecepcao", CStr(ev(1)("U_tpEvento")))
             Assert.Equal(100, CInt(ev(1)("U_cStat")))
             Assert.Contains("<cteProc", CStr(ev(1)("U_XmlRet")))
-            ' Job 32 with version 3.00: the form's XML button (the 4.00 routine) names the authorised XML after the key.
+            ' With version 3.00, the form's XML button (the 4.00 routine) names the authorised XML after the key.
             ViewXml(frm, 1)
             Dim key = CStr(Scalar("SELECT ""U_chCte"" FROM ""@LORLEZA_CTE_IDE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13'", DocEntryOf(frm)))
             Assert.Equal(CStr(ev(1)("U_XmlRet")), IO.File.ReadAllText(IO.Path.Combine(_dir, "LORLEZA-XML", "CTe" & key & ".xml")))
-            ' Job 35 with version 3.00: the cancellation goes through envCancCTe300 (CteRecepcaoEvento).
+            ' With version 3.00, the cancellation goes through envCancCTe300 (CteRecepcaoEvento).
             Dim cancel As New LORLEZACanCTe
             cancel.Show(CreditMemo(DocEntryOf(frm)), "57")
             DirectCast(cancel.SBOForm.Items.Item("txt3").Specific, SAPbouiCOM.EditText).Value = "Cliente desistiu do frete contratado"
@@ -714,7 +714,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 37: a CC-e on a CT-e that is not authorised is refused and nothing is stored.
+    ' A CC-e on a CT-e that is not authorised is refused and nothing is stored.
     <Fact>
     Public Sub CorrectionLetter_RefusedWhenNotAuthorised()
         Dim frm = EnteredCTe(8607)
@@ -730,7 +730,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 30 (issue 25): a CT-e whose parties screen saved an empty sender and that has no ICMS in
+    ' A CT-e whose parties screen saved an empty sender and that has no ICMS in
     ' imp is refused by the schema validation with its message; nothing goes to SEFAZ.
     <Fact>
     Public Sub Send_EmptySender_RefusedBySchemaBeforeSending()
@@ -747,7 +747,7 @@ Public Class SendJobTests
         End Try
     End Sub
 
-    ' Job 30 (issue 30): a CT-e whose services/taxes screen was never filled has no ICMS in imp; it
+    ' A CT-e whose services/taxes screen was never filled has no ICMS in imp; it
     ' is refused by the schema validation with its message, in 4.00 and 3.00; nothing goes to SEFAZ.
     <Fact>
     Public Sub Send_NoTaxes_RefusedBySchemaBeforeSending()

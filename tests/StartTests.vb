@@ -6,7 +6,7 @@ Imports Npgsql
 Imports Xunit
 
 ''' <summary>
-''' Jobs 1-6 and issue 10: the add-on started as the client starts it (a process of its own, over
+''' The add-on started as the client starts it (a process of its own, over
 ''' the restarts its version steps ask for) up to the registration form; then, in this process, the
 ''' registration form against the licence stand-in, the licence warnings and the form cache.
 ''' </summary>
@@ -107,7 +107,7 @@ Public Class StartTests
         Return 1
     End Function
 
-    ' Jobs 1, 2 and 6: on an empty company database the add-on, started again each time it has the client closed, makes
+    ' On an empty company database the add-on, started again each time it has the client closed, makes
     ' the version table (1st start), runs steps 0-79 (2nd) and 80-107 (3rd), each start ending (code 0) with the client's
     ' AppEvent shutdown that menu 526 brings; the 4th start skips the steps and stays up with the registration form. The
     ' result is what the steps make when each runs once in order (the database of AddOnDatabase.Prepare), and the
@@ -175,7 +175,7 @@ Public Class StartTests
         Return SAPbobsCOM.CompanyDatabase.Query("SELECT ""U_Ativacao"" FROM ""@LORLEZA_CTE_VS"" WHERE ""Code"" = '1'").Rows(0)(0)
     End Function
 
-    ' Issue 10, job 3: "request code" asks the licence stand-in twice (directly, then through the activation proxy);
+    ' "Request code" asks the licence stand-in twice (directly, then through the activation proxy);
     ' both refusals are reported on the status bar and in a message, no code is shown or stored, and the add-on stays
     ' up with the form open and the button enabled again.
     <Fact>
@@ -202,7 +202,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' Issue 10, job 3: "save" refuses a blank code, a text that is no code, and the form's own key 1 pasted as the
+    ' "Save" refuses a blank code, a text that is no code, and the form's own key 1 pasted as the
     ' code (its second field is no server status "A"), each with ValidateActivationCode's message; nothing is stored.
     <Fact>
     Public Sub SaveCode_RefusesBlankAndMalformedCodes()
@@ -228,7 +228,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' Job 3: "Cancelar" closes the registration form, and its unload ends the add-on, without an error.
+    ' "Cancelar" closes the registration form, and its unload ends the add-on, without an error.
     <Fact>
     Public Sub Cancel_ClosesTheFormAndEndsTheAddOn()
         Dim frm = Registration()
@@ -248,7 +248,7 @@ Public Class StartTests
                                                 ApplicationAdapter.GetCompany().UserName)
     End Function
 
-    ' Job 4 (issue 10): CheckLicenses, as CompleteInitialize runs it, reads each branch's key from
+    ' CheckLicenses, as CompleteInitialize runs it, reads each branch's key from
     ' @LORLEZA_CTE_CONFIG; a key that is no valid key counts as expired and puts one warning in the current user's
     ' SAP inbox, sent once per text (a second check sends nothing); a branch without a key gets none. The renewal
     ' that follows asks the licence stand-in, which refuses, and asks again only after six hours.
@@ -305,7 +305,7 @@ Public Class StartTests
         End Try
     End Sub
 
-    ' Job 5: with an empty cache table, FormCacheController.Init stores the settings form's layout; a form shown
+    ' With an empty cache table, FormCacheController.Init stores the settings form's layout; a form shown
     ' afterwards is stored once through the persistence delegate; the next Init loads the stored layouts (rejoined
     ' from the three XML fields), and a form is then built from its stored layout.
     <Fact>

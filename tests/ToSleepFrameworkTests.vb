@@ -57,7 +57,7 @@ Public Class TsfRowMap
     End Sub
 End Class
 
-''' <summary>ToSleepFramework's jobs (sessions, predicates, entities, maps, converters) on the company database through HanaSessionAccess.</summary>
+''' <summary>ToSleepFramework's parts (sessions, predicates, entities, maps, converters) on the company database through HanaSessionAccess.</summary>
 Public Class ToSleepFrameworkTests
 
     Private Shared Function OpenSession() As HanaSessionAccess
