@@ -7,7 +7,7 @@ Imports Xunit
 ''' dangerous goods (AGLCTePeriAereo). Each is opened from its parent's grid context menu, as the user
 ''' does, on an A/R invoice of CTeEntryTests whose identification is saved with that modal.
 ''' </summary>
-Public Class CTeEntry2Tests
+Public Class CTeEntryChildFormsTests
 
     Private Shared Function App() As SAPbouiCOM.Application
         Return B1.Forms.Adapters.ApplicationAdapter.GetApplication()
