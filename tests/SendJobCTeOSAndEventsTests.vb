@@ -6,7 +6,7 @@ Imports Xunit
 ''' CT-e / CT-e OS entry these tests use): the road modal of an interstate CT-e OS and the OS form's
 ''' status rule; the CT-e OS e-mail with its DACTe OS attached; the NF-e keys of a delivery failure.
 ''' </summary>
-Public Class SendJob2Tests
+Public Class SendJobCTeOSAndEventsTests
 
     ''' <summary>
     ''' The direct-database credentials (the DACTe reads with them), as AGLBDConfig saves them (empty
