@@ -68,8 +68,7 @@ Public Class OwnCodeTests
     ' through LoadBatchActions is tested with the add-on's start.
     <Fact>
     Public Sub MenuXml_HasEveryMenuTheHandlerKnows()
-        Dim asm = GetType(AccessKeyController).Assembly
-        Dim text = New Resources.ResourceManager("Norritec.CTe.Resources", asm).GetString("MyMenus")
+        Dim text = New Resources.ResourceManager("Norritec.CTe.Resources", GetType(AccessKeyController).Assembly).GetString("MyMenus")
         Dim doc As New XmlDocument()
         doc.LoadXml(text)
         Dim root = CType(doc.SelectSingleNode("//Menu[@UniqueID='LORLEZA_MN_CTE']"), XmlElement)

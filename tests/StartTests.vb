@@ -33,8 +33,7 @@ Public Class StartTests
     ''' <summary>The last step saved in @LORLEZA_CTE_VS (-1 without a row, -2 without the table).</summary>
     Private Shared Function LastStep(database As String) As Integer
         If Query(database, "SELECT 1 FROM information_schema.tables WHERE table_name = '@LORLEZA_CTE_VS'").Rows.Count = 0 Then Return -2
-        Dim t = Query(database, "SELECT COALESCE(MAX(""U_NumUltimoPasso""), -1) FROM ""@LORLEZA_CTE_VS""")
-        Return CInt(t.Rows(0)(0))
+        Return CInt(Query(database, "SELECT COALESCE(MAX(""U_NumUltimoPasso""), -1) FROM ""@LORLEZA_CTE_VS""").Rows(0)(0))
     End Function
 
     ''' <summary>What the version steps make, by table: the user tables' columns and the user fields of SAP tables,
