@@ -101,7 +101,7 @@ Partial Public Class AGLCTeAut
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Any key except Tab (9), or a combo selection, counts as an edit. It turns
                     ' the OK button into a save button.
-                    If pVal.CharPressed <> 9 Then 'tab
+                    If pVal.CharPressed <> vbKeyTab Then 'tab
                         Me.btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then

@@ -139,7 +139,7 @@ Partial Public Class AGLCTeAutOS
                 Select Case pVal.EventType
                     Case SAPbouiCOM.BoEventTypes.et_KEY_DOWN, SAPbouiCOM.BoEventTypes.et_COMBO_SELECT
                         ' Key code 9 is Tab, so moving between fields does not count as an edit.
-                        If pVal.CharPressed <> 9 Then
+                        If pVal.CharPressed <> vbKeyTab Then
                             ' The caption is the pending-change flag: "OK" closes, anything else
                             ' saves.
                             btnUP.SBOButton.Caption = "Atualizar"

@@ -96,7 +96,7 @@ Partial Public Class AGLCTeBal
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Char 9 is Tab, which only moves focus, so it leaves the caption at "OK"; any
                     ' other key or combo pick marks the form as edited.
-                    If Not pVal.CharPressed = 9 Then
+                    If Not pVal.CharPressed = vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 End If

@@ -287,7 +287,7 @@ Partial Public Class AGLCTeCCe
                 If (pVal.EventType = BoEventTypes.et_VALIDATE) Or (pVal.EventType = BoEventTypes.et_COMBO_SELECT) Then
                     ' Char 9 is Tab. Tabbing through a field does not switch the OK button into
                     ' save mode.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = BoEventTypes.et_CLICK Then

@@ -245,7 +245,7 @@ Partial Public Class AGLCTeCCe2
                 ' between fields does not.
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
 
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

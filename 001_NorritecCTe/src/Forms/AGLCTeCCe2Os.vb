@@ -187,7 +187,7 @@ Partial Public Class AGLCTeCCe2Os
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Tab (char 9) only moves focus and does not count as an edit. Any other key
                     ' or a combo pick switches the button to save.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         Me.btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

@@ -249,7 +249,7 @@ Public Class AGLCTeCCeOs
 
                     ' Any key except Tab (character 9), or any combo selection, changes the
                     ' caption. btnUP reads that caption as its "unsaved changes" flag.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

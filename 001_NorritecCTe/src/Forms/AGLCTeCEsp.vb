@@ -125,7 +125,7 @@ Public Class AGLCTeCEsp
 
                     ' Character code 9 is Tab. Tabbing away from the field does not count as an
                     ' edit, so the caption stays "OK".
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf (pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD) Then

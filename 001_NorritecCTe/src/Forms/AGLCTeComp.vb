@@ -218,7 +218,7 @@ Partial Public Class AGLCTeComp
                     ' Tab (character 9) only moves focus and leaves the caption alone. Any other
                     ' key or a combo selection switches the caption to "Atualizar", which marks
                     ' the record as changed.
-                    If pVal.CharPressed = 9 Then
+                    If pVal.CharPressed = vbKeyTab Then
                     Else
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If

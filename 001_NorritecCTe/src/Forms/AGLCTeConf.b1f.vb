@@ -267,7 +267,7 @@ Namespace Forms
                         Else
                             ' Character 9 is Tab. Moving between fields must not mark the form as
                             ' changed, but any other key on any field except the key field does.
-                            If Not pVal.CharPressed = 9 Then
+                            If Not pVal.CharPressed = vbKeyTab Then
                                 Me.btnUP.SBOButton.Caption = "Atualizar"
                             End If
                         End If

@@ -191,7 +191,7 @@ Public Class AGLCTeCont
 
         If (pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT) Then
             ' Char code 9 is Tab. Moving between fields must not switch the button to save mode.
-            If pVal.CharPressed <> 9 Then
+            If pVal.CharPressed <> vbKeyTab Then
                 btnUP.SBOButton.Caption = "Atualizar" ' vai ativar o botão para atualizar apenas se houver alteração de campo.
             End If
         ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then

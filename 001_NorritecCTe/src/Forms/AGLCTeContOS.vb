@@ -186,7 +186,7 @@ Partial Public Class AGLCTeContOS
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Tab (char code 9) only moves focus, so it is the one key that leaves the
                     ' button as OK.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then

@@ -124,7 +124,7 @@ Partial Public Class AGLCTeDAEle
             ' The "Atualizar" caption is the only edit flag that btnUP checks.
             If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
 
-                If pVal.CharPressed <> 9 Then
+                If pVal.CharPressed <> vbKeyTab Then
                     btnUP.SBOButton.Caption = "Atualizar"
                 End If
             ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_CLOSE Then

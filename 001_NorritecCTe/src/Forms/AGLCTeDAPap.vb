@@ -161,7 +161,7 @@ Public Class AGLCTeDAPap
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' A key-down of 9 (Tab) only moves focus and must not mark the form as edited.
                     ' Every other key or combo selection switches the button to save mode.
-                    If Not pVal.CharPressed = 9 Then
+                    If Not pVal.CharPressed = vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 End If

@@ -126,7 +126,7 @@ Public Class AGLCTeDAnt
 
                     ' Key 9 is Tab. Moving between fields does not count as a change, but any
                     ' other key or a combo selection turns OK into "Atualizar".
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

@@ -138,7 +138,7 @@ Partial Public Class AGLCTeDVag
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_VALIDATE Then
                     ' Any key except Tab (9), or a validate, marks the record changed by switching
                     ' the button caption.
-                    If Not pVal.CharPressed = 9 Then
+                    If Not pVal.CharPressed = vbKeyTab Then
                         Me.btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_CLOSE Then

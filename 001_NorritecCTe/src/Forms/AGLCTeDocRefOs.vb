@@ -131,7 +131,7 @@ Public Class AGLCTeDocRefOs
                     ' "Atualizar". The click handler reads the caption to choose between close and
                     ' save.
                     If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
-                        If Not pVal.CharPressed = 9 Then
+                        If Not pVal.CharPressed = vbKeyTab Then
                             btnUP.SBOButton.Caption = "Atualizar"
                         End If
                     ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then

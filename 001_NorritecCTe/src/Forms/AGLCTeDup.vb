@@ -24,7 +24,7 @@ Public Class AGLCTeDup
     ''' </summary>
     Private Sub _Application_ItemEvent(FormUID As String, ByRef pVal As SAPbouiCOM.ItemEvent, ByRef BubbleEvent As Boolean) Handles _Application.ItemEvent
         If FormUID = SBOForm.UniqueID AndAlso pVal.BeforeAction AndAlso (pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT) Then
-            If Not pVal.CharPressed = 9 Then
+            If Not pVal.CharPressed = vbKeyTab Then
                 btnSave.SBOButton.Caption = "Atualizar"
             End If
         ElseIf FormUID = SBOForm.UniqueID AndAlso pVal.BeforeAction AndAlso pVal.EventType = BoEventTypes.et_FORM_UNLOAD Then

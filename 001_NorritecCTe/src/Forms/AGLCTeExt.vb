@@ -47,7 +47,7 @@ Public Class AGLCTeExt
             If pVal.BeforeAction Then
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Then
                     ' Character 9 is Tab; moving focus must not mark the key as changed.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_CLOSE Then

@@ -183,7 +183,7 @@ Public Class AGLCTeFEnv
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Character 9 is Tab, so moving between fields does not mark the form as
                     ' changed; any other key or a combo selection does.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         ' The caption doubles as the dirty flag: btnUP_et_CLICK closes on "OK" and
                         ' saves on anything else, so both captions must stay in step with that
                         ' check.

@@ -173,7 +173,7 @@ Public Class AGLCTeFrMDut
             If pVal.BeforeAction Then 'If var que reproduz quando o sistema esta para PROCESSAR determinada ação
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Tab (char 9) only moves focus, so it does not mark the form as changed.
-                    If pVal.CharPressed = 9 Then Exit Sub
+                    If pVal.CharPressed = vbKeyTab Then Exit Sub
                     ' The button caption doubles as the changed flag: "OK" closes the form, while
                     ' "Atualizar" saves.
                     btnUP.SBOButton.Caption = "Atualizar"

@@ -135,7 +135,7 @@ Public Class AGLCTeFrAutori
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Key code 9 is Tab, which only moves focus, so it doesn't switch the button
                     ' caption to "Atualizar".
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         Me.btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK Then

@@ -233,7 +233,7 @@ Partial Public Class AGLCTeFrDadComp
                 ' Tab (char 9) switches it to "Atualizar", which btnUP_et_CLICK tests to decide
                 ' between closing and saving.
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
-                    If pVal.CharPressed = 9 Then Return
+                    If pVal.CharPressed = vbKeyTab Then Return
                     btnUP.SBOButton.Caption = "Atualizar"
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then
                     ' On unload the references are released, including _Application, which stops

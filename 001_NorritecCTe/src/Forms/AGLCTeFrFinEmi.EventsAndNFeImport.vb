@@ -46,7 +46,7 @@ Partial Public Class AGLCTeFrFinEmi
                         ' Tab (character 9) only moves between fields, so it does not flip the
                         ' caption back to "Atualizar"; any other key or click marks the form as
                         ' changed, and the next button press saves instead of closing.
-                        If Not pVal.CharPressed = 9 Then
+                        If Not pVal.CharPressed = vbKeyTab Then
                             btnUP.SBOButton.Caption = "Atualizar"
                         End If
 

@@ -267,7 +267,7 @@ Public Class AGLCTeFrMAer
             If (pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT) Then
                 ' Tab (character 9) only moves focus. Any other key or combo choice counts as an
                 ' edit, and the changed caption makes the next click save instead of close.
-                If Not pVal.CharPressed = 9 Then
+                If Not pVal.CharPressed = vbKeyTab Then
 
                     Me.btnUP.SBOButton.Caption = "Atualizar"
 

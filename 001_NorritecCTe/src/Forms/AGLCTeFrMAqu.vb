@@ -219,7 +219,7 @@ Public Class AGLCTeFrMAqu
 
                     ' Char 9 is Tab. Moving between fields does not switch the button to
                     ' "Atualizar", but any other key or combo selection does.
-                    If Not pVal.CharPressed = 9 Then
+                    If Not pVal.CharPressed = vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

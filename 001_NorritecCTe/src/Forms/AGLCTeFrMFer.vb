@@ -234,7 +234,7 @@ Namespace Forms
                     If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                         ' Tab (char 9) only moves focus. Any other key or combo choice sets the
                         ' caption to "Atualizar", which btnUP treats as a sign of unsaved edits.
-                        If pVal.CharPressed <> 9 Then
+                        If pVal.CharPressed <> vbKeyTab Then
                             Me.btnUP.SBOButton.Caption = "Atualizar"
                         End If
                     ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK Then

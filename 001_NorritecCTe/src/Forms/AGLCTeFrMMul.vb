@@ -239,7 +239,7 @@ Public Class AGLCTeFrMMul
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Tab only moves focus, so it does not mark the form as edited. A combo
                     ' selection always does.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = BoEventTypes.et_FORM_UNLOAD Then

@@ -342,7 +342,7 @@ Public Class AGLCTeFrObsCCe
                     ' Key 9 is Tab, so moving between fields does not count as a change. Any other
                     ' key or a combo selection switches the button to "Atualizar", which turns the
                     ' next click into a save.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         Me.btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 End If

@@ -126,7 +126,7 @@ Partial Public Class AGLCTeFrPNs
             If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                 ' Tab (char 9) only moves focus, so it leaves the caption alone; any other key or
                 ' combo pick marks the form as changed.
-                If Not pVal.CharPressed = 9 Then btnUP.SBOButton.Caption = "Atualizar"
+                If Not pVal.CharPressed = vbKeyTab Then btnUP.SBOButton.Caption = "Atualizar"
             ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then
                 ' Handled before unload so the references are released while the form still
                 ' exists.

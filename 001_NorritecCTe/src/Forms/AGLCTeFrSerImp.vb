@@ -656,7 +656,7 @@ Public Class AGLCTeFrSerImp
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Key code 9 is Tab. Moving between fields does not mark the form as changed,
                     ' but any other key or a combo pick does.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
 
                         btnUP.SBOButton.Caption = "Atualizar"
 

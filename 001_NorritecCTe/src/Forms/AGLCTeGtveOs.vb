@@ -145,7 +145,7 @@ Public Class AGLCTeGtveOs
                     ' Key 9 is Tab, so moving between fields does not count as an edit. Any other
                     ' key or a combo pick changes the caption to "Atualizar", which btnUP reads as
                     ' "there are unsaved changes".
-                    If Not pVal.CharPressed = 9 Then
+                    If Not pVal.CharPressed = vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

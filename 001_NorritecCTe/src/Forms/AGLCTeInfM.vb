@@ -139,7 +139,7 @@ Public Class AGLCTeInfM
 
                     ' CharPressed 9 is Tab, so moving between fields alone does not switch the
                     ' button to "Atualizar".
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         Me.btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then

@@ -170,7 +170,7 @@ Public Class AGLCTeInfq
                 ' changed. The button caption is the only dirty flag, and btnUP_et_CLICK compares
                 ' it with "OK".
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
-                    If pVal.CharPressed = 9 Then
+                    If pVal.CharPressed = vbKeyTab Then
                     Else
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If

@@ -317,7 +317,7 @@ Public Class AGLCTeInsuc
                    pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Any key except Tab (char 9), or any combo change, marks the form dirty. The
                     ' OK button then saves instead of closing.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

@@ -115,7 +115,7 @@ Partial Public Class AGLCTeInsucNFe
                     Case BoEventTypes.et_KEY_DOWN, BoEventTypes.et_COMBO_SELECT
 
                         ' Tab only moves focus, so it must not mark the form as changed.
-                        If pVal.CharPressed = 9 Then Exit Sub ' Tab Pressed
+                        If pVal.CharPressed = vbKeyTab Then Exit Sub ' Tab Pressed
                         ' The caption doubles as the unsaved-changes flag. The OK handler saves
                         ' only when the caption is not "OK", and resets it after saving.
                         btnUP.SBOButton.Caption = "Atualizar"

@@ -109,7 +109,7 @@ Partial Public Class AGLCTeLRod
                 Case SAPbouiCOM.BoEventTypes.et_KEY_DOWN, SAPbouiCOM.BoEventTypes.et_COMBO_SELECT
                     ' Key 9 is Tab, which only moves focus. Any other key or a combo change marks
                     ' the form as edited, so the first button saves instead of closing.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 Case SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD

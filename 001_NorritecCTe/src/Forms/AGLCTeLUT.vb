@@ -140,7 +140,7 @@ Partial Public Class AGLCTeLUT
                 Select Case pVal.EventType
                     Case SAPbouiCOM.BoEventTypes.et_KEY_DOWN, SAPbouiCOM.BoEventTypes.et_COMBO_SELECT
                         ' Key 9 is Tab, so moving focus does not count as an edit.
-                        If pVal.CharPressed <> 9 Then
+                        If pVal.CharPressed <> vbKeyTab Then
                             ' The button caption is the only edit flag: the OK click saves when it
                             ' reads anything other than "OK" and closes otherwise.
                             btnUP.SBOButton.Caption = "Atualizar"

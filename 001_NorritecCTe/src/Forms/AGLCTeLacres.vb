@@ -99,7 +99,7 @@ Public Class AGLCTeLacres
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Character 9 is Tab, so tabbing between fields does not mark the record as
                     ' changed.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         ' The caption doubles as the dirty flag: btnUP_et_CLICK saves only when it
                         ' is not "OK".
                         btnUP.SBOButton.Caption = "Atualizar"

@@ -133,7 +133,7 @@ Public Class AGLCTeMoto
             If pVal.BeforeAction Then
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Tab (char 9) only moves focus, so it does not mark the form as changed.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         ' The caption doubles as the dirty flag: the OK click saves only when it
                         ' is not "OK".
                         btnUP.SBOButton.Caption = "Atualizar"

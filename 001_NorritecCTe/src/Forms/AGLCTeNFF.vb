@@ -103,7 +103,7 @@ Public Class AGLCTeNFF
         If pVal.BeforeAction Then
             If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                 ' Tab (character 9) only moves focus, so it does not mark the record as changed.
-                If pVal.CharPressed = 9 Then
+                If pVal.CharPressed = vbKeyTab Then
                     Exit Sub
                 End If
                 ' The caption doubles as the dirty flag: "OK" means nothing was edited, and

@@ -131,7 +131,7 @@ Public Class AGLCTeNFe
             If pVal.BeforeAction Then
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Tab (character 9) only moves focus, so it does not mark the form as changed.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = BoEventTypes.et_DOUBLE_CLICK Then

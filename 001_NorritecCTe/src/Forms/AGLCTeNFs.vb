@@ -126,7 +126,7 @@ Partial Public Class AGLCTeNFs
                 Case SAPbouiCOM.BoEventTypes.et_KEY_DOWN, SAPbouiCOM.BoEventTypes.et_COMBO_SELECT
                     ' Any key except Tab (9) or a combo choice counts as an edit. The "Atualizar"
                     ' caption makes the next OK save instead of close.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 Case SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD

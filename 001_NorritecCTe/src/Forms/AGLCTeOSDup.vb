@@ -36,7 +36,7 @@ Public Class AGLCTeOSDup
                     If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_CLICK Then
                         ' Tab (character 9) only moves focus, so it keeps the caption; other keys
                         ' and clicks relabel the button.
-                        If pVal.CharPressed <> 9 Then
+                        If pVal.CharPressed <> vbKeyTab Then
                             Me.btnSave.SBOButton.Caption = "Atualizar"
                         End If
                     End If

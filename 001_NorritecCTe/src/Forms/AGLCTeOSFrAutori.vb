@@ -121,7 +121,7 @@ Namespace Forms
                     If pVal.EventType = SBO.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SBO.BoEventTypes.et_COMBO_SELECT Then
                         ' Character 9 is Tab; moving focus with Tab does not switch the button to
                         ' "Atualizar".
-                        If Not pVal.CharPressed = 9 Then
+                        If Not pVal.CharPressed = vbKeyTab Then
                             btnUP.SBOButton.Caption = "Atualizar"
                         End If
                     ElseIf pVal.EventType = SBO.BoEventTypes.et_DOUBLE_CLICK Then

@@ -476,7 +476,7 @@ Public Class AGLCTeOSFrFiEmSCA
                     ' CharPressed 9 is Tab. Moving between fields with Tab does not mark the form
                     ' as changed, but any other key or click sets the caption to "Atualizar", so
                     ' the next OK click saves.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = BoEventTypes.et_DOUBLE_CLICK Then

@@ -144,7 +144,7 @@ Namespace Forms
                 If pVal.BeforeAction = True Then
                     Select Case pVal.EventType
                         Case BoEventTypes.et_KEY_DOWN, BoEventTypes.et_COMBO_SELECT
-                            If pVal.CharPressed = 9 Then Exit Sub
+                            If pVal.CharPressed = vbKeyTab Then Exit Sub
 
                             Me.btnUP.SBOButton.Caption = "Atualizar"
 

@@ -129,7 +129,7 @@ Public Class AGLCTeObsFisco
         ElseIf pVal.BeforeAction Then
             If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                 ' Tab (char 9) only moves focus, so it must not mark the note as edited.
-                If pVal.CharPressed = 9 Then Exit Sub
+                If pVal.CharPressed = vbKeyTab Then Exit Sub
                 ' The caption is the form's only dirty flag. The OK handler compares against the
                 ' literal "OK", so both strings must stay in step.
                 btnUP.SBOButton.Caption = "Atualizar"

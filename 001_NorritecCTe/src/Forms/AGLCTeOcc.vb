@@ -143,7 +143,7 @@ Public Class AGLCTeOcc : Inherits B1.Forms.Adapters.FormAdapter
                     ' Key 9 is Tab, so moving between fields does not count as an edit. Any other
                     ' key or a combo pick sets the caption to "Atualizar", which makes btnUP save
                     ' instead of just closing.
-                    If pVal.CharPressed <> 9 Then btnUP.SBOButton.Caption = "Atualizar"
+                    If pVal.CharPressed <> vbKeyTab Then btnUP.SBOButton.Caption = "Atualizar"
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then
                     ' Assigning Nothing to the WithEvents field detaches the handler, so a closed
                     ' form stops receiving application events.

@@ -272,7 +272,7 @@ Partial Public Class AGLCTeOsFrCCe
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Any key other than TAB, and any combo selection, marks the form as edited by
                     ' switching the caption. The next click then saves instead of closing.
-                    If pVal.CharPressed <> 9 Then  'key TAB
+                    If pVal.CharPressed <> vbKeyTab Then  'key TAB
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK Then

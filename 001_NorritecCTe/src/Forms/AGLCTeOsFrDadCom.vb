@@ -306,7 +306,7 @@ Partial Public Class AGLCTeOsFrDadCom
                 If (pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT) Then
                     ' Character 9 is Tab. Moving between fields leaves the form clean, while any
                     ' other key or combo selection marks it dirty by renaming the button.
-                    If (Not pVal.CharPressed = 9) Then
+                    If (Not pVal.CharPressed = vbKeyTab) Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf (pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK) Then

@@ -230,7 +230,7 @@ Partial Public Class AGLCTeOsFrModal
         If FormUID = SBOForm.UniqueID Then
             If pVal.BeforeAction Then
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

@@ -498,7 +498,7 @@ Namespace Forms
                         Case SAPbouiCOM.BoEventTypes.et_KEY_DOWN, SAPbouiCOM.BoEventTypes.et_COMBO_SELECT
                             ' Any key except Tab (char 9), or a combo selection, switches the
                             ' button to "Atualizar", so the next click saves instead of closing.
-                            If pVal.CharPressed <> 9 Then
+                            If pVal.CharPressed <> vbKeyTab Then
                                 btnUP.SBOButton.Caption = "Atualizar"
                             End If
                         Case SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD

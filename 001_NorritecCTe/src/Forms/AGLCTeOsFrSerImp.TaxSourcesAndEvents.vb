@@ -297,7 +297,7 @@ Namespace Forms
                     If (pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN) Or (pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT) Then
                         ' Any key except Tab (9) or a combo choice marks the form as changed,
                         ' switching the button from "OK" to "Atualizar".
-                        If pVal.CharPressed <> 9 Then
+                        If pVal.CharPressed <> vbKeyTab Then
                             btnUP.SBOButton.Caption = "Atualizar"
                         End If
                     ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK Then

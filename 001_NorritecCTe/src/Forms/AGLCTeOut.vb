@@ -156,7 +156,7 @@ Public Class AGLCTeOut
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Any key other than Tab (char 9), or a combo pick, switches the button to
                     ' "Atualizar", so the next click saves instead of closing.
-                    If pVal.CharPressed <> 9 Then btnUP.SBOButton.Caption = "Atualizar"
+                    If pVal.CharPressed <> vbKeyTab Then btnUP.SBOButton.Caption = "Atualizar"
 
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK Then
                     ' Both loaders run on every double-click. Each one acts only when the click is

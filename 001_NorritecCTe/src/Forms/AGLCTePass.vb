@@ -115,7 +115,7 @@ Public Class AGLCTePass : Inherits B1.Forms.Adapters.FormAdapter
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Tab (character 9) only moves focus, so it must not mark the entry as
                     ' changed.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         ' The button caption doubles as the dirty flag: "OK" closes, any other
                         ' caption saves, so both texts must match exactly.
                         btnUP.SBOButton.Caption = "Atualizar"

@@ -115,7 +115,7 @@ Public Class AGLCTePercur
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Keys other than Tab (char 9) mark the record as edited; tabbing between
                     ' fields leaves the caption as "OK".
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = BoEventTypes.et_FORM_UNLOAD Then

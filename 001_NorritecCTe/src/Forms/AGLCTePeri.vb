@@ -126,7 +126,7 @@ Public Class AGLCTePeri
                 ' Any key other than Tab (9), or a validate, renames the button to "Atualizar".
                 ' That caption is the only unsaved-changes flag: the click handler closes on "OK"
                 ' and saves otherwise, so both literals must stay in step.
-                If Not pVal.CharPressed = 9 Then btnUP.SBOButton.Caption = "Atualizar"
+                If Not pVal.CharPressed = vbKeyTab Then btnUP.SBOButton.Caption = "Atualizar"
             ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_CLOSE Then
                 DisposeFRM()
             End If

@@ -141,7 +141,7 @@ Partial Public Class AGLCTePeriAereo
 
                 ' Key code 9 is Tab, which only moves between fields, so it does not mark the
                 ' entry as changed.
-                If (pVal.CharPressed <> 9) Then
+                If (pVal.CharPressed <> vbKeyTab) Then
                     btnUP.SBOButton.Caption = "Atualizar"
                 End If
 

@@ -186,7 +186,7 @@ Partial Public Class AGLCTeSeg
                         Case Else
                             ' Any key except Tab (char 9), or a combo selection, marks the form as
                             ' edited.
-                            If pVal.CharPressed <> 9 Then
+                            If pVal.CharPressed <> vbKeyTab Then
                                 Me.btnUP.SBOButton.Caption = "Atualizar"
                             End If
                     End Select

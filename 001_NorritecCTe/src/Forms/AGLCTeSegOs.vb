@@ -159,7 +159,7 @@ Public Class AGLCTeSegOs
             If pVal.BeforeAction Then
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
                     ' Tab (character 9) only moves focus and does not count as an edit.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         ' The button caption works as the dirty flag: "OK" closes, and any other
                         ' caption saves.
                         Me.btnUP.SBOButton.Caption = "Atualizar"

@@ -145,7 +145,7 @@ Partial Public Class AGLCTeUC
                     ' Character 9 is Tab, so moving between fields does not switch the button to
                     ' "Atualizar". Any other key or combo selection does, which turns the next OK
                     ' click into a save.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = BoEventTypes.et_DOUBLE_CLICK Then

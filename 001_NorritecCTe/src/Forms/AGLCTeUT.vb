@@ -177,7 +177,7 @@ Partial Public Class AGLCTeUT
         If FormUID = SBOForm.UniqueID Then
             If pVal.BeforeAction Then
                 If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
-                    If Not pVal.CharPressed = 9 Then
+                    If Not pVal.CharPressed = vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.EventType = BoEventTypes.et_DOUBLE_CLICK Then

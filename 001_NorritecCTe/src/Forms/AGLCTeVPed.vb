@@ -113,7 +113,7 @@ Public Class AGLCTeVPed
             If (pVal.BeforeAction) Then
                 If (pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT) Then
                     ' Tab (char 9) only moves between fields and does not count as an edit.
-                    If (pVal.CharPressed = 9) Then
+                    If (pVal.CharPressed = vbKeyTab) Then
                         Return
                     End If
                     ' Any other key or combo change sets the caption to "Atualizar", which makes

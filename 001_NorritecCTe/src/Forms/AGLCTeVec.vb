@@ -124,7 +124,7 @@ Partial Public Class AGLCTeVec
         ' Any key except Tab (char 9) sets the caption to "Atualizar". That caption is the only
         ' flag telling btnUP to save rather than close.
         If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
-            If pVal.CharPressed <> 9 Then
+            If pVal.CharPressed <> vbKeyTab Then
                 btnUP.SBOButton.Caption = "Atualizar"
             End If
         ElseIf pVal.EventType = BoEventTypes.et_FORM_UNLOAD Then

@@ -208,7 +208,7 @@ Public Class AGLCTeVeic
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     ' Character 9 is Tab, so moving between fields does not mark the form as
                     ' changed.
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         ' The caption doubles as the dirty flag: btnUP_et_CLICK closes on "OK" and
                         ' saves on anything else. Changing the caption text changes that
                         ' behaviour.

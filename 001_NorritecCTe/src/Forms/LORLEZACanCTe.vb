@@ -248,7 +248,7 @@ Partial Public Class LORLEZACanCTe
                     ' Tab (character code 9) only moves focus, so it does not mark the record as
                     ' changed. Every other key and every combo selection switches the caption to
                     ' "Atualizar".
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

@@ -211,7 +211,7 @@ Partial Public Class LORLEZAFrmCTe
 
                     ' A Tab keypress (char 9) only moves focus and must not mark the form as
                     ' changed; any other key or combo pick sets the button to "Atualizar".
-                    If pVal.CharPressed <> 9 Then btnUP.SBOButton.Caption = "Atualizar"
+                    If pVal.CharPressed <> vbKeyTab Then btnUP.SBOButton.Caption = "Atualizar"
 
                 ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_DOUBLE_CLICK Then
                     ' Every sub-form loader receives the same double-click event; none is skipped,

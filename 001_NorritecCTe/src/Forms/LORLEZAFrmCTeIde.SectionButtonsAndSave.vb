@@ -115,7 +115,7 @@ Namespace Forms
                     ' A key press (except Tab, character 9) or a combo selection before the action
                     ' marks the form as edited. Until it is saved again, every sub-screen button
                     ' refuses to open.
-                    If Not pVal.CharPressed = 9 Then
+                    If Not pVal.CharPressed = vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
 

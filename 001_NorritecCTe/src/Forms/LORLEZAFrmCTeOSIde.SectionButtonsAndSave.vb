@@ -64,7 +64,7 @@ Namespace Forms
                 If pVal.BeforeAction = True Then
                     If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN Or pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                         ' Tab (9) only moves focus, so it does not mark the form as changed.
-                        If pVal.CharPressed <> 9 Then
+                        If pVal.CharPressed <> vbKeyTab Then
                             Me.btnUP.SBOButton.Caption = "Atualizar"
                         End If
                     ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then

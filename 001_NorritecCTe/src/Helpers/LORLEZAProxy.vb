@@ -93,7 +93,7 @@ Partial Public Class LORLEZAProxy
                     If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN OrElse pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                         ' Character 9 is Tab, so moving between fields does not switch the button
                         ' into save mode.
-                        If pVal.CharPressed <> 9 Then
+                        If pVal.CharPressed <> vbKeyTab Then
                             Me.btnUP.SBOButton.Caption = "Atualizar"
                         End If
                     ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_FORM_UNLOAD Then

@@ -110,7 +110,7 @@ Public Class LORLEZACd
 
         If pVal.EventType = BoEventTypes.et_KEY_DOWN Or pVal.EventType = BoEventTypes.et_COMBO_SELECT Then
             ' Any key except Tab (char 9) marks the form as changed by relabelling the OK button.
-            If Not pVal.CharPressed = 9 Then
+            If Not pVal.CharPressed = vbKeyTab Then
                 Me.btnUP.SBOButton.Caption = "Atualizar"
             End If
 

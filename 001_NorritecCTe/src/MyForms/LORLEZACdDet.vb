@@ -170,7 +170,7 @@ Public Class LORLEZACdDet
             If pVal.BeforeAction = True Then
                 If pVal.EventType = SAPbouiCOM.BoEventTypes.et_KEY_DOWN OrElse pVal.EventType = SAPbouiCOM.BoEventTypes.et_COMBO_SELECT Then
                     'Esta validação evita atualização em caso de somente mudança de modo de exibição
-                    If pVal.CharPressed <> 9 Then
+                    If pVal.CharPressed <> vbKeyTab Then
                         btnUP.SBOButton.Caption = "Atualizar"
                     End If
                 ElseIf pVal.ItemUID = "Grid" AndAlso pVal.ColUID = "Autorizado" AndAlso pVal.EventType = SAPbouiCOM.BoEventTypes.et_CLICK Then
