@@ -69,15 +69,15 @@ Namespace B1.Forms.Adapters
 
         ''' <summary>The item's layout element: UID, type, position in the form, panes and the designer's SAP properties.</summary>
         Friend Function Layout(position As Point) As XElement
-            Dim a As Object = _control
+            Dim adapter As Object = _control
             Return New XElement("item",
                 New XAttribute("uid", _control.Name), New XAttribute("type", CInt(ItemType)),
                 New XAttribute("left", position.X), New XAttribute("top", position.Y),
                 New XAttribute("width", _control.Width), New XAttribute("height", _control.Height),
-                New XAttribute("from_pane", a.FromPane), New XAttribute("to_pane", a.ToPane),
-                New XAttribute("description", If(a.Description, "")), New XAttribute("linkto", If(a.LinkTo, "")),
-                New XAttribute("affects_form_mode", a.AffectsFormMode),
-                New XAttribute("text_style", CInt(a.TextStyle)), New XAttribute("font_size", a.FontSize))
+                New XAttribute("from_pane", adapter.FromPane), New XAttribute("to_pane", adapter.ToPane),
+                New XAttribute("description", If(adapter.Description, "")), New XAttribute("linkto", If(adapter.LinkTo, "")),
+                New XAttribute("affects_form_mode", adapter.AffectsFormMode),
+                New XAttribute("text_style", CInt(adapter.TextStyle)), New XAttribute("font_size", adapter.FontSize))
         End Function
 
         ''' <summary>Binds the item to the designer's data source: a table field, or else a user data source of the designer's type and length, by default "DS" and the item's UID.</summary>

@@ -106,9 +106,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Next
             _subreports.Clear()
             For Each s In definition.Elements("Subreport")
-                Dim sub_ As New ReportDocument()
-                sub_.Apply(New XElement("Report", New XAttribute("Title", CStr(s.Attribute("Name"))), s.Elements()))
-                _subreports.Add(sub_)
+                Dim subreport As New ReportDocument()
+                subreport.Apply(New XElement("Report", New XAttribute("Title", CStr(s.Attribute("Name"))), s.Elements()))
+                _subreports.Add(subreport)
             Next
         End Sub
 

@@ -9,7 +9,7 @@ Public MustInherit Class NumberedObject
     End Sub
 
     Friend Overrides Sub BeforeAdd(conn As Npgsql.NpgsqlConnection, tx As Npgsql.NpgsqlTransaction)
-        Using cmd As New Npgsql.NpgsqlCommand(String.Format("SELECT COALESCE(MAX({0}), 0) + 1 FROM {1}", RowSet.Q(KeyColumn), RowSet.Q(Header.TableName)), conn, tx)
+        Using cmd As New Npgsql.NpgsqlCommand(String.Format("SELECT COALESCE(MAX({0}), 0) + 1 FROM {1}", RowSet.QuoteName(KeyColumn), RowSet.QuoteName(Header.TableName)), conn, tx)
             Header.SetValue(KeyColumn, CInt(cmd.ExecuteScalar()))
         End Using
     End Sub

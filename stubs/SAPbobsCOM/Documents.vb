@@ -41,7 +41,7 @@ Public Class Documents
 
     ''' <summary>A new document gets the next DocEntry and DocNum and its object type.</summary>
     Friend Overrides Sub BeforeAdd(conn As Npgsql.NpgsqlConnection, tx As Npgsql.NpgsqlTransaction)
-        Using cmd As New Npgsql.NpgsqlCommand(String.Format("SELECT COALESCE(MAX(""DocEntry""), 0) + 1, COALESCE(MAX(""DocNum""), 0) + 1 FROM {0}", RowSet.Q(Header.TableName)), conn, tx)
+        Using cmd As New Npgsql.NpgsqlCommand(String.Format("SELECT COALESCE(MAX(""DocEntry""), 0) + 1, COALESCE(MAX(""DocNum""), 0) + 1 FROM {0}", RowSet.QuoteName(Header.TableName)), conn, tx)
             Using r = cmd.ExecuteReader()
                 r.Read()
                 Header.SetValue("DocEntry", r.GetInt32(0))

@@ -15,7 +15,7 @@ Friend Class RowSet
         Me.KeyColumns = keyColumns
     End Sub
 
-    Friend Shared Function Q(name As String) As String
+    Friend Shared Function QuoteName(name As String) As String
         Return """" & name.Replace("""", """""") & """"
     End Function
 
@@ -45,17 +45,17 @@ Friend Class RowSet
 
     ''' <summary>Reads the rows whose columns equal the values given (column, value, column, value...).</summary>
     Friend Function Load(where As Object()) As Boolean
-        Dim sql As New Text.StringBuilder("SELECT * FROM " & Q(TableName))
+        Dim sql As New Text.StringBuilder("SELECT * FROM " & QuoteName(TableName))
         Dim args As New List(Of Object)
         If where Is Nothing Then
             sql.Append(" WHERE 1 = 0")
         Else
             For i = 0 To where.Length - 1 Step 2
-                sql.Append(If(i = 0, " WHERE ", " AND ")).Append(Q(CStr(where(i)))).Append(" = @p" & args.Count)
+                sql.Append(If(i = 0, " WHERE ", " AND ")).Append(QuoteName(CStr(where(i)))).Append(" = @p" & args.Count)
                 args.Add(where(i + 1))
             Next
         End If
-        If KeyColumns.Length > 0 Then sql.Append(" ORDER BY " & String.Join(", ", KeyColumns.Select(AddressOf Q)))
+        If KeyColumns.Length > 0 Then sql.Append(" ORDER BY " & String.Join(", ", KeyColumns.Select(AddressOf QuoteName)))
         _table = CompanyDatabase.Query(sql.ToString(), args.ToArray())
         For Each c As System.Data.DataColumn In _table.Columns
             c.ReadOnly = False
@@ -117,25 +117,25 @@ Friend Class RowSet
             If r.RowState = System.Data.DataRowState.Added Then
                 For Each c As System.Data.DataColumn In Table.Columns
                     If r(c) Is DBNull.Value Then Continue For
-                    cols.Add(Q(c.ColumnName))
+                    cols.Add(QuoteName(c.ColumnName))
                     args.Add(r(c))
                 Next
                 If cols.Count = 0 Then Continue For
-                sql = String.Format("INSERT INTO {0} ({1}) VALUES ({2})", Q(TableName), String.Join(", ", cols),
+                sql = String.Format("INSERT INTO {0} ({1}) VALUES ({2})", QuoteName(TableName), String.Join(", ", cols),
                                     String.Join(", ", Enumerable.Range(0, args.Count).Select(Function(i) "@p" & i)))
             ElseIf r.RowState = System.Data.DataRowState.Modified Then
                 For Each c As System.Data.DataColumn In Table.Columns
                     If Equals(r(c, System.Data.DataRowVersion.Original), r(c, System.Data.DataRowVersion.Current)) Then Continue For
-                    cols.Add(Q(c.ColumnName) & " = @p" & args.Count)
+                    cols.Add(QuoteName(c.ColumnName) & " = @p" & args.Count)
                     args.Add(r(c))
                 Next
                 If cols.Count = 0 Then Continue For
                 Dim keys As New List(Of String)
                 For Each k In KeyColumns
-                    keys.Add(Q(k) & " = @p" & args.Count)
+                    keys.Add(QuoteName(k) & " = @p" & args.Count)
                     args.Add(r(k, System.Data.DataRowVersion.Original))
                 Next
-                sql = String.Format("UPDATE {0} SET {1} WHERE {2}", Q(TableName), String.Join(", ", cols), String.Join(" AND ", keys))
+                sql = String.Format("UPDATE {0} SET {1} WHERE {2}", QuoteName(TableName), String.Join(", ", cols), String.Join(" AND ", keys))
             Else
                 Continue For
             End If
@@ -154,10 +154,10 @@ Friend Class RowSet
         Dim keys As New List(Of String)
         Using cmd As New NpgsqlCommand() With {.Connection = conn, .Transaction = tx}
             For Each k In KeyColumns
-                keys.Add(Q(k) & " = @p" & keys.Count)
+                keys.Add(QuoteName(k) & " = @p" & keys.Count)
                 cmd.Parameters.AddWithValue("p" & (keys.Count - 1), r(k, If(r.RowState = System.Data.DataRowState.Added, System.Data.DataRowVersion.Current, System.Data.DataRowVersion.Original)))
             Next
-            cmd.CommandText = String.Format("DELETE FROM {0} WHERE {1}", Q(TableName), String.Join(" AND ", keys))
+            cmd.CommandText = String.Format("DELETE FROM {0} WHERE {1}", QuoteName(TableName), String.Join(" AND ", keys))
             If cmd.ExecuteNonQuery() = 0 Then Throw New InvalidOperationException("No matching record found in " & TableName & ".")
         End Using
     End Sub

@@ -88,7 +88,7 @@ Public Class UserTablesMD
                 If CompanyDatabase.Query("SELECT 1 FROM ""OUTB"" WHERE ""TableName"" = @p0", TableName).Rows.Count > 0 OrElse TableExists("@" & TableName) Then
                     Throw New MetadataException(AlreadyExists, "User table " & TableName & " already exists.")
                 End If
-                Exec(conn, tx, String.Format("CREATE TABLE {0} (""Code"" varchar(50) NOT NULL PRIMARY KEY, ""Name"" varchar(100))", RowSet.Q("@" & TableName)))
+                Exec(conn, tx, String.Format("CREATE TABLE {0} (""Code"" varchar(50) NOT NULL PRIMARY KEY, ""Name"" varchar(100))", RowSet.QuoteName("@" & TableName)))
                 Exec(conn, tx, "INSERT INTO ""OUTB"" (""TableName"", ""Descr"", ""TblNum"", ""ObjectType"") SELECT @p0, @p1, COALESCE(MAX(""TblNum""), 0) + 1, @p2 FROM ""OUTB""", TableName, TableDescription, CStr(CInt(TableType)))
             End Sub)
     End Function
@@ -109,7 +109,7 @@ Public Class UserTablesMD
                 Exec(conn, tx, "DELETE FROM ""UFD1"" WHERE ""TableID"" = @p0", "@" & _loaded)
                 Exec(conn, tx, "DELETE FROM ""CUFD"" WHERE ""TableID"" = @p0", "@" & _loaded)
                 Exec(conn, tx, "DELETE FROM ""OUTB"" WHERE ""TableName"" = @p0", _loaded)
-                Exec(conn, tx, "DROP TABLE IF EXISTS " & RowSet.Q("@" & _loaded))
+                Exec(conn, tx, "DROP TABLE IF EXISTS " & RowSet.QuoteName("@" & _loaded))
                 _loaded = Nothing
             End Sub)
     End Function
@@ -189,7 +189,7 @@ Public Class UserFieldsMD
                 End If
                 Dim def = ""
                 If Not String.IsNullOrEmpty(DefaultValue) Then def = " DEFAULT '" & DefaultValue.Replace("'", "''") & "'"
-                Exec(conn, tx, String.Format("ALTER TABLE {0} ADD COLUMN {1} {2}{3}", RowSet.Q(table), RowSet.Q(column), ColumnType(), def))
+                Exec(conn, tx, String.Format("ALTER TABLE {0} ADD COLUMN {1} {2}{3}", RowSet.QuoteName(table), RowSet.QuoteName(column), ColumnType(), def))
                 Dim id = CInt(CompanyDatabase.Query("SELECT COALESCE(MAX(""FieldID""), -1) + 1 FROM ""CUFD"" WHERE ""TableID"" = @p0", table).Rows(0)(0))
                 Exec(conn, tx, "INSERT INTO ""CUFD"" (""TableID"", ""FieldID"", ""AliasID"", ""Descr"", ""TypeID"", ""EditType"", ""SizeID"", ""EditSize"", ""Dflt"", ""NotNull"") " &
                                "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9)",
@@ -217,8 +217,8 @@ Public Class UserFieldsMD
         Name = CStr(r("AliasID"))
         Description = If(TypeOf r("Descr") Is String, CStr(r("Descr")), "")
         Type = CType(Math.Max(0, TypeIds.IndexOf(CStr(r("TypeID")))), BoFieldTypes)
-        Dim et = If(TypeOf r("EditType") Is String, CStr(r("EditType")).Trim(), "")
-        SubType = If(et = "", BoFldSubTypes.st_None, CType(AscW(et(0)), BoFldSubTypes))
+        Dim editType = If(TypeOf r("EditType") Is String, CStr(r("EditType")).Trim(), "")
+        SubType = If(editType = "", BoFldSubTypes.st_None, CType(AscW(editType(0)), BoFldSubTypes))
         EditSize = If(r("EditSize") Is DBNull.Value, 0, CInt(r("EditSize")))
         DefaultValue = If(TypeOf r("Dflt") Is String, CStr(r("Dflt")), Nothing)
         Mandatory = If(CStr(If(TypeOf r("NotNull") Is String, r("NotNull"), "N")) = "Y", BoYesNoEnum.tYES, BoYesNoEnum.tNO)
@@ -241,7 +241,7 @@ Public Class UserFieldsMD
                 If _loadedTable Is Nothing Then Throw New MetadataException(-1, "No field was read with GetByKey.")
                 If Type = BoFieldTypes.db_Alpha AndAlso EditSize <> _loadedSize Then
                     If EditSize < _loadedSize Then Throw New MetadataException(-1, "The size of field " & Name & " cannot be reduced.")
-                    Exec(conn, tx, String.Format("ALTER TABLE {0} ALTER COLUMN {1} TYPE {2}", RowSet.Q(_loadedTable), RowSet.Q("U_" & Name), ColumnType()))
+                    Exec(conn, tx, String.Format("ALTER TABLE {0} ALTER COLUMN {1} TYPE {2}", RowSet.QuoteName(_loadedTable), RowSet.QuoteName("U_" & Name), ColumnType()))
                 End If
                 Exec(conn, tx, "UPDATE ""CUFD"" SET ""Descr"" = @p2, ""SizeID"" = @p3, ""EditSize"" = @p3, ""Dflt"" = @p4, ""NotNull"" = @p5 WHERE ""TableID"" = @p0 AND ""FieldID"" = @p1",
                      _loadedTable, _loadedId, Description, EditSize, DefaultValue, If(Mandatory = BoYesNoEnum.tYES, "Y", "N"))
@@ -257,7 +257,7 @@ Public Class UserFieldsMD
                 If _loadedTable Is Nothing Then Throw New MetadataException(-1, "No field was read with GetByKey.")
                 Exec(conn, tx, "DELETE FROM ""UFD1"" WHERE ""TableID"" = @p0 AND ""FieldID"" = @p1", _loadedTable, _loadedId)
                 Exec(conn, tx, "DELETE FROM ""CUFD"" WHERE ""TableID"" = @p0 AND ""FieldID"" = @p1", _loadedTable, _loadedId)
-                Exec(conn, tx, String.Format("ALTER TABLE {0} DROP COLUMN IF EXISTS {1}", RowSet.Q(_loadedTable), RowSet.Q("U_" & Name)))
+                Exec(conn, tx, String.Format("ALTER TABLE {0} DROP COLUMN IF EXISTS {1}", RowSet.QuoteName(_loadedTable), RowSet.QuoteName("U_" & Name)))
                 _loadedTable = Nothing
             End Sub)
     End Function

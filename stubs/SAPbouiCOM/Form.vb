@@ -76,15 +76,15 @@ Partial Public Class Form
     ''' <summary>The focus moves to the item ("" for none). The edit field or combo that had it is left first, as in the client:
     ''' et_VALIDATE when its value changed since it got the focus, then et_LOST_FOCUS, each before and after.</summary>
     Friend Sub MoveFocus(itemUID As String)
-        Dim left = ActiveItem
-        If left = itemUID Then Return
-        Dim was = FocusValue
-        Dim now = ValueOf(left)
+        Dim leftUID = ActiveItem
+        If leftUID = itemUID Then Return
+        Dim oldValue = FocusValue
+        Dim newValue = ValueOf(leftUID)
         ActiveItem = itemUID
         FocusValue = ValueOf(itemUID)
-        If now Is Nothing Then Return
-        If now <> was Then Act(BoEventTypes.et_VALIDATE, left, Nothing)
-        Act(BoEventTypes.et_LOST_FOCUS, left, Nothing)
+        If newValue Is Nothing Then Return
+        If newValue <> oldValue Then Act(BoEventTypes.et_VALIDATE, leftUID, Nothing)
+        Act(BoEventTypes.et_LOST_FOCUS, leftUID, Nothing)
     End Sub
 
     ''' <summary>The value of an edit field or combo; Nothing for other items.</summary>
@@ -112,15 +112,15 @@ Partial Public Class Form
     ''' before, then after with the picked rows of the list's object in SelectedObjects (Nothing when nothing is picked).</summary>
     Friend Sub ChooseFromList(itemUID As String, ParamArray keys() As String)
         Dim cflUID As String = Items.Item(itemUID).Specific.ChooseFromListUID
-        Dim obj = ListObjects(ChooseFromLists.Item(cflUID).ObjectType)
+        Dim tableAndKey = ListObjects(ChooseFromLists.Item(cflUID).ObjectType)
         Dim e As New ItemEvent With {.EventType = BoEventTypes.et_CHOOSE_FROM_LIST, .BeforeAction = True, .FormUID = UniqueID, .FormType = Type,
             .FormTypeEx = TypeEx, .FormMode = CInt(Mode), .ItemUID = itemUID, .ChooseFromListUID = cflUID}
         If Not App.RaiseItem(e) Then Return
         Dim picked As DataTable = Nothing
         If keys.Length > 0 Then
-            Dim key = "CAST(""" & obj(1) & """ AS varchar)"
+            Dim key = "CAST(""" & tableAndKey(1) & """ AS varchar)"
             picked = New DataTable(cflUID)
-            picked.Table = SAPbobsCOM.CompanyDatabase.Query("SELECT * FROM """ & obj(0) & """ WHERE " & key & " = ANY(@p0) ORDER BY array_position(@p0, " & key & ")", New Object() {keys})
+            picked.Table = SAPbobsCOM.CompanyDatabase.Query("SELECT * FROM """ & tableAndKey(0) & """ WHERE " & key & " = ANY(@p0) ORDER BY array_position(@p0, " & key & ")", New Object() {keys})
         End If
         App.RaiseItem(New ItemEvent With {.EventType = e.EventType, .BeforeAction = False, .ActionSuccess = True, .FormUID = UniqueID, .FormType = Type,
             .FormTypeEx = TypeEx, .FormMode = CInt(Mode), .ItemUID = itemUID, .ChooseFromListUID = cflUID, .SelectedObjects = picked})

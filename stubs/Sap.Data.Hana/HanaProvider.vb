@@ -31,9 +31,9 @@ Public NotInheritable Class HanaConnection
             Dim value = part.Substring(i + 1).Trim()
             Select Case key
                 Case "SERVER"
-                    Dim hp = value.Split(":"c)
-                    b.Host = hp(0)
-                    If hp.Length > 1 Then b.Port = CInt(hp(1))
+                    Dim hostAndPort = value.Split(":"c)
+                    b.Host = hostAndPort(0)
+                    If hostAndPort.Length > 1 Then b.Port = CInt(hostAndPort(1))
                 Case "USERID", "UID", "USER ID", "USER"
                     b.Username = value
                 Case "PASSWORD", "PWD"
@@ -235,7 +235,7 @@ Public NotInheritable Class HanaCommand
         End Get
     End Property
 
-    Private Sub Prepare_()
+    Private Sub CopyParameters()
         Inner.Parameters.Clear()
         For Each p As HanaParameter In _params
             Inner.Parameters.Add(p.Inner)
@@ -247,17 +247,17 @@ Public NotInheritable Class HanaCommand
     End Sub
 
     Public Overrides Function ExecuteNonQuery() As Integer
-        Prepare_()
+        CopyParameters()
         Return Inner.ExecuteNonQuery()
     End Function
 
     Public Overrides Function ExecuteScalar() As Object
-        Prepare_()
+        CopyParameters()
         Return Inner.ExecuteScalar()
     End Function
 
     Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
-        Prepare_()
+        CopyParameters()
         Return Inner.ExecuteReader(behavior)
     End Function
 

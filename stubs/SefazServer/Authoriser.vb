@@ -275,18 +275,18 @@ Public Class Authoriser
                 End Select
             End If
 
-            Dim ret As New XElement(Cte + "infEvento",
+            Dim retInf As New XElement(Cte + "infEvento",
                                     New XElement(Cte + "tpAmb", Value(inf, "tpAmb")), New XElement(Cte + "verAplic", VerAplic),
                                     New XElement(Cte + "cOrgao", Value(inf, "cOrgao")))
-            Dim retEvento As New XElement(Cte + "retEventoCTe", New XAttribute("versao", root.GetAttribute("versao")), ret)
+            Dim retEvento As New XElement(Cte + "retEventoCTe", New XAttribute("versao", root.GetAttribute("versao")), retInf)
             If problem IsNot Nothing Then
-                ret.Add(New XElement(Cte + "cStat", problem.Split("|"c)(0)), New XElement(Cte + "xMotivo", problem.Split("|"c)(1)),
+                retInf.Add(New XElement(Cte + "cStat", problem.Split("|"c)(0)), New XElement(Cte + "xMotivo", problem.Split("|"c)(1)),
                         New XElement(Cte + "chCTe", key), New XElement(Cte + "tpEvento", tpEvento), New XElement(Cte + "nSeqEvento", nSeq))
                 Return retEvento
             End If
             Dim nProt = NextNumber(key.Substring(0, 2))
-            ret.SetAttributeValue("Id", "ID" & nProt)
-            ret.Add(New XElement(Cte + "cStat", "135"), New XElement(Cte + "xMotivo", "Evento registrado e vinculado a CT-e"),
+            retInf.SetAttributeValue("Id", "ID" & nProt)
+            retInf.Add(New XElement(Cte + "cStat", "135"), New XElement(Cte + "xMotivo", "Evento registrado e vinculado a CT-e"),
                     New XElement(Cte + "chCTe", key), New XElement(Cte + "tpEvento", tpEvento), New XElement(Cte + "xEvento", names(tpEvento)),
                     New XElement(Cte + "nSeqEvento", nSeq), New XElement(Cte + "dhRegEvento", Stamp()), New XElement(Cte + "nProt", nProt))
             r.Events.Add(New XElement(Cte + "procEventoCTe", New XAttribute("versao", root.GetAttribute("versao")),
