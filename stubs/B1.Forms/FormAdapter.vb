@@ -89,7 +89,7 @@ Namespace B1.Forms.Adapters
             Dim layout = XElement.Parse(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(ApplicationAdapter.GetCachedLayout(Me).XmlBase64)))
             _lastUid += 1
             Dim uid = String.Format("{0}_{1}", ApplicationAdapter.AddOnNamespace, _lastUid)
-            Dim f = SBOApplication.Forms.Add(CStr(layout.@type), uid)
+            Dim f = SBOApplication.Forms.Add(layout.@type, uid)
             f.Title = _title
             f.Width = Width
             f.Height = Height

@@ -70,9 +70,7 @@ Partial Public Class Application
     ''' <summary>Runs a batch of SAP XML actions; menus are added (action type "add") or removed (type "remove").
     ''' A menu that exists already is left as it is, as the client only reports it in the batch results.</summary>
     Public Sub LoadBatchActions(ByRef XML As String)
-        Dim doc = XDocument.Parse(XML)
-        Dim root = doc.Root
-        For Each menusEl In root.Elements().Where(Function(e) e.Name.LocalName = "Menus")
+        For Each menusEl In XDocument.Parse(XML).Root.Elements().Where(Function(e) e.Name.LocalName = "Menus")
             LoadMenuActions(menusEl, Nothing)
         Next
     End Sub
