@@ -14,7 +14,7 @@ Public MustInherit Class BusinessObject
         Me.Header = header
     End Sub
 
-    ''' <summary>The value of the header key, and the line tables' column that holds it.</summary>
+    ''' <summary>The header's key column, which the line tables have too, holding the header's key.</summary>
     Friend ReadOnly Property KeyColumn As String
         Get
             Return Header.KeyColumns(0)
