@@ -327,7 +327,6 @@ Namespace ADOSupport
         End Function
 
         Private Function GetScriptForAdd(ByRef p As Predicate, ByVal tableName As String) As String
-            Dim setInsertColumn As Boolean = False
             Dim vals As New StringBuilder()
             Dim cols As New StringBuilder()
             Dim setAutoIncrement As String = ""
@@ -342,12 +341,10 @@ Namespace ADOSupport
                 If param.Type = Maps.ColumnMap.ColumnType.AutoPrimaryKey Then
                     ' Only the last auto key's SET is kept.
                     setAutoIncrement = "SET @" + param.ParameterName + "=SCOPE_IDENTITY();"
-                    setInsertColumn = False
                 Else
                     cols.Append(param.ParameterName)
                     vals.Append("@")
                     vals.Append(param.ParameterName)
-                    setInsertColumn = True
                 End If
 
             Next
@@ -356,7 +353,6 @@ Namespace ADOSupport
         End Function
 
         Private Function GetScriptForUpdate(ByRef p As Predicate, ByVal tableName As String) As String
-            Dim setUpdateColumn As Boolean = False
             Dim setKeyColumn As Boolean = False
             Dim updData As New StringBuilder()
             Dim updKeys As New StringBuilder()
@@ -375,12 +371,10 @@ Namespace ADOSupport
                     updKeys.Append("=@")
                     updKeys.Append(param.ParameterName)
                     setKeyColumn = True
-                    setUpdateColumn = False
                 Else
                     updData.Append(param.ParameterName)
                     updData.Append("=@")
                     updData.Append(param.ParameterName)
-                    setUpdateColumn = True
                 End If
 
             Next
