@@ -96,7 +96,7 @@ Namespace SEFAZInterfaces
             LoadTribFed()
             LoadAutXML()
             ' The QR code comes last because it needs Id, tpAmb and tpEmis.
-            LoagInfCTeSupl()
+            LoadInfCTeSupl()
 
         End Sub
 
@@ -1088,7 +1088,7 @@ Namespace SEFAZInterfaces
 
         End Sub
 
-        Private Sub LoagInfCTeSupl()
+        Private Sub LoadInfCTeSupl()
 
             Dim UrlWS As String = WSSEFAZController.GetWSSefaz("CteQRCode", _Config.AmbienteCTe, _Config.Issuer.StateSAP, _TEnviCTeOS.CTe(0).infCte.ide.tpEmis.ToString.Replace("Item", "")).URL
 

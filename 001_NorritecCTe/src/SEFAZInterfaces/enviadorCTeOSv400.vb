@@ -69,7 +69,7 @@ Public Class enviadorCTeOSv400
     ''' <summary>
     ''' The order matters. LoadCTe creates infCte. LoadIde creates ide, vPrest and imp and sets
     ''' _CRT, _IndIeToma and toma. LoadPercur, LoadComp, the tax loaders, LoadEmi and LoadIndIeToma
-    ''' depend on those. LoagInfCTeSupl runs last because it reads the Id, tpAmb and tpEmis set by
+    ''' depend on those. LoadInfCTeSupl runs last because it reads the Id, tpAmb and tpEmis set by
     ''' LoadIde.
     ''' </summary>
     Private Sub DataBind()
@@ -86,7 +86,7 @@ Public Class enviadorCTeOSv400
         LoadICMS_UFDEST()
         LoadTribFed()
         LoadAutXML()
-        LoagInfCTeSupl()
+        LoadInfCTeSupl()
 
     End Sub
 
@@ -1095,7 +1095,7 @@ Public Class enviadorCTeOSv400
 
     End Sub
 
-    Private Sub LoagInfCTeSupl()
+    Private Sub LoadInfCTeSupl()
         'INFORMAÇÕES SUPLEMENTARES
         Dim url = WSSEFAZController.GetWSSefaz("CteQRCode", _Config.AmbienteCTe, _Config.Issuer.StateSAP, _TEnviCTeOS.CTe(0).infCte.ide.tpEmis.ToString.Replace("Item", "")).URL
 

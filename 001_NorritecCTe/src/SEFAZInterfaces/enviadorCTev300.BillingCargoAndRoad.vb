@@ -325,7 +325,7 @@ Partial Public Class enviadorCTev300
     ''' Nothing is written when no QR code URL is configured for this environment, state and
     ''' emission type.
     ''' </summary>
-    Private Sub LoagInfCTeSupl()
+    Private Sub LoadInfCTeSupl()
         ' The emission type is passed as its enum name with "Item" stripped, so Item1 becomes "1".
         ' It is read from the first CT-e of the batch.
         Dim urlQRCode = WSSEFAZController.GetWSSefaz("CteQRCode", _Config.AmbienteCTe, _Config.Issuer.StateSAP, _TEnviCTe.CTe(0).infCte.ide.tpEmis.ToString.Replace("Item", "")).URL

@@ -97,7 +97,7 @@ Namespace SEFAZInterfaces
 
             LoadAutXML()
 
-            LoagInfCTeSupl()
+            LoadInfCTeSupl()
 
         End Sub
 

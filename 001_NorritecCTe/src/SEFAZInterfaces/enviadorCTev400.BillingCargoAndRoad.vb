@@ -301,7 +301,7 @@ Partial Public Class enviadorCTev400
         End If
     End Sub
 
-    Private Sub LoagInfCTeSupl()
+    Private Sub LoadInfCTeSupl()
         ' Removing "Item" from the enum name yields the numeric emission type. For example, Item1
         ' becomes "1".
         Dim URLQRCode = Controllers.WSSEFAZController.GetWSSefaz("CteQRCode", _Config.AmbienteCTe, _Config.Issuer.StateSAP, _TCTe.infCte.ide.tpEmis.ToString.Replace("Item", "")).URL

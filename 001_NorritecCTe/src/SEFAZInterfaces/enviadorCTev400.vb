@@ -72,7 +72,7 @@ Namespace SEFAZInterfaces
             LoadICMS_UFDEST()
             LoadAutXML()
             LoadInfNFF()
-            LoagInfCTeSupl()
+            LoadInfCTeSupl()
         End Sub
 
         Private Sub LoadIndIeToma()
