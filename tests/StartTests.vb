@@ -134,6 +134,10 @@ Public Class StartTests
         Assert.Equal(New Integer() {-1, 79, 107}, saved.ToArray())
         Dim made = Schema(database)
         AssertAsIn(reference, made)
+        ' A mandatory user field needs a default value, so the fields that have none are made optional and do get added.
+        For Each field In {"@LORLEZA_CTE_CAD_VEIC placa", "@LORLEZA_CTE_EXPED CardCode", "@LORLEZA_CD Senha", "@LORLEZA_CD1 UA", "@LORLEZA_IBPT Tabela"}
+            Assert.Contains(field.Split(" "c)(1) & " ", made("CUFD " & field.Split(" "c)(0)))
+        Next
         Assert.True(made.Keys.Where(Function(k) k.StartsWith("@LORLEZA_")).Count() >= 70, made.Count.ToString())
 
         Dim updated = Query(database, "SELECT ""U_DataUP"" FROM ""@LORLEZA_CTE_VS""").Rows(0)(0)

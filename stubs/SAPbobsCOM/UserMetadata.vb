@@ -183,6 +183,7 @@ Public Class UserFieldsMD
                 If String.IsNullOrEmpty(TableName) OrElse String.IsNullOrEmpty(Name) Then Throw New MetadataException(-1, "The field's table or name is missing.")
                 Dim table = TableId(TableName)
                 If Not TableExists(table) Then Throw New MetadataException(-1, "Table " & TableName & " does not exist.")
+                If Mandatory = BoYesNoEnum.tYES AndAlso String.IsNullOrEmpty(DefaultValue) Then Throw New MetadataException(-1, "The mandatory field " & Name & " needs a default value.")
                 Dim column = "U_" & Name
                 If ColumnExists(table, column) OrElse CompanyDatabase.Query("SELECT 1 FROM ""CUFD"" WHERE ""TableID"" = @p0 AND ""AliasID"" = @p1", table, Name).Rows.Count > 0 Then
                     Throw New MetadataException(AlreadyExists, "Field " & Name & " already exists in table " & table & ".")

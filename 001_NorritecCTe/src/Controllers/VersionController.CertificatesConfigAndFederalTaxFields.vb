@@ -18,7 +18,7 @@ Partial Public Class VersionController
             .Description = "Nº Série CD"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             ' AddIfNotExists is used so that running the upgrade again on a database that already
             ' has the field does not try to create it twice.
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
@@ -30,7 +30,7 @@ Partial Public Class VersionController
             .Name = "DV"
             .Description = "Data de validade"
             .Type = SAPbobsCOM.BoFieldTypes.db_Date
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 
@@ -41,7 +41,7 @@ Partial Public Class VersionController
             .Description = "Apelido"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 
@@ -52,7 +52,7 @@ Partial Public Class VersionController
             .Description = "Senha"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 
@@ -64,7 +64,7 @@ Partial Public Class VersionController
             ' Memo is used here because the Alpha fields in this table are capped at 254
             ' characters, and the certificate content can be longer.
             .Type = SAPbobsCOM.BoFieldTypes.db_Memo
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 
@@ -75,7 +75,7 @@ Partial Public Class VersionController
             .Description = "Codificação do CD"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 
@@ -86,7 +86,7 @@ Partial Public Class VersionController
             .Description = "Nº da instalação SAP"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 
@@ -105,7 +105,7 @@ Partial Public Class VersionController
             .Description = "Nº Série CD"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 
@@ -116,7 +116,7 @@ Partial Public Class VersionController
             .Description = "Autorização"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 
@@ -127,7 +127,7 @@ Partial Public Class VersionController
             .Description = "Autorizador"
             .Type = SAPbobsCOM.BoFieldTypes.db_Alpha
             .EditSize = 254
-            .Mandatory = SAPbobsCOM.BoYesNoEnum.tYES
+            .Mandatory = SAPbobsCOM.BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(userFieldsMD)
         End With
 

@@ -47,8 +47,9 @@ Partial Public Class VersionController
         oField2.Description = "Tabela"
         oField2.Type = BoFieldTypes.db_Alpha
         oField2.EditSize = 1
-        ' Only this field is mandatory, and it accepts only the three codes listed below.
-        oField2.Mandatory = BoYesNoEnum.tYES
+        ' This field accepts only the three codes listed below. It is not marked mandatory, because
+        ' a mandatory user field needs a default value and no code suits every row.
+        oField2.Mandatory = BoYesNoEnum.tNO
         oField2.ValidValues.Value = "0"
         oField2.ValidValues.Description = "NCM"
         ' Add() opens the next entry in the valid-values list. The last pair below is left on the

@@ -211,9 +211,10 @@ Partial Public Class VersionController
             .Description = "Parceiro de negócio"
             .Type = BoFieldTypes.db_Alpha
             .EditSize = 30
-            ' This is the only mandatory field, so every row must name a business partner. Both
+            ' Every row names a business partner, though the field is not marked mandatory because
+            ' a mandatory user field needs a default value and no partner code suits all rows. Both
             ' CNPJ and CPF are optional, so a row may hold neither.
-            .Mandatory = BoYesNoEnum.tYES
+            .Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(cardCodeField)
         End With
 

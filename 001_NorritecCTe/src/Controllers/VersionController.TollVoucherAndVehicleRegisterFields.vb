@@ -98,7 +98,7 @@ Namespace Controllers
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             ' A RENAVAM is 11 digits. It is kept as text so that leading zeros survive.
             oUserFieldsMd.EditSize = 11
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -108,7 +108,7 @@ Namespace Controllers
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             ' Seven characters fit a plate written without a hyphen or space.
             oUserFieldsMd.EditSize = 7
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -119,7 +119,7 @@ Namespace Controllers
             ' fractions, so a volume of 45.5 m³ cannot be kept exactly.
             oUserFieldsMd.Type = BoFieldTypes.db_Numeric
             oUserFieldsMd.EditSize = 10
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -128,7 +128,7 @@ Namespace Controllers
             oUserFieldsMd.Description = "Capacidade em KG"
             oUserFieldsMd.Type = BoFieldTypes.db_Numeric
             oUserFieldsMd.EditSize = 10
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -137,7 +137,7 @@ Namespace Controllers
             oUserFieldsMd.Description = "Capacidade em M3"
             oUserFieldsMd.Type = BoFieldTypes.db_Numeric
             oUserFieldsMd.EditSize = 10
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -148,7 +148,7 @@ Namespace Controllers
             ' The size is 1 because every valid value is a single letter. A longer code would need
             ' a larger EditSize.
             oUserFieldsMd.EditSize = 1
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             ' The first pair fills the line the collection starts with. Add() opens the next line,
             ' so it is called only between pairs, never after the last one. To add a code, call
             ' Add() and then set Value and Description. Do not just overwrite the last pair.
@@ -167,7 +167,7 @@ Namespace Controllers
             ' exactly.
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             oUserFieldsMd.EditSize = 1
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             oUserFieldsMd.ValidValues.Value = "0"
             oUserFieldsMd.ValidValues.Description = "Tração"
             oUserFieldsMd.ValidValues.Add()
@@ -183,7 +183,7 @@ Namespace Controllers
             ' Two characters hold the zero-padded codes "00" to "06". Text keeps the leading zero
             ' that a numeric field would drop.
             oUserFieldsMd.EditSize = 2
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             oUserFieldsMd.ValidValues.Value = "00"
             oUserFieldsMd.ValidValues.Description = "Não aplicável"
             oUserFieldsMd.ValidValues.Add()
@@ -213,7 +213,7 @@ Namespace Controllers
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             ' The same two-character rule applies here, for codes "00" to "05".
             oUserFieldsMd.EditSize = 2
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             oUserFieldsMd.ValidValues.Value = "00"
             oUserFieldsMd.ValidValues.Description = "Não aplicável"
             oUserFieldsMd.ValidValues.Add()
@@ -241,7 +241,7 @@ Namespace Controllers
             oUserFieldsMd.Description = "UF do licenciamento"
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             oUserFieldsMd.EditSize = 2
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -249,9 +249,9 @@ Namespace Controllers
             oUserFieldsMd.Name = "CPF"
             oUserFieldsMd.Description = "CPF do proprietário"
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
-            ' A CPF is 11 digits, so it must be stored without punctuation. Neither CPF nor CNPJ
-            ' is mandatory, so a row can carry either one, while the other owner fields stay
-            ' required.
+            ' A CPF is 11 digits, so it must be stored without punctuation. None of the vehicle's
+            ' fields is marked mandatory, because a mandatory user field needs a default value and
+            ' none fits a plate, an owner or a register number; a row can carry the CPF or the CNPJ.
             oUserFieldsMd.EditSize = 11
             oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
@@ -270,9 +270,9 @@ Namespace Controllers
             oUserFieldsMd.Name = "RNTRC"
             oUserFieldsMd.Description = "RNTRC do proprietário"
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
-            ' RNTRC is mandatory even when the vehicle is marked as owned.
+            ' RNTRC is asked for even when the vehicle is marked as owned.
             oUserFieldsMd.EditSize = 20
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -281,7 +281,7 @@ Namespace Controllers
             oUserFieldsMd.Description = "RS ou Nome do proprietário"
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             oUserFieldsMd.EditSize = 60
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -290,7 +290,7 @@ Namespace Controllers
             oUserFieldsMd.Description = "IE do proprietário"
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             oUserFieldsMd.EditSize = 14
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -299,7 +299,7 @@ Namespace Controllers
             oUserFieldsMd.Description = "UF do proprietário"
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             oUserFieldsMd.EditSize = 2
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             UserFieldsMDHelper.AddIfNotExists(oUserFieldsMd)
 
             oUserFieldsMd = _Company.GetBusinessObject(BoObjectTypes.oUserFields)
@@ -310,7 +310,7 @@ Namespace Controllers
             oUserFieldsMd.Description = "Tipo de proprietário"
             oUserFieldsMd.Type = BoFieldTypes.db_Alpha
             oUserFieldsMd.EditSize = 1
-            oUserFieldsMd.Mandatory = BoYesNoEnum.tYES
+            oUserFieldsMd.Mandatory = BoYesNoEnum.tNO
             oUserFieldsMd.ValidValues.Value = "0"
             oUserFieldsMd.ValidValues.Description = "TAC – Agregado"
             oUserFieldsMd.ValidValues.Add()
