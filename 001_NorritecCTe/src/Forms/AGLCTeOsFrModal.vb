@@ -342,8 +342,8 @@ Partial Public Class AGLCTeOsFrModal
         If _ZoomVeic.GetSelectedItem(5) <> "P" Then 'Proprietários
             txt430.Value = _ZoomVeic.GetSelectedItem(10) 'CPF
             txt431.Value = _ZoomVeic.GetSelectedItem(11) 'CNPJ
-            txt432.Value = _ZoomVeic.GetSelectedItem(14)
-            txt433.Value = _ZoomVeic.GetSelectedItem(14)
+            txt432.Value = _ZoomVeic.GetSelectedItem(12) 'RNTRC, as the TAF
+            txt433.Value = "" 'The register holds no state registration number
             txt434.Value = _ZoomVeic.GetSelectedItem(13) 'Nome
             txt435.Value = _ZoomVeic.GetSelectedItem(14) 'IE
             txt436.Value = _ZoomVeic.GetSelectedItem(15) 'UF
