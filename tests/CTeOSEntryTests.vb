@@ -506,16 +506,21 @@ Public Class CTeOSEntryTests
             app.BrowserFiles.Enqueue(csv)
             fin.Items.Item("btnCsvGTVe").Click()
             Assert.Equal("GTVe's importados com sucesso.", app.StatusBar.LastText)
+            ' A file with LF-only line endings is read row by row too.
+            IO.File.WriteAllText(csv, "cnpj;chave;tipo;valor;nome" & vbLf & "33.444.555/0001-81;" & key.Replace("35", "31") & ";1;7,00;Custodia" & vbLf)
+            app.BrowserFiles.Enqueue(csv)
+            fin.Items.Item("btnCsvGTVe").Click()
         Finally
             app.ClientKind = SAPbouiCOM.BoClientType.ct_Desktop
             ClientOfSubMain(Nothing)
             IO.File.Delete(csv)
         End Try
         Dim gtve = SAPbobsCOM.CompanyDatabase.Query("SELECT ""U_chave"", ""U_vComp"" FROM ""@LORLEZA_CTE_INFGTVE"" WHERE ""U_DocEntry"" = @p0 AND ""U_ObjType"" = '13' ORDER BY ""U_vComp""", doc.DocEntry)
-        Assert.Equal(2, gtve.Rows.Count)
-        Assert.Equal(key, CStr(gtve.Rows(0)(0)))
-        Assert.Equal(12.5, CDbl(gtve.Rows(0)(1)))
-        Assert.Equal(1500.0, CDbl(gtve.Rows(1)(1)))
+        Assert.Equal(3, gtve.Rows.Count)
+        Assert.Equal(7.0, CDbl(gtve.Rows(0)(1)))
+        Assert.Equal(key, CStr(gtve.Rows(1)(0)))
+        Assert.Equal(12.5, CDbl(gtve.Rows(1)(1)))
+        Assert.Equal(1500.0, CDbl(gtve.Rows(2)(1)))
 
         fin.Close()
         ide.Items.Item("btnFinEmi").Click()
@@ -555,6 +560,8 @@ Public Class CTeOSEntryTests
         zoom.Items.Item("btnSel").Click()
         Assert.Equal("OSV8A01", Text(modal, "txt421").Value)
         Assert.Equal("33444555000181", Text(modal, "txt431").Value)
+        Assert.Equal("12345678", Text(modal, "txt432").Value)
+        Assert.Equal("", Text(modal, "txt433").Value)
         modal.Items.Item("btnUP").Click()
         Assert.Equal("Campo 'TAF ou Número do Registro Estadual' deve ser preenchido.", app.StatusBar.LastText)
         Type(modal, "txt400", "123456789012")

@@ -504,9 +504,8 @@ Public Class AGLCTeOSFrFiEmSCA
                                 MyBase.SBOForm.Items.Item("tabF9").Click(BoCellClickType.ct_Regular)
                         End Select
                     End If
-                    If pVal.EventType = SAPbouiCOM.BoEventTypes.et_CHOOSE_FROM_LIST Then
-                        ChooseFromList(FormUID, pVal, BubbleEvent)
-                    End If
+                ElseIf pVal.EventType = SAPbouiCOM.BoEventTypes.et_CHOOSE_FROM_LIST Then
+                    ChooseFromList(FormUID, pVal, BubbleEvent)
                 End If
 
             End If
@@ -816,9 +815,9 @@ Public Class AGLCTeOSFrFiEmSCA
 
                     Dim SrcFile As String = My.Computer.FileSystem.ReadAllText(csv, System.Text.Encoding.Default)
 
-                    ' Lines are split on CR, and each line's LF is removed afterwards, so files
-                    ' with either CRLF or CR endings parse the same way.
-                    Dim linhas As String() = SrcFile.Split(vbCr)
+                    ' CRLF and CR endings are turned into LF before the split, so files with CRLF,
+                    ' CR or LF endings parse the same way.
+                    Dim linhas As String() = SrcFile.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).Split(vbLf)
                     ' The first line must contain the exact header "cnpj;chave;tipo;valor;nome".
                     ' If it does not, the whole import stops at this file.
                     If linhas(0).IndexOf("cnpj;chave;tipo;valor;nome") = -1 Then
