@@ -80,12 +80,14 @@ Namespace Controllers
 
             Dim rs As Recordset = company.GetBusinessObject(BoObjectTypes.BoRecordset)
 
-            ' TableID is expected without "@" because GetByKey below prepends it. No row leaves
-            ' FieldID at 0, and GetByKey then looks up field 0.
+            ' TableID is expected without "@" because GetByKey below prepends it. No row returns
+            ' Nothing.
             Dim query As String = String.Format(QueryController.GetQuery("UserTablescontroller.GetUserFieldsMD.R"), EscapeSql(TableID), EscapeSql(AliasID))
             rs.DoQuery(query)
             If (rs.EoF = False) Then
                 FieldID = CInt(rs.Fields.Item(0).Value)
+            Else
+                Return Nothing
             End If
 
             Dim udf As UserFieldsMD = Nothing
@@ -94,6 +96,7 @@ Namespace Controllers
             If (udf.GetByKey("@" & TableID, FieldID)) Then
                 Return udf
             Else
+                Helpers.ComObjectHelper.Release(udf)
                 Return Nothing
             End If
         End Function
