@@ -50,6 +50,10 @@ Public Class PanelSendTests
             Next
             Assert.Empty(SendJobTests.EventsOf(entries(2), "13"))
             Assert.Equal(before - 2, waiting())
+            ' With no row selected, running again sends nothing.
+            Assert.Equal(0, grid.Rows.SelectedRows.Count)
+            list.Items.Item("btnExec").Click()
+            Assert.StartsWith("Nenhum documento foi selecionado.", app.StatusBar.LastText)
         Finally
             PanelAndPrintTests.Release(app)
         End Try

@@ -273,12 +273,11 @@ Public Class AGLCTePC2
         Dim objSelRows As SAPbouiCOM.SelectedRows = Me._Grid.Rows.SelectedRows
         Dim intSelIndex As Integer
 
+        ' The errors and rows of the previous lot are cleared first, so with no row selected there
+        ' is nothing to run.
+        SubMain._LiveDataCte.CleanErrors()
+        SubMain._LiveDataCte.RowsCte.Clear()
         If objSelRows.Count > 0 Then
-            ' The errors and rows of the previous lot are cleared only when at least one row is
-            ' selected.
-            SubMain._LiveDataCte.CleanErrors()
-            SubMain._LiveDataCte.RowsCte.Clear()
-
             For index As Integer = 0 To objSelRows.Count - 1
                 ' ot_RowOrder returns the grid row index, which is used directly as the DataTable
                 ' row.
