@@ -406,7 +406,12 @@ Public Class SendJobTests
             cce2 = App().Forms.ActiveForm
             DirectCast(cce2.Items.Item("txt1").Specific, SAPbouiCOM.ComboBox).Select("infQ", SAPbouiCOM.BoSearchKey.psk_ByValue)
             cce2.Items.Item("btnCpl").Click()
-            DirectCast(App().Forms.ActiveForm.Items.Item("_Grid").Specific, SAPbouiCOM.Grid).Columns.Item("qCarga").Click(1, True)
+            ' The second item is picked from the zoom's search for its quantity, where it is the first row.
+            zoom = App().Forms.ActiveForm
+            DirectCast(zoom.Items.Item("ddlCols").Specific, SAPbouiCOM.ComboBox).Select("qCarga", SAPbouiCOM.BoSearchKey.psk_ByDescription)
+            DirectCast(zoom.Items.Item("txtPesq").Specific, SAPbouiCOM.EditText).Active = True
+            App().SendKeys("1200")
+            DirectCast(zoom.Items.Item("_Grid").Specific, SAPbouiCOM.Grid).Columns.Item("qCarga").Click(0, True)
             DirectCast(cce2.Items.Item("txt3").Specific, SAPbouiCOM.EditText).Value = "1250.0000"
             cce2.Items.Item("btnUP").Click()
             cce2.Close()

@@ -11,6 +11,8 @@ Public Class ZoomHelper
     Private _DisableOk As Boolean
     Private _ColIndexSelectedItem, _RowIndex As Integer
     Private _ColUID As String
+    ' The rows of _Dt that a search shows, in their order; Nothing while every row is shown.
+    Private _FilteredRows As System.Data.DataView
 
     Public Sub New()
         InitializeComponent()
@@ -178,6 +180,7 @@ Public Class ZoomHelper
                         Dim dv As New System.Data.DataView(_Dt, Filter, "", System.Data.DataViewRowState.CurrentRows)
                         Dim tb As System.Data.DataTable = dv.ToTable
                         tb.AcceptChanges()
+                        If tb.Rows.Count > 0 Then _FilteredRows = dv
                         SetDataSource(tb)
 
                     Else
@@ -242,7 +245,11 @@ Public Class ZoomHelper
             Return String.Empty
         End If
     End Function
+    ''' <summary>
+    ''' The picked row's index in the caller's table, also after a search has filtered the grid.
+    ''' </summary>
     Public Function GetRowIndex() As String
+        If _FilteredRows IsNot Nothing AndAlso _RowIndex > -1 Then Return _Dt.Rows.IndexOf(_FilteredRows(_RowIndex).Row)
         Return _RowIndex
 
     End Function
@@ -266,6 +273,7 @@ Public Class ZoomHelper
     Private Sub SetDataSource(Optional ByVal dtAux As System.Data.DataTable = Nothing)
         Dim tb As System.Data.DataTable = dtAux
         If tb Is Nothing Then tb = _Dt
+        If dtAux Is Nothing Then _FilteredRows = Nothing
         ' Empty tables are skipped, so when a filter matches nothing, _DtSAP and the grid keep
         ' their previous rows.
         If Not tb Is Nothing AndAlso tb.Rows.Count > 0 Then
