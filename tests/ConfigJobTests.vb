@@ -139,6 +139,7 @@ Public Class ConfigJobTests
             form.Items.Item("btnRemover").Click()
             Assert.Equal(0, Db("SELECT ""Code"" FROM ""@LORLEZA_PROXY""").Rows.Count)
             Assert.Null(ProxyController.GetProxy())
+            Assert.Null(Net.WebRequest.DefaultWebProxy)
         Finally
             Net.WebRequest.DefaultWebProxy = previous
             Release(app)

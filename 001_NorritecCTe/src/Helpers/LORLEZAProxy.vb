@@ -173,6 +173,8 @@ Partial Public Class LORLEZAProxy
                 If Me.SBOApplication.MessageBox("Confirma exclusão?", 2, "Sim", "Não") = 1 Then
                     Dim crud As New Norritec.CTe.Entities.CRUD.CrudProxy(_Ds, GetFieldsMap, Me.SBOCompany)
                     crud.Remove()
+                    ' Stops using the removed proxy at once.
+                    Controllers.B1Controller.SetProxy()
                     Me.SBOApplication.StatusBar.SetText("Registro removido com sucesso.", SAPbouiCOM.BoMessageTime.bmt_Medium, SAPbouiCOM.BoStatusBarMessageType.smt_Success)
                     Me.SBOForm.Close()
                 End If
