@@ -547,17 +547,24 @@ Public Class CTeOSEntryTests
                 vehicle.UserFields.Fields.Item(v.Key).Value = v.Value
             Next
             Assert.Equal(0, vehicle.Add())
+            vehicle.Code = "80002"
+            vehicle.Name = "80002"
+            vehicle.UserFields.Fields.Item("U_placa").Value = "OSV8A02"
+            vehicle.UserFields.Fields.Item("U_tpProp").Value = "P"
+            Assert.Equal(0, vehicle.Add())
         End If
         Dim doc As SAPbobsCOM.Documents = Nothing
         Dim ide = SavedCTeOS(app, doc)
         ide.Items.Item("btnModal").Click()
         Dim modal = app.Forms.ActiveForm
-        modal.Items.Item("btnZVeic").Click()
-        Dim zoom = app.Forms.ActiveForm
-        Dim list As SAPbouiCOM.Grid = zoom.Items.Item("_Grid").Specific
-        Dim ours = Enumerable.Range(0, list.Rows.Count).First(Function(r) CStr(list.DataTable.GetValue(0, r)).Trim() = "OSV8A01")
-        list.Rows.SelectedRows.Add(ours)
-        zoom.Items.Item("btnSel").Click()
+        Dim pick = Sub(plate As String)
+                       modal.Items.Item("btnZVeic").Click()
+                       Dim zoom = app.Forms.ActiveForm
+                       Dim list As SAPbouiCOM.Grid = zoom.Items.Item("_Grid").Specific
+                       list.Rows.SelectedRows.Add(Enumerable.Range(0, list.Rows.Count).First(Function(r) CStr(list.DataTable.GetValue(0, r)).Trim() = plate))
+                       zoom.Items.Item("btnSel").Click()
+                   End Sub
+        pick("OSV8A01")
         Assert.Equal("OSV8A01", Text(modal, "txt421").Value)
         Assert.Equal("33444555000181", Text(modal, "txt431").Value)
         Assert.Equal("12345678", Text(modal, "txt432").Value)
@@ -574,6 +581,11 @@ Public Class CTeOSEntryTests
         modal.Close()
         ide.Items.Item("btnModal").Click()
         Assert.Equal("OSV8A01", Text(app.Forms.ActiveForm, "txt421").Value)
+        ' The issuer's own vehicle clears the third party's owner fields.
+        modal = app.Forms.ActiveForm
+        pick("OSV8A02")
+        Assert.Equal("OSV8A02", Text(modal, "txt421").Value)
+        Assert.Equal("", Text(modal, "txt431").Value)
     End Sub
 
     ''' <summary>Who may download the XML (AGLCTeOSFrAutori, AGLCTeAutOS: a CNPJ or a CPF, not both) and the FS-DA contingency

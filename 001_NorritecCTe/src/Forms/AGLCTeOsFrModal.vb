@@ -337,8 +337,7 @@ Partial Public Class AGLCTeOsFrModal
         txt422.Value = _ZoomVeic.GetSelectedItem(1) 'Renavam
         txt423.Value = _ZoomVeic.GetSelectedItem(9) 'UF Licenciamento
 
-        ' When column 5 is "P", the owner fields are left as they were; only the vehicle fields
-        ' above change.
+        ' When column 5 is "P", the vehicle is the issuer's own, so the owner fields are cleared.
         If _ZoomVeic.GetSelectedItem(5) <> "P" Then 'Proprietários
             txt430.Value = _ZoomVeic.GetSelectedItem(10) 'CPF
             txt431.Value = _ZoomVeic.GetSelectedItem(11) 'CNPJ
@@ -353,6 +352,10 @@ Partial Public Class AGLCTeOsFrModal
             ' AddValidTpProprietario ("0", "1" or "2").
             cmb437.SBOComboBox.[Select](TpProprieario)
 
+        Else
+            For Each txt In {txt430, txt431, txt432, txt433, txt434, txt435, txt436}
+                txt.Value = ""
+            Next
         End If
         ' Values set from code raise no key event, so the caption is set here to mark the form as
         ' changed.
